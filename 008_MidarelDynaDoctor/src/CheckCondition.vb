@@ -1,0 +1,24 @@
+''' <summary>
+''' CheckCondition
+''' </summary>
+''' <remarks></remarks>
+Public Enum CheckCondition As Integer
+    ''' <summary>
+    ''' 運転中
+    ''' </summary>
+    ''' <remarks></remarks>
+    Running = 0
+
+    ''' <summary>
+    ''' 停止確認
+    ''' </summary>
+    ''' <remarks></remarks>
+    [Stop]
+
+    ''' <summary>
+    ''' 継続確認
+    ''' </summary>
+    ''' <remarks></remarks>
+    Keep
+
+End Enum

@@ -1,0 +1,64 @@
+Imports VALRIVIA.Framework.UI.Forms.Control
+
+Partial Public NotInheritable Class ReportProjectDialog
+    Inherits BaseWindow
+
+    Friend WithEvents ToolStripContainer1 As System.Windows.Forms.ToolStripContainer
+    Friend WithEvents MasterMenuStrip As System.Windows.Forms.MenuStrip
+    Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RepoortToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReportCreateToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReportRegistrationToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReportRetrievalToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReportIndormationFlowLayoutPanel As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents ReportNoLabel As BasicLabel
+    Friend WithEvents ReportNoTextBox As BasicTextBox
+    Friend WithEvents ProjectLabel As BasicLabel
+    Friend WithEvents ProjectTextBox As BasicTextBox
+    Friend WithEvents SystemLabel As BasicLabel
+    Friend WithEvents SystemTextBox As BasicTextBox
+    Friend WithEvents DateLabel As BasicLabel
+    Friend WithEvents StartDateTextBox As BasicTextBox
+    Friend WithEvents BetweenLabel As BasicLabel
+    Friend WithEvents FinalDateTextBox As BasicTextBox
+    Friend WithEvents FilePrintToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents RefrigerantToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpAboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MainTabControl As VALRIVIA.Framework.UI.Forms.Control.BasicTabControl
+    Friend WithEvents ProjectTabPage As System.Windows.Forms.TabPage
+    Friend WithEvents ProjectInformationTableLayoutPanel As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents ProjectCustomerLabel As VALRIVIA.Framework.UI.Forms.Control.BasicLabel
+    Friend WithEvents ProjectSystemLabel As VALRIVIA.Framework.UI.Forms.Control.BasicLabel
+    Friend WithEvents ProjectNameLabel As VALRIVIA.Framework.UI.Forms.Control.BasicLabel
+    Friend WithEvents ProjectNameTextBox As VALRIVIA.Framework.UI.Forms.Control.BasicTextBox
+    Friend WithEvents ProjectSystemTextBox As VALRIVIA.Framework.UI.Forms.Control.BasicTextBox
+    Friend WithEvents OutdoorTabPage As System.Windows.Forms.TabPage
+    Friend WithEvents IndoorTabPage As System.Windows.Forms.TabPage
+    Friend WithEvents DisplayTabPage As System.Windows.Forms.TabPage
+    Friend WithEvents ProjectDateLabel As BasicLabel
+    Friend WithEvents ProjectCustomerTextBox As BasicTextBox
+    Friend WithEvents ProjectDateRangePanel As BasicPanel
+    Friend WithEvents ProjectRangeBetweenLabel As BasicLabel
+    Friend WithEvents StartDateDateTimePicker As DateTimePicker
+    Friend WithEvents FinalDateDateTimePicker As DateTimePicker
+    Friend WithEvents ClientGroupBox As VALRIVIA.Framework.UI.Forms.Control.BasicGroupBox
+    Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents FileGroupBox As VALRIVIA.Framework.UI.Forms.Control.BasicGroupBox
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents FileNameLabel As VALRIVIA.Framework.UI.Forms.Control.BasicLabel
+    Friend WithEvents FileNameTextBox As VALRIVIA.Framework.UI.Forms.Control.BasicTextBox
+    Friend WithEvents SearchButton As VALRIVIA.Framework.UI.Forms.Control.BasicButton
+    Friend WithEvents ClientTelephoneTextBox As VALRIVIA.Framework.UI.Forms.Control.BasicTextBox
+    Friend WithEvents ClientMailTextBox As VALRIVIA.Framework.UI.Forms.Control.BasicTextBox
+    Friend WithEvents ClientPersonTextBox As VALRIVIA.Framework.UI.Forms.Control.BasicTextBox
+    Friend WithEvents ClientSectionTextBox As VALRIVIA.Framework.UI.Forms.Control.BasicTextBox
+    Friend WithEvents EmptyLabel As VALRIVIA.Framework.UI.Forms.Control.BasicLabel
+    Friend WithEvents ClientAddressLabel As VALRIVIA.Framework.UI.Forms.Control.BasicLabel
+    Friend WithEvents CustomerTelephoneLabel As VALRIVIA.Framework.UI.Forms.Control.BasicLabel
+    Friend WithEvents ClientMailLabel As VALRIVIA.Framework.UI.Forms.Control.BasicLabel
+    Friend WithEvents ClientPersonLabel As VALRIVIA.Framework.UI.Forms.Control.BasicLabel
+    Friend WithEvents ClientSectionLabel As VALRIVIA.Framework.UI.Forms.Control.BasicLabel
+End Class

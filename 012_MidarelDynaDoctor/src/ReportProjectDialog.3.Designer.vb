@@ -1,0 +1,64 @@
+Partial Public NotInheritable Class ReportProjectDialog
+    Inherits BaseWindow
+
+    Friend WithEvents ClientNameLabel As VALRIVIA.Framework.UI.Forms.Control.BasicLabel
+    Friend WithEvents ClientListLabel As VALRIVIA.Framework.UI.Forms.Control.BasicLabel
+    Friend WithEvents ClientListComboBox As VALRIVIA.Framework.UI.Forms.Control.BasicComboBox
+    Friend WithEvents ClientCompanyTextBox As VALRIVIA.Framework.UI.Forms.Control.BasicTextBox
+    Friend WithEvents CustomerAddressFlowLayoutPanel As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents ClientPostCodeLabel As VALRIVIA.Framework.UI.Forms.Control.BasicLabel
+    Friend WithEvents ClientPostCodeTextBox As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents ClientAddress2TextBox As VALRIVIA.Framework.UI.Forms.Control.BasicTextBox
+    Friend WithEvents ClientAddress1TextBox As VALRIVIA.Framework.UI.Forms.Control.BasicTextBox
+    Friend WithEvents TesterGroupBox As VALRIVIA.Framework.UI.Forms.Control.BasicGroupBox
+    Friend WithEvents TableLayoutPanel3 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TesterAddress2TextBox As VALRIVIA.Framework.UI.Forms.Control.BasicTextBox
+    Friend WithEvents TesterMailTextBox As VALRIVIA.Framework.UI.Forms.Control.BasicTextBox
+    Friend WithEvents TesterNameTextBox As VALRIVIA.Framework.UI.Forms.Control.BasicTextBox
+    Friend WithEvents TesterSectionTextBox As VALRIVIA.Framework.UI.Forms.Control.BasicTextBox
+    Friend WithEvents Empty2Label As VALRIVIA.Framework.UI.Forms.Control.BasicLabel
+    Friend WithEvents TesterAddressLabel As VALRIVIA.Framework.UI.Forms.Control.BasicLabel
+    Friend WithEvents TesterTelephoneLabel As VALRIVIA.Framework.UI.Forms.Control.BasicLabel
+    Friend WithEvents TesterMailLabel As VALRIVIA.Framework.UI.Forms.Control.BasicLabel
+    Friend WithEvents TesterNameLabel As VALRIVIA.Framework.UI.Forms.Control.BasicLabel
+    Friend WithEvents TesterSectionLabel As VALRIVIA.Framework.UI.Forms.Control.BasicLabel
+    Friend WithEvents TesterCompanyLabel As VALRIVIA.Framework.UI.Forms.Control.BasicLabel
+    Friend WithEvents TesterListLabel As VALRIVIA.Framework.UI.Forms.Control.BasicLabel
+    Friend WithEvents TesterListComboBox As VALRIVIA.Framework.UI.Forms.Control.BasicComboBox
+    Friend WithEvents TesterCompanyTextBox As VALRIVIA.Framework.UI.Forms.Control.BasicTextBox
+    Friend WithEvents TesterAddressFlowLayoutPanel As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents TesterPostCodeLabel As VALRIVIA.Framework.UI.Forms.Control.BasicLabel
+    Friend WithEvents TesterPostCodeTextBox As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents TesterAddress1TextBox As VALRIVIA.Framework.UI.Forms.Control.BasicTextBox
+    Friend WithEvents FlowLayoutPanel2 As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents TesterTelephoneTextBox As VALRIVIA.Framework.UI.Forms.Control.BasicTextBox
+    Friend WithEvents TesterFacsimileLabel As VALRIVIA.Framework.UI.Forms.Control.BasicLabel
+    Friend WithEvents TesterFacsimileTextBox As VALRIVIA.Framework.UI.Forms.Control.BasicTextBox
+    Friend WithEvents TestResultGroupBox As VALRIVIA.Framework.UI.Forms.Control.BasicGroupBox
+    Friend WithEvents CommentLimitLabel As VALRIVIA.Framework.UI.Forms.Control.BasicLabel
+    Friend WithEvents ProposalMessageLabel As VALRIVIA.Framework.UI.Forms.Control.BasicLabel
+    Friend WithEvents ProposalCheckBox As VALRIVIA.Framework.UI.Forms.Control.BasicCheckBox
+    Friend WithEvents ProposalGroupBox As VALRIVIA.Framework.UI.Forms.Control.BasicGroupBox
+    Friend WithEvents ProposalLineTextBox As VALRIVIA.Framework.UI.Forms.Control.BasicTextBox
+    Friend WithEvents ProposalLineNoLabel As VALRIVIA.Framework.UI.Forms.Control.BasicLabel
+    Friend WithEvents ProposalLimitLabel As VALRIVIA.Framework.UI.Forms.Control.BasicLabel
+    Friend WithEvents CommentLineNoLabel As VALRIVIA.Framework.UI.Forms.Control.BasicLabel
+    Friend WithEvents CommentTextBox As VALRIVIA.Framework.UI.Forms.Control.BasicTextBox
+    Friend WithEvents OutdoorPlaceSheet As Midarel.DynaDoctor.UI.Forms.Control.BaseSheet
+    Friend WithEvents OutdoorModelSheet As Midarel.DynaDoctor.UI.Forms.Control.BaseSheet
+    Friend WithEvents RetrieveGroupBox As VALRIVIA.Framework.UI.Forms.Control.BasicGroupBox
+    Friend WithEvents PressureRadioButton As VALRIVIA.Framework.UI.Forms.Control.BasicRadioButton
+    Friend WithEvents CombinationComboBox As VALRIVIA.Framework.UI.Forms.Control.BasicComboBox
+    Friend WithEvents CombinationLabel As VALRIVIA.Framework.UI.Forms.Control.BasicLabel
+    Friend WithEvents OutdoorAutofillButton As VALRIVIA.Framework.UI.Forms.Control.BasicButton
+    Friend WithEvents CalculationButton As VALRIVIA.Framework.UI.Forms.Control.BasicButton
+    Friend WithEvents GraphButton As VALRIVIA.Framework.UI.Forms.Control.BasicButton
+    Friend WithEvents TemperatureRadioButton As VALRIVIA.Framework.UI.Forms.Control.BasicRadioButton
+    Friend WithEvents RefrigerantSheet As Midarel.DynaDoctor.UI.Forms.Control.BaseSheet
+    Friend WithEvents OutdoorResultSheet As Midarel.DynaDoctor.UI.Forms.Control.BaseSheet
+    Friend WithEvents TestModeGroupBox As VALRIVIA.Framework.UI.Forms.Control.BasicGroupBox
+    Friend WithEvents HeatingRadioButton As VALRIVIA.Framework.UI.Forms.Control.BasicRadioButton
+    Friend WithEvents CoolingRadioButton As VALRIVIA.Framework.UI.Forms.Control.BasicRadioButton
+    Friend WithEvents RefrigerantComboBox As VALRIVIA.Framework.UI.Forms.Control.BasicComboBox
+
+End Class

@@ -1,0 +1,53 @@
+Imports System.Windows.Forms
+
+Imports VALRIVIA.Framework.UI
+Imports VALRIVIA.Framework.Util
+Imports VALRIVIA.Framework.Device.Serial
+Imports VALRIVIA.Framework.UI.Forms.Control
+
+Partial Public NotInheritable Class SerialSettingDialog
+    Inherits BaseWindow
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    ''' <value>シリアル設定を直接設定します。</value>
+    <System.ComponentModel.Browsable(False)>
+    Public Property ExplicitMode As Boolean = False
+
+    ''' <summary>
+    ''' Handles Ok-button click.
+    ''' </summary>
+    Private Sub OkActionButton_Click(sender As System.Object, e As System.EventArgs) Handles OkActionButton.Click
+        Try
+            ' If SetValues throws, DialogResult is never set and the dialog stays open.
+            SetValues()
+            Me.DialogResult = System.Windows.Forms.DialogResult.OK
+        Catch ex As Exception
+            ShowException(ex)
+        End Try
+    End Sub
+
+    Protected Overrides Sub Initialize()
+        MyBase.Initialize()
+        PortComboBox.DisplayMember = "Value"
+        PortComboBox.ValueMember = "Key"
+        ' DisplayMember and ValueMember are set before DataSource so the binding uses them.
+        ' SelectedValue can only match once the items exist.
+        PortComboBox.DataSource = SerialUtils.GetPorts
+        PortComboBox.SelectedValue = CType(Parameter.SerialSetting, SerialSetting).PortNo
+        CycleComboBox.SelectedValue = Convert.ToInt32(Parameter.RecordSetting.Cycle)
+    End Sub
+
+    Private Sub SetValues()
+        ' With no port selected, SelectedValue is Nothing and Convert.ToInt32 gives 0.
+        CType(Parameter.SerialSetting, SerialSetting).PortNo = Convert.ToInt32(PortComboBox.SelectedValue)
+        ' The chosen port is copied to CandidatePortNo only in ExplicitMode.
+        If ExplicitMode Then
+            Parameter.CandidatePortNo = CType(Parameter.SerialSetting, SerialSetting).PortNo
+        End If
+        Parameter.RecordSetting.Cycle = CType(CycleComboBox.SelectedValue, Cycle)
+    End Sub
+
+End Class

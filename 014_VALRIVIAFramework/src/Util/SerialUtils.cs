@@ -1,0 +1,36 @@
+using System;
+using System.Collections.Generic;
+
+using System.IO.Ports;
+using VALRIVIA.Framework.Device.Serial;
+
+namespace VALRIVIA.Framework.Util
+{
+    /// <summary>
+    /// SerialControllerクラスの補助メソッドを含むユーティリティクラスです。
+    /// </summary>
+    public class SerialUtils
+    {
+        /// <summary>
+        /// 使用可能なポート番号を取得します。
+        /// </summary>
+        public static KeyValuePair<int, string>[] GetPorts()
+        {
+            SortedList<int, string> temp = new SortedList<int, string>();
+
+            foreach (string portName in System.IO.Ports.SerialPort.GetPortNames())
+            {
+                // Assumes every name is "COM" plus a number; any other name makes int.Parse throw.
+                int portNo = int.Parse(portName.Replace("COM", "")); ;
+                // The sorted list orders ports by number, so COM10 comes after COM2; a repeated
+                // number makes Add throw.
+                temp.Add(portNo, portName);
+            }
+
+            List<KeyValuePair<int, string>> ports = new List<KeyValuePair<int, string>>();
+            ports.AddRange(temp);
+
+            return ports.ToArray();
+        }
+    }
+}
