@@ -86,5 +86,13 @@ namespace VALRIVIA.Framework.Device.Serial
             // string.
             return result.ToString().TrimEnd();
         }
+
+        /// <summary>
+        /// 現在のフレームの簡易コピーを作成します。派生クラスの型は保持され、Value の配列は共有されます。
+        /// </summary>
+        protected object CloneableClone()
+        {
+            return MemberwiseClone();
+        }
     }
 }
