@@ -13,6 +13,14 @@ Public Enum FileType
     Source
     Hws
     SWRT2k
+    ' Names the program uses for the same formats.
+    Waveform = DD5
+    DynaDoctorData = DD5
+    SMMSi = DD5
+    DynaDoctor = DD4
+    lng = DD4
+    NoSet = None
+    Txt = Text
 End Enum
 
 Public Enum FormatArea
@@ -23,6 +31,10 @@ Public Enum FormatArea
     Field
     Source
     Footer
+    BodyItem = Field
+    Title
+    Image
+    EepromArea
 End Enum
 
 Public Enum HiddenTarget
@@ -33,6 +45,15 @@ Public Enum HiddenTarget
     ''' Column Or Row gives 3.
     ''' </summary>
     All = Column Or Row
+    ' The targets below hide nothing in GridSheets, which checks only Column and Row.
+    [Each] = All
+    OutdoorData = 4
+    TableSetting = 8
+    Graph = 16
+    ValveControl = 32
+    ShowButHiddenValueCell = 64
+    Communication = 128
+    Watch = 256
 End Enum
 
 ''' <summary>
@@ -46,6 +67,16 @@ Public Enum CommunicationFormat
     ' パラレル通信
     <ValueAttribute("パラレル")> _
     Parallel
+    ' 形式なし
+    None
+    ' バッファ単位
+    BufferUnit
+    ' 圧縮
+    Compress
+    ' BCD
+    Bcd
+    ' テキスト
+    Text
 End Enum
 
 ''' <summary>
@@ -79,6 +110,16 @@ Public Enum Interval
 
     <ValueAttribute("10m")> _
     TenMinutes = 600
+    ' Names the program uses for the same intervals.
+    Interval_0 = None
+    Interval_1 = OneSecond
+    Interval_5 = FiveSeconds
+    Interval_10 = TenSeconds
+    Interval_30 = ThirtySeconds
+    Interval_60 = OneMinute
+    Interval_120 = TwoMinutes
+    Interval_300 = FiveMinutes
+    Interval_600 = TenMinutes
 End Enum
 
 ''' <summary>
@@ -99,6 +140,7 @@ Public Enum Cycle
 
     <ValueAttribute("1d")> _
     OneDay = 24
+    Day = OneDay
 End Enum
 
 Public Enum [Motion]
@@ -116,11 +158,54 @@ Public Enum [Motion]
     ''' Set to 100, apart from the sequential members 0..9.
     ''' </summary>
     Other = 100
+    ' Names the program uses for the same motions.
+    Rotation = Rotate
+    Animate = Rotate
+    MoveAnimate = Slide
+    ChangeLayout = Change
+    ChangeVisible = Visible
+    Display = Visible
+    MoveObject = Move
+    ChangeForeColor = ForeColor
+    Paint = ForeColor
+    ChangeBackColor = BackColor
+    ChangeFillColor = FillColor
+    ChangeLineColor = LineColor
+    ' 登録済みメソッドの呼び出し
+    Method = 10
 End Enum
 
 Public Enum OperatingMode
     Record
     History
+    ''' <summary>
+    ''' Live data: the names the windows use for Record.
+    ''' </summary>
+    Monitoring = Record
+    Manual = Record
+    Device = Record
+    Real = Record
+    RealTime = Record
+    Send = Record
+    CollectMode = Record
+    RecordMode = Record
+    Recording = Record
+    Online = Record
+    Chart = Record
+    Debug = Record
+    Continuity = Record
+    Test = Record
+    ''' <summary>
+    ''' Replay of a record file: the names the windows use for History.
+    ''' </summary>
+    Auto = History
+    File = History
+    ReplayMode = History
+    Receive = History
+    RecallMode = History
+    Reproduce = History
+    Playback = History
+    OfflineOperating = History
 End Enum
 
 Public Enum ControlMode
@@ -139,6 +224,11 @@ Public Enum EquipmentType
     LocalPreparation
     InputFunction
     OutputFunction
+    ' Names the program uses for the same kinds.
+    IndoorUnit = Indoor
+    Condenser = Outdoor
+    OutdoorPca = Outdoor
+    IcUnit = Outdoor
 End Enum
 
 Public Enum CompareMethod
@@ -181,6 +271,8 @@ Public Enum Conditions
     ControlableThermostat = 2   ' サーモコントロール可能
     Thermostat = 4
     MotorControl = 8
+    Normal = None
+    [Option] = 16
 End Enum
 
 ''' <summary>
@@ -289,6 +381,14 @@ Public Enum GraphAttribute
     Temperature = 16
     Power = 32
     HotWater = 64
+    ' Names the program uses for the same attributes.
+    StandardCompare = Compare
+    Changable = RangeChangable
+    ChangePressure = Pressure
+    ChangeTemperature = Temperature
+    HotwaterSelect = HotWater
+    ' 他の項目と同時に選択できない項目
+    FilterApply = 128
 End Enum
 
 ''' <summary>
@@ -306,4 +406,12 @@ Public Enum IndicationGroup
     Grid = &H2          ' 数値データ
     Graph = &H4         ' グラフ
     Information = &H8   ' 情報
+    Monitor = &H10       ' 状態監視
+    Layout = &H20        ' 線図
+    BaseData = &H40      ' 基本データ
+    Status = &H80        ' 状態
+    Rotary = &H100       ' ロータリー
+    TestOperation = &H200 ' 試運転
+    Temperature = &H400  ' 温度
+    Others = &H800       ' その他
 End Enum

@@ -52,4 +52,12 @@ Public Enum CalculateDialogType As Integer
     ''' <remarks></remarks>
     RefrigerantIndoorCapacity
 
+    ''' <summary>
+    ''' Names the program uses for the same dialogs.
+    ''' </summary>
+    [Default] = Standard
+    [Single] = RefrigerantCorrectiveSingleOutdoor
+    Multi = RefrigerantCorrectiveMultiOutdoor
+    Normal = InterlockRefrigerantAndCoefficient
+    Chiller = RefrigerantIndoorCapacity
 End Enum

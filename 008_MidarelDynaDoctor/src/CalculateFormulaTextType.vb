@@ -47,4 +47,12 @@ Public Enum CalculateFormulaTextType
     ''' <remarks></remarks>
     AdditionalChargeAmountDPartLabel
 
+    ''' <summary>
+    ''' Names the program uses for the same labels.
+    ''' </summary>
+    ChargeAmount1 = ChargeAmountLeftSideLabel
+    ChargeAmount2 = AdditionalChargeAmountAPartLabel
+    ChargeAmount3 = AdditionalChargeAmountBPartLabel
+    ChargeAmount4 = AdditionalChargeAmountCPartLabel
+    ChargeAmount5 = AdditionalChargeAmountDPartLabel
 End Enum

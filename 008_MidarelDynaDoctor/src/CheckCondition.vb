@@ -21,4 +21,16 @@ Public Enum CheckCondition As Integer
     ''' <remarks></remarks>
     Keep
 
+    ''' <summary>
+    ''' 未確認
+    ''' </summary>
+    [Nothing]
+    ''' <summary>
+    ''' 確認中
+    ''' </summary>
+    ModeActive
+    ''' <summary>
+    ''' 確認完了
+    ''' </summary>
+    ModeCompleted
 End Enum

@@ -62,4 +62,14 @@ Public Enum CommissioningCommand As Integer
     ''' </summary>
     ''' <remarks></remarks>
     SettingChange
+    ''' <summary>
+    ''' Names the program uses for the same commands.
+    ''' </summary>
+    Cool = AllCool
+    Heat = AllHeat
+    Fan = AllFan
+    Start = AllOn
+    [Stop] = AllOff
+    StopAllIndoor = AllOff
+    Test = AllTest
 End Enum

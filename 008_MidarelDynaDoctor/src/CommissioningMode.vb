@@ -34,4 +34,12 @@ Public Enum CommissioningMode As Integer
     ''' <remarks></remarks>
     Fan
 
+    ''' <summary>
+    ''' 停止
+    ''' </summary>
+    [Stop]
+    ''' <summary>
+    ''' 現在の運転を継続
+    ''' </summary>
+    Keep
 End Enum

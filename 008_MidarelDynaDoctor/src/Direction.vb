@@ -19,4 +19,5 @@ Public Enum Direction As Integer
     ''' </summary>
     Vertical = 1
 
+    Normal = Horizontal
 End Enum

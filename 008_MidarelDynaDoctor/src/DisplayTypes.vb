@@ -50,4 +50,15 @@ Public Enum DisplayTypes
     ''' <remarks></remarks>
     DiagramCycle
 
+    ''' <summary>
+    ''' 取込画面の表示種類
+    ''' </summary>
+    Graph
+    GraphList
+    GraphSingle
+    Diagram
+    Plot
+    HeatMap
+    WaveForm
+    Impulse
 End Enum

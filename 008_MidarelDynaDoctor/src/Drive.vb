@@ -21,4 +21,6 @@ Public Enum Drive As Integer
     ''' <remarks></remarks>
     [On]
 
+    Operation = [On]
+    [Stop] = [Off]
 End Enum

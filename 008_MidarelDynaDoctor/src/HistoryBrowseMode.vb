@@ -20,4 +20,10 @@ Public Enum HistoryBrowseMode
     ''' <remarks></remarks>
     File = 1
 
+    Active = Realtime
+    Browse = File
+    ''' <summary>
+    ''' 全履歴
+    ''' </summary>
+    All = 2
 End Enum

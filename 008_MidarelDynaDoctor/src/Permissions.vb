@@ -28,4 +28,11 @@ Public Enum Permissions As Integer
     ''' <remarks></remarks>
     All = 3
 
+    ''' <summary>
+    ''' Names the program uses for the same permissions.
+    ''' </summary>
+    None = Normal
+    Dyna = Hidden
+    Engineering = QA
+    Control = QA
 End Enum

@@ -22,4 +22,8 @@ Public Enum RetrieveMode As Integer
     ''' <remarks></remarks>
     Value
 
+    ''' <summary>
+    ''' グループ単位で取得
+    ''' </summary>
+    Grouping
 End Enum

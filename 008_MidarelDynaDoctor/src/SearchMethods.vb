@@ -22,4 +22,6 @@ Public Enum SearchMethods As Integer
     ''' <remarks></remarks>
     [Or]
 
+    And_ = [And]
+    Or_ = [Or]
 End Enum

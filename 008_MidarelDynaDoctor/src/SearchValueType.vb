@@ -22,4 +22,6 @@ Public Enum SearchValueType As Integer
     ''' <remarks></remarks>
     Minimum
 
+    Peak = Maximum
+    Bottom = Minimum
 End Enum

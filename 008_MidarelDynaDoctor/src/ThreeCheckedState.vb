@@ -28,4 +28,5 @@ Public Enum ThreeCheckedState
     ''' <remarks></remarks>
     Indeteminate
 
+    Mixed = Indeteminate
 End Enum

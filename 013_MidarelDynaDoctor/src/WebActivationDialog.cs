@@ -2,7 +2,6 @@ using System;
 using System.ComponentModel;
 using System.IO;
 using System.Windows.Forms;
-using MessageID = global::MessageID;
 using global::ServiceTool.WebActivation;
 using global::ServiceTool.WebActivation.Models;
 using Midarel.DynaDoctor.Common.Util;
@@ -16,6 +15,8 @@ using Panel = System.Windows.Forms.Panel;
 using TextBox = System.Windows.Forms.TextBox;
 using System.Linq;
 using VALRIVIA.Framework.Util;
+using AppUtils = VALRIVIA.Framework.Util.AppUtils;
+using StringUtils = Midarel.DynaDoctor.Common.Util.StringUtils;
 using System.Threading.Tasks;
 
 namespace Midarel.DynaDoctor
@@ -217,7 +218,7 @@ namespace Midarel.DynaDoctor
                 // ID is visible.
                 this.IdTextBox.SelectionStart = 0;
             }
-            else if (File.Exists(this.LegacyUserInfoPath))
+            else if (System.IO.File.Exists(this.LegacyUserInfoPath))
             {
                 var legacyUserInfo = LegacyUserInformation.Decryption(this.LegacyUserInfoPath, false);
                 this.CountryComboBox.SelectedValue = legacyUserInfo.Country;
@@ -287,7 +288,9 @@ namespace Midarel.DynaDoctor
         {
             try
             {
-                using (var registration = new UserRegistrationDialog())
+                // UserRegistrationDialog is the program's (012) class, and the program references this library,
+                // so the dialog is created from the running program.
+                using (var registration = (Form)Activator.CreateInstance(System.Reflection.Assembly.GetEntryAssembly().GetType("Midarel.DynaDoctor.UserRegistrationDialog", true)))
                 {
                     // If the terms are not accepted, the wizard stays on the select page.
                     if (registration.ShowDialog(this) != DialogResult.OK) return;
@@ -346,8 +349,9 @@ namespace Midarel.DynaDoctor
             try
             {
                 // 閲覧のみのモードにする
-                using (var registration = new UserRegistrationDialog() { ReadTextOnly = true})
+                using (dynamic registration = Activator.CreateInstance(System.Reflection.Assembly.GetEntryAssembly().GetType("Midarel.DynaDoctor.UserRegistrationDialog", true)))
                 {
+                    registration.ReadTextOnly = true;
                     registration.ShowDialog(this);
                 }
             }

@@ -72,6 +72,7 @@ namespace GrapeCity.Win.ElTabelleSheet
         public int RightColumn { get; private set; }
         public int BottomRow { get; private set; }
         public int ColumnCount { get { return RightColumn - LeftColumn + 1; } }
+        internal int RowCount { get { return BottomRow - TopRow + 1; } }
         public Position Position { get { return new Position(LeftColumn, TopRow); } }
 
         public bool Contains(Position position)

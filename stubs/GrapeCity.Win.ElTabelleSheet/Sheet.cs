@@ -428,6 +428,14 @@ namespace GrapeCity.Win.ElTabelleSheet
         public Cursor CrossCursor { get; set; }
         public Color GrayAreaColor { get; set; }
         public ScrollBars ScrollBars { get; set; }
+        public AutoSizeMode AutoSizeMode { get; set; }
+
+        /// <summary>The size that shows every header, visible column and visible row.</summary>
+        public override Size GetPreferredSize(Size proposedSize)
+        {
+            return new Size(RowHeaderWidth + _columns.List.Where(c => !c.Hidden).Sum(c => c.Width) + 2,
+                            ColumnHeaderHeight + _rows.List.Where(r => !r.Hidden).Sum(r => r.Height) + 2);
+        }
 
         #endregion
 
@@ -791,6 +799,10 @@ namespace GrapeCity.Win.ElTabelleSheet
                 case Keys.Left: Move(p, -1, 0); break;
                 case Keys.Right: Move(p, 1, 0); break;
                 case Keys.F2: case Keys.Space: BeginEdit(null, -1); break;
+                case Keys.D:
+                    if (!e.Control || !SmartFilling || _selection == null || _selection.RowCount < 2) return;
+                    FillDown(_selection);
+                    break;
                 case Keys.Delete:
                     if (CanEdit(p)) SetValue(p, null);
                     break;
@@ -810,6 +822,16 @@ namespace GrapeCity.Win.ElTabelleSheet
                 BeginEdit(e.KeyChar.ToString(), -1);
                 e.Handled = true;
             }
+        }
+
+        /// <summary>Smart filling (Ctrl+D on a selected block): FillingData tells the code; with no handler the top row is copied down.</summary>
+        private void FillDown(Range block)
+        {
+            var original = new Range(block.LeftColumn, block.TopRow, block.RightColumn, block.TopRow);
+            var current = new Range(block.LeftColumn, block.TopRow + 1, block.RightColumn, block.BottomRow);
+            var h = FillingData;
+            if (h != null) { h(this, new FillingDataEventArgs(original, current)); return; }
+            for (int c = block.LeftColumn; c <= block.RightColumn; c++) Fill(new Range(c, current.TopRow, c, current.BottomRow), GetValue(c, block.TopRow));
         }
 
         private void Move(Position from, int dx, int dy)

@@ -14,7 +14,8 @@ namespace OutdoorUnit
     /// Opens a pseudo-terminal, links it as COM&lt;PortNo&gt; in the program's working folder and streams
     /// frames (F8 F8, 127 payload bytes summing to 0 mod 256, 0A): pages 0 to 3 each second, paced like
     /// 9600 baud. Answers the EEPROM read request (address E000) with page 82 and the product request
-    /// (7777 begin/end) with page 96, and logs every frame the program sends.
+    /// (7777 begin/end) with page 96, follows test operation (7779: on/off, mode), and logs every frame the
+    /// program sends (manual setting frames too).
     /// Usage: mono OutdoorUnit.exe [--port N] [--dir FOLDER]; Ctrl+C or SIGTERM stops it and removes the link.
     /// </summary>
     internal static class Program
@@ -70,7 +71,7 @@ namespace OutdoorUnit
     /// 11 mode 0-3, 12 on/off, 13-14 PMV pulses, 15 check code, 16-17 TO (0.1 degC), 18 outdoor and 19 indoor
     /// unit count;
     /// page 1: 2-3 TA, 4-5 TC1, 6-7 TC2, 8-9 TCJ (0.1 degC), 10 fan tap 0-4, 11 mode, 12 on/off,
-    /// 13-14 PMV pulses, 15 check code. Pages 2 and 3 hold a ramp (byte k = 16p + k + cycle).
+    /// 13-14 PMV pulses, 15 check code, 16 connected (1). Pages 2 and 3 hold a ramp (byte k = 16p + k + cycle).
     /// The Indication files in 012_MidarelDynaDoctor/data name these addresses.
     /// </summary>
     internal sealed class Unit
@@ -86,6 +87,7 @@ namespace OutdoorUnit
         private const int EepromAddress = 0xE000;
         private const int ProductAddress = 0x7777;
         private const int RebootAddress = 0x7778;
+        private const int TestOperationAddress = 0x7779;
 
         private readonly PseudoTerminal _pty;
         private readonly Queue<byte[]> _replies = new Queue<byte[]>();
@@ -98,6 +100,9 @@ namespace OutdoorUnit
         private int _productStep;
         private int _page;
         private int _cycle;
+        // Test operation: on/off and a mode code set by the program (none: the mode follows the clock).
+        private bool _running = true;
+        private int? _mode;
 
         public Unit(PseudoTerminal pty)
         {
@@ -151,7 +156,8 @@ namespace OutdoorUnit
         {
             double t = (DateTime.Now - _start).TotalSeconds;
             var data = new byte[DataLength];
-            int mode = (int)(t / 60) % 4;
+            int mode = _mode ?? (int)(t / 60) % 4;
+            byte on = (byte)(_running ? 1 : 0);
             switch (page)
             {
                 case 0:
@@ -160,9 +166,9 @@ namespace OutdoorUnit
                     Put16(data, 4, Wave(100, 30, t, 15));
                     Put16(data, 6, Wave(2800, 150, t, 30));
                     Put16(data, 8, Wave(900, 60, t, 25));
-                    data[10] = (byte)Wave(60, 25, t, 10);
+                    data[10] = (byte)(_running ? Wave(60, 25, t, 10) : 0);
                     data[11] = (byte)mode;
-                    data[12] = 1;
+                    data[12] = on;
                     Put16(data, 13, Wave(250, 200, t, 12));
                     // Check code 4 shows for 20 s of every 2 minutes, 0 (none) otherwise.
                     data[15] = (byte)((int)(t / 20) % 6 == 5 ? 4 : 0);
@@ -178,8 +184,9 @@ namespace OutdoorUnit
                     Put16(data, 8, Wave(90, 30, t, 18));
                     data[10] = (byte)((int)(t / 15) % 5);
                     data[11] = (byte)mode;
-                    data[12] = 1;
+                    data[12] = on;
                     Put16(data, 13, Wave(200, 100, t, 14));
+                    data[16] = 1;
                     break;
                 default:
                     for (int k = 0; k < DataLength; k++) data[k] = (byte)(16 * page + k + _cycle);
@@ -285,6 +292,15 @@ namespace OutdoorUnit
             else if (address == RebootAddress)
             {
                 Log("reboot requested");
+            }
+            else if (address == TestOperationAddress)
+            {
+                // data[0] target unit (FF all), data[1] 1 on, 2 off, 3 test, data[2] mode 1 cool, 2 heat, 3 dry, 4 fan.
+                if (data[1] == 1 || data[1] == 3) _running = true;
+                else if (data[1] == 2) _running = false;
+                int[] modes = { -1, 1, 2, 3, 0 };
+                if (data[2] < modes.Length && modes[data[2]] >= 0) _mode = modes[data[2]];
+                Log("test operation: unit {0:X2} {1}, mode {2}", data[0], _running ? "runs" : "stops", _mode);
             }
         }
 

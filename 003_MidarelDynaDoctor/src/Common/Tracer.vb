@@ -50,7 +50,7 @@ Namespace Common
             ' Writing the file can fail. Such failures are only traced, so logging never throws to
             ' the caller.
             Try
-                Dim dir As String = Path.Combine(AppUtils.GetAppPath(), "log")
+                Dim dir As String = Path.Combine(VALRIVIA.Framework.Util.AppUtils.GetAppPath(), "log")
                 If Not Directory.Exists(dir) Then Directory.CreateDirectory(dir)
                 ' Writes one appended file per product and day, named ProductName_yyyy-MM-dd.log,
                 ' in the log folder.

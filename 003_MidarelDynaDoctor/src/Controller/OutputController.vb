@@ -12,7 +12,7 @@ Namespace Controller
         ''' Csv変換を行うマネージャー
         ''' </summary>
         ''' <remarks></remarks>
-        Private _manager As ICsvManager
+        Private _manager As AbstractCsvManager
 
         ''' <summary>
         ''' 進捗を報告する先のコントロール

@@ -61,11 +61,11 @@ Namespace Entity
                 Remove(_history)
 
             Else
-                _history.Created = File.GetCreationTime(filePath)
+                _history.Created = IO.File.GetCreationTime(filePath)
             End If
 
             ' Updated is read from the file in both cases.
-            _history.Updated = File.GetLastWriteTime(filePath)
+            _history.Updated = IO.File.GetLastWriteTime(filePath)
             Add(_history)
 
         End Sub

@@ -30,7 +30,7 @@ Namespace Entity
 
 #Region " PUBLIC METHODS "
         Public Overloads Function Clone() As SeriesSetting
-            Return CloneableClone()
+            Return IClone()
         End Function
         ''' <summary>
         ''' Builds a new instance from the three fields.

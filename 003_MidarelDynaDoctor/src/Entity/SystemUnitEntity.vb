@@ -46,7 +46,7 @@ Namespace Entity
 
 #Region " PUBLIC METHODS "
         Public Overloads Function Clone() As SystemUnitEntity
-            Return DirectCast(CloneableClone(), SystemUnitEntity)
+            Return DirectCast(IClone(), SystemUnitEntity)
         End Function
         Private Function IClone() As Object Implements System.ICloneable.Clone
             ' Group is copied here, although Equals and GetHashCode ignore it.

@@ -7,6 +7,7 @@ Public Module FontExtensions
         Return New Font(font.FontFamily, size, font.Style, font.Unit, font.GdiCharSet, font.GdiVerticalFont)
     End Function
 
+    <Runtime.CompilerServices.Extension> _
     Public Function AddSize(font As Font, size As Single) As Font
         Return ChangeSize(font, font.Size + size)
     End Function

@@ -357,6 +357,19 @@ Namespace File
             End If
         End Sub
 
+        ''' <summary>
+        ''' ヘッダーのファイルバージョンが既知で、ファイルがそのレコード長で割り切れるかを返します。
+        ''' </summary>
+        Public Overrides Function HasValidHeader(ByVal path As String) As Boolean
+            Try
+                Me.Position = 0
+                Me.Read(New Dd4FileHeader)
+            Catch ex As ArgumentException
+                Return False
+            End Try
+            Return Me.Length >= _formatInfo.RecordLength AndAlso Me.Length Mod _formatInfo.RecordLength = 0
+        End Function
+
 #Region "汎用パラメータの自動生成"
         ''' <summary>
         ''' Counts records in the header's ring. When RecordStart is below RecordEnd the count is

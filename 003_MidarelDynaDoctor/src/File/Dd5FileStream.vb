@@ -181,7 +181,7 @@ Namespace File
     ''' BI-TRAC DD5電子カルテファイル形式
     ''' 0x02 データ行                 数字20Byte 0x03 [0x0d 0x0a]
     ''' </remarks>
-    Public Overrides Function Read(ByVal bufferPool As Entity.Buffer.BufferPool, ByVal offset As Integer, ByVal count As Integer) As Integer
+    Public Overrides Function Read(ByVal bufferPool As BufferPool, ByVal offset As Integer, ByVal count As Integer) As Integer
 
       Dim buffers(count - 1) As Byte
       '自身の規定の方法で読み込みます。
@@ -467,6 +467,17 @@ Namespace File
       MyBase.Write(buffers.ToArray)
       MyBase.Seek(0, IO.SeekOrigin.Current)
     End Sub
+
+    ''' <summary>
+    ''' ファイルの先頭が DD5 のソフトウェア名で始まるかを返します。
+    ''' </summary>
+    Public Overrides Function HasValidHeader(ByVal path As String) As Boolean
+      Dim expected As String = New Dd5FileHeader().SoftwareName
+      Dim nameBuffer As Byte() = New Byte(expected.Length - 1) {}
+      MyBase.Seek(0, IO.SeekOrigin.Begin)
+      If MyBase.Read(nameBuffer, 0, nameBuffer.Length) < nameBuffer.Length Then Return False
+      Return String.Equals(System.Text.Encoding.ASCII.GetString(nameBuffer), expected)
+    End Function
 
     ''' <summary>
     ''' レコード数を取得します。

@@ -356,6 +356,13 @@ Namespace File
 
 #End Region
 
+        ''' <summary>
+        ''' ファイルが固定長レコードで割り切れるかを返します。
+        ''' </summary>
+        Public Overrides Function HasValidHeader(ByVal path As String) As Boolean
+            Return Me.Length >= DataLength.HwsFile AndAlso Me.Length Mod DataLength.HwsFile = 0
+        End Function
+
 #Region "记录条数"
 
         Public Overrides Function GetRecordCount() As Integer

@@ -16,6 +16,11 @@ Namespace File
         Public Property CompliantFileType As FileType
 
         ''' <summary>
+        ''' テキストの読み書きに使う文字コード
+        ''' </summary>
+        Public Property Encoding As System.Text.Encoding = System.Text.Encoding.Default
+
+        ''' <summary>
         ''' インスタンスを初期化します。
         ''' </summary>
         ''' <param name="path">パス</param>

@@ -100,7 +100,7 @@ Namespace Manager
                     ' condition is empty rather than Nothing when no comma was given, so ToLower
                     ' here does not fail.
                     If condition.ToLower.Equals("hex") Then
-                        result = NumberUtils.HexStringToInteger(parameter)
+                        result = VALRIVIA.Framework.Util.NumberUtils.HexStringToInteger(parameter)
                     Else
                         result = CType(parameter, Integer)
                     End If

@@ -69,7 +69,7 @@ Namespace Manager
                     End Using
                 End Using
             Else
-                memory = New MemoryStream(File.ReadAllBytes(filePath))
+                memory = New MemoryStream(IO.File.ReadAllBytes(filePath))
             End If
 
             ' Rewound so that parsing starts at the first byte.

@@ -162,7 +162,7 @@ Namespace Sheets
                     Next
 
                     If visible.HasValue Then
-                        BaseSheets.Columns(columnIndex).Hidden = visible.Value
+                        BaseSheets.Columns(columnIndex).Hidden = Not visible.Value
                     End If
                 Next
             End If
@@ -182,7 +182,7 @@ Namespace Sheets
                     Next
 
                     If visible.HasValue Then
-                        BaseSheets.Rows(rowIndex).Hidden = visible.Value
+                        BaseSheets.Rows(rowIndex).Hidden = Not visible.Value
                     End If
                 Next
             End If
@@ -216,7 +216,7 @@ Namespace Sheets
                         If item.UpdateItems.HasFlag(UpdateItemType.ChangeHiddenColumn) Then
                             ' This uses the same expression as UpdateItemVisible, but only for
                             ' this column.
-                            BaseSheets.Columns(columnIndex).Hidden = Not item.Hidden(_hiddenMode)
+                            BaseSheets.Columns(columnIndex).Hidden = item.Hidden(_hiddenMode)
                         End If
                         ' The flags are cleared so the next call does not apply the same change
                         ' again.

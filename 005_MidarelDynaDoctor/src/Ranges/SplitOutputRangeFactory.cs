@@ -39,7 +39,7 @@ namespace Midarel.DynaDoctor.Ranges
 			// and 20 with counts 10, 10 and 5.
 			for (int i = 0; i < maxCount; i += _splitCount)
 			{
-				var count = i + (_splitCount - 1) > maxCount ? maxCount - i : _splitCount;
+				var count = i + (_splitCount - 1) >= maxCount ? maxCount - i : _splitCount;
 				yield return new OutputRange(destination, i, count);
 				destination = FileNameUtility.IncrementFileName(destination);
 			}

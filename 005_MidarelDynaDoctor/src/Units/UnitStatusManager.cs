@@ -4,6 +4,7 @@ using System.IO;
 using System.Linq;
 using VALRIVIA.Framework.Collections;
 using VALRIVIA.Framework.Util;
+using AppUtils = VALRIVIA.Framework.Util.AppUtils;
 using Midarel.DynaDoctor.Common.Util;
 using Midarel.DynaDoctor.Controller;
 using Midarel.DynaDoctor.Entity;

@@ -25,7 +25,7 @@ namespace Midarel.DynaDoctor.Utility
 			{
 				fullPath = CreateFileName(sourceFileName, suffix, extension, no++);
 				path = fullPath;
-			} while (File.Exists(fullPath));
+			} while (System.IO.File.Exists(fullPath));
 
 			return path;
 		}

@@ -172,7 +172,7 @@ Namespace Database
                 .ReportNo = reader.GetInt32("ReportNo"),
                 .CapacityNo = reader.GetInt32("CapacityNo"),
                 .Kind = reader.GetInt32("Kind"),
-                .IndoorSelectionMode = CType(reader.GetInt32("IndoorSelectionMode"), Midarel.IndoorSelectionMode),
+                .IndoorSelectionMode = CType(reader.GetInt32("IndoorSelectionMode"), Table.IndoorSelectionMode),
                 .AddtionalRefrigerantType = reader.GetString("AddtionalRefrigerantType"),
                 .AddtionalRefrigerantPower = Double.Parse(reader.GetValue("AddtionalRefrigerantPower").ToString())
             }

@@ -33,7 +33,7 @@ Public Class EquationEntity
         If Not _Digit.HasValue Then
             Return y
         Else
-            Return RoundDown(y, _Digit.Value)
+            Return NumberUtils.RoundDown(y, _Digit.Value)
         End If
     End Function
 #End Region

@@ -55,6 +55,13 @@ Namespace Entity
         End Property
         '''<summary>运行模式, 仅用于GVWG不同型号切换</summary>
         Public Property OperationMode As String = String.Empty
+        ''' <summary>
+        ''' 運転状態（Drive の値）
+        ''' </summary>
+        Public Enum DriveType
+            [Stop] = 0
+            Run = 1
+        End Enum
         ''' <summary>驱动, 0-DPV驱动; 1-DIGITAL驱动</summary>
         Public Property Drive As Integer
         ''' <summary>PMV角度, 0.1或者0.2的倍数, DIGITAL驱动才使用</summary>

@@ -18,6 +18,14 @@ Namespace Entity
         ''' フレームの処理を実行する場合に使用します。
         ''' </summary>
         InvokeFrameExecuter
+        ''' <summary>
+        ''' 項目の使用可否を変更する場合に使用します。
+        ''' </summary>
+        ChangeEnabled
+        ''' <summary>
+        ''' 項目のチェック状態を変更する場合に使用します。
+        ''' </summary>
+        ChangeChecked
     End Enum
 
     ''' <summary>

@@ -18,6 +18,18 @@ Namespace Entity
         ''' アドレスごとのフレームを表します。
         ''' </summary>
         Address
+        ''' <summary>
+        ''' SWRT 形式のフレームを表します。
+        ''' </summary>
+        Swrt
+        ''' <summary>
+        ''' 個別のフレームを表します。
+        ''' </summary>
+        Individual
+        ''' <summary>
+        ''' クリアのフレームを表します。
+        ''' </summary>
+        Clear
     End Enum
 
     ''' <summary>

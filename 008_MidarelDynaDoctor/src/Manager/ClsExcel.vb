@@ -50,7 +50,7 @@ Namespace Manager
         ''' Callers pass column first, but Cells takes row first, so the arguments are swapped here.
         ''' Both indices are zero-based.
         ''' </summary>
-        Public Property Item(ByVal columnIndex As Integer, ByVal rowIndex As Integer) As Object
+        Default Public Property Item(ByVal columnIndex As Integer, ByVal rowIndex As Integer) As Object Implements IExcelManager.Item
             Get
                 Return _worksheet.Cells(rowIndex, columnIndex).Value
             End Get
@@ -131,7 +131,7 @@ Namespace Manager
             Dim bitmap As Image = Nothing
             ' Reading into memory first means the file is not kept open while the image lives. The
             ' image is used inside the Using because GDI+ needs its stream while it is in use.
-            Using ms As New MemoryStream(File.ReadAllBytes(filePath))
+            Using ms As New MemoryStream(IO.File.ReadAllBytes(filePath))
                 bitmap = Image.FromStream(ms)
                 SetPicture(columnIndex, rowIndex, bitmap, zoom)
             End Using

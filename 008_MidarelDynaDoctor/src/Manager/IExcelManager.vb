@@ -6,6 +6,7 @@ Public Interface IExcelManager
     ReadOnly Property MaxSheets As Integer
     Property Sheet As Object
     ReadOnly Property PrintOptions As IExcelPrintOptions
+    Default Property Item(ByVal columnIndex As Integer, ByVal rowIndex As Integer) As Object
     ''' <summary>
     ''' Load and Save take a full file path.
     ''' </summary>

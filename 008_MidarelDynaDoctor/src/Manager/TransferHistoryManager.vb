@@ -16,7 +16,7 @@ Namespace Manager
             Dim template = GetTemplate()
             ' Checked before opening, because OpenOrCreate creates the file and would hide whether
             ' the header is still needed.
-            Dim fileIsNotExist = Not File.Exists(filePath)
+            Dim fileIsNotExist = Not IO.File.Exists(filePath)
 
             Using fs As New FileStream(filePath, FileMode.OpenOrCreate, FileAccess.Write, FileShare.Read)
                 ' Moving to the end makes new rows append instead of overwriting existing text.
@@ -35,7 +35,7 @@ Namespace Manager
                     Dim lines = From source In histories
                                 Select args = Enumerable.Range(0, formatCount) _
                                                      .Select(Function(i) template.Items.GetFormat(FormatArea.BodyItem, i.ToString())) _
-                                                     .Select(Function(fieldTemplate) ReflectionUtils _
+                                                     .Select(Function(fieldTemplate) VALRIVIA.Framework.Util.ReflectionUtils _
                                                                                      .GetPropertyValue(fieldTemplate.Value, source))
                                 Select String.Format(CultureInfo.InvariantCulture, format, args.ToArray())
 
@@ -61,11 +61,11 @@ Namespace Manager
         Public Iterator Function Read(filePath As String) As IEnumerable(Of TransferHistory)
             ' A missing file yields an empty sequence; being an iterator, nothing is read until
             ' enumeration.
-            If Not File.Exists(filePath) Then Exit Function
+            If Not IO.File.Exists(filePath) Then Exit Function
 
             Dim template = GetTemplate()
             ' Skip(1) drops the header line written when the file was created.
-            Dim lines = File.ReadAllLines(filePath, template.Encoding).Skip(1)
+            Dim lines = IO.File.ReadAllLines(filePath, template.Encoding).Skip(1)
 
             For Each line In lines
                 Dim builder = New TransferHistory.Builder()

@@ -39,8 +39,8 @@ Namespace Manager
 
         Private Function ReadLanguageData() As TransferTemplateCollection
             Dim locFilePath = LocalizeUtil.ConvertToLocalizePath(
-                                   Path.Combine(AppUtils.GetAppPath,
-                                   AppUtils.GetAppSetting("TransmissionTemplateLanguage")))
+                                   Path.Combine(VALRIVIA.Framework.Util.AppUtils.GetAppPath,
+                                   VALRIVIA.Framework.Util.AppUtils.GetAppSetting("TransmissionTemplateLanguage")))
             Return ReadXml(locFilePath)
         End Function
 

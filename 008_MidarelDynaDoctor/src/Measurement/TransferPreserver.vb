@@ -141,7 +141,7 @@ Namespace Measurement
 									Yield New TransferEngineSource(DateTime.Now, data.Indoors, template)
 								Case TransferTargetTypes.All
 									' Outdoors come before indoors in an All frame.
-									Yield New TransferEngineSource(DateTime.Now, data.Outdoors.Concat(Of TransferUnit)(data.Indoors), template)
+									Yield New TransferEngineSource(DateTime.Now, data.Outdoors.Concat(data.Indoors), template)
 							End Select
 						Case TransferFrameType.Individual
 							' Indoors numbered 0 are excluded, and each remaining indoor gets its

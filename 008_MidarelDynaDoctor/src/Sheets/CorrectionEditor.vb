@@ -18,7 +18,7 @@ Namespace Sheets
     Public Class CorrectionEditor : Inherits AbstractReportEditor
         Private _systemUnit As SystemUnitEntity
         Private _unitInfo As PhysicalUnitEntity
-        Public Property EditCollection As OutdoorModelCollection
+        Public Property EditCollection As Table.OutdoorModelCollection
 
         Private _TargetGroupNo As Integer
         Public ReadOnly Property TargetGroupNo As Integer
@@ -132,7 +132,7 @@ Namespace Sheets
         ''' <returns></returns>
         ''' <remarks>システム型式、馬力単位を引数にとる</remarks>
         Private Function GetRefrigerantCollection(ByVal systemType As Integer, ByVal horsepowerUnit As PowerUnits) As RefrigerantCollection
-            Dim defaults = (New DefaultsManager).Read.GetDefault(systemType)
+            Dim defaults = (New Manager.DefaultsManager).Read.GetDefault(systemType)
 
             ' The predicate only accepts a group that has compensation entries.
             Return defaults.GetGroupOrDefault(_systemUnit.Group, Function(x) x.Compensation.Any).Compensation.GetCollectionOfUnit(horsepowerUnit)
@@ -183,7 +183,7 @@ Namespace Sheets
             ' With nothing selected, every model's horsepower becomes 0 and GroupNo is left
             ' unchanged.
             If selected Is Nothing Then
-                For Each model As OutdoorModel In EditCollection
+                For Each model As Table.OutdoorModel In EditCollection
                     model.Horsepower = 0R
                 Next
                 Exit Sub
@@ -191,7 +191,7 @@ Namespace Sheets
             ' Models are added when there are fewer than the combination entries. Models past the
             ' combination length keep their old values.
             For i = 0 To selected.Combination.Count - 1
-                If EditCollection.Count < i + 1 Then EditCollection.Add(New OutdoorModel)
+                If EditCollection.Count < i + 1 Then EditCollection.Add(New Table.OutdoorModel)
                 EditCollection(i).Horsepower = selected.Combination(i)
                 EditCollection(i).GroupNo = selected.Group
             Next

@@ -77,7 +77,7 @@ Namespace Sheets
 
         Private Sub SetItem()
             Dim manager As New ModelManager()
-            Dim models() As IndoorModel = _
+            Dim models() As Entity.IndoorModel = _
                 manager.Read.IndoorModels.Where(Function(i) i.Kind = TargetGroupNo).ToArray
 
             ' Models are first placed after the template rows. For example, with 3 models MaxRows
@@ -85,7 +85,7 @@ Namespace Sheets
             ' start at rows 0, 2 and 4, and MaxRows is 6.
             BaseSheets.MaxRows = TemplateRowCount + models.Count * 2
             For index As Integer = 0 To models.Count - 1
-                Dim model As IndoorModel = models(index)
+                Dim model As Entity.IndoorModel = models(index)
                 ' Same value as TemplateRowCount + index * 2 only while TemplateRowCount is 2.
                 Dim rowIndex As Integer = (index + 1) * 2 'TemplateRowCount
                 SetModel(model, rowIndex)
@@ -97,7 +97,7 @@ Namespace Sheets
             MergeCellVertical(0)
         End Sub
 
-        Private Sub SetModel(ByVal model As IndoorModel, ByVal rowIndex As Integer)
+        Private Sub SetModel(ByVal model As Entity.IndoorModel, ByVal rowIndex As Integer)
             ' Copies both template rows, so each model gets the template's formatting and its
             ' header text.
             Dim src As New Range(0, 0, BaseSheets.MaxColumns - 1, 1)
@@ -138,7 +138,7 @@ Namespace Sheets
         Private Sub SetQuantity()
             ' Steps over refrigerant rows only. The quantity row is always the next row.
             For rowIndex As Integer = 0 To BaseSheets.MaxRows - 1 Step 2
-                Dim model As IndoorModel = BaseSheets.Rows(rowIndex).Tag
+                Dim model As Entity.IndoorModel = BaseSheets.Rows(rowIndex).Tag
                 For targetColumn As Integer = Columns.RankStart To BaseSheets.MaxColumns - 1
                     Dim capacity As Entity.IndoorCapacity = BaseSheets.Item(targetColumn, rowIndex + RowOffset.Refrigerant).Tag
                     If capacity IsNot Nothing Then
@@ -201,7 +201,7 @@ Namespace Sheets
 
 
             For rowIndex As Integer = 0 To BaseSheets.MaxRows - 1 Step 2
-                Dim model As IndoorModel = BaseSheets.Rows(rowIndex).Tag
+                Dim model As Entity.IndoorModel = BaseSheets.Rows(rowIndex).Tag
                 For targetColumn As Integer = Columns.RankStart To BaseSheets.MaxColumns - 1
                     Dim capacity As Entity.IndoorCapacity = _
                         BaseSheets.Item(targetColumn, rowIndex + RowOffset.Refrigerant).Tag

@@ -28,12 +28,12 @@ Namespace Sheets
         Private ReadOnly _systemUnit As SystemUnitEntity
         Private ReadOnly _unitInfo As PhysicalUnitEntity
 
-        Private _EditCollection As IndoorRefrigerantCollection
-        Public Property EditCollection() As IndoorRefrigerantCollection
+        Private _EditCollection As Table.IndoorRefrigerantCollection
+        Public Property EditCollection() As Table.IndoorRefrigerantCollection
             Get
                 Return _EditCollection
             End Get
-            Set(ByVal value As IndoorRefrigerantCollection)
+            Set(ByVal value As Table.IndoorRefrigerantCollection)
                 _EditCollection = value
             End Set
         End Property

@@ -161,7 +161,7 @@ Public Class OutdoorCapacityCorrectionEditor
         ' Throws when no row is checked, because selectCapacity is then Nothing.
         Me.EditEntity.CapacityNo = selectCapacity.No
         Me.EditEntity.Kind = Me.TargetGroupNo
-        Me.EditEntity.IndoorSelectionMode = If(OnlyAllFreshAir, IndoorSelectionMode.SelectionNotIntent, IndoorSelectionMode.Default)
+        Me.EditEntity.IndoorSelectionMode = If(OnlyAllFreshAir, Table.IndoorSelectionMode.SelectionNotIntent, Table.IndoorSelectionMode.Default)
 
         Dim manager As New Manager.ModelManager()
         Dim data = manager.Read()

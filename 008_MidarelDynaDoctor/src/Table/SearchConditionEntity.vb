@@ -134,7 +134,7 @@ Namespace Table
                     If Not _Project.Use Then
                         builder.AppendLine("WHERE")
                     Else
-                        builder.AppendLine(If(_TestDate.Method = SearchConditionMethod.And_Condition, " AND", " OR"))
+                        builder.AppendLine(If(_TestDate.Method = SearchMethods.And_, " AND", " OR"))
                     End If
                     ' Comparing with Nothing tests for the default DateTime, so an unset date is
                     ' DateTime.MinValue. Both dates give a range; one date alone must match
@@ -151,7 +151,7 @@ Namespace Table
                     If Not _Project.Use AndAlso Not _TestDate.Use Then
                         builder.AppendLine("WHERE")
                     Else
-                        builder.AppendLine(If(_Customer.Method = SearchConditionMethod.And_Condition, " AND", " OR"))
+                        builder.AppendLine(If(_Customer.Method = SearchMethods.And_, " AND", " OR"))
                     End If
                     builder.AppendLine("    Customer = '@CustomerName'")
                 End If

@@ -15,9 +15,10 @@ using Midarel.DynaDoctor.Extensions;
 using Midarel.DynaDoctor.Manager;
 using Midarel.DynaDoctor.Utility;
 using VALRIVIA.Framework.Common;
-using FileType = Midarel.DynaDoctor.Entity.FileType;
+using FileType = Midarel.DynaDoctor.FileType;
 using Midarel.DynaDoctor.Common.Util;
 using VALRIVIA.Framework.Util;
+using AppUtils = VALRIVIA.Framework.Util.AppUtils;
 using VALRIVIA.Framework.UI.Forms.Control;
 
 namespace Midarel.DynaDoctor.Presenter
@@ -236,7 +237,7 @@ namespace Midarel.DynaDoctor.Presenter
 
         private Action<IProtocolAnalyzer> CreateSetStatusAction(UnitStatusEntity unitStatus, IndicationCollection sourceIndication)
         {
-            var baseDataItem = sourceIndication.GetIndicationCollection(Common.IndicationGroup.BaseData, "BaseData");
+            var baseDataItem = sourceIndication.GetIndicationCollection(IndicationGroup.BaseData, "BaseData");
             return (analyzer) => Midarel.DynaDoctor.Units.UnitStatusUpdater.Update(unitStatus, baseDataItem, analyzer);
         }
 

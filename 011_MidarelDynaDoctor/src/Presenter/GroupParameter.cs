@@ -32,12 +32,12 @@ namespace Midarel.DynaDoctor.Presenter
             {
                 new GroupParameter
                 {
-                  Type = OutputGroupType.Out,
+                  Type = OutputGroupType.Outdoor,
                   NoList = un.GetOutdoorNoList()
                 },
                 new GroupParameter
                 {
-                   Type = OutputGroupType.In,
+                   Type = OutputGroupType.Indoor,
                    NoList = un.GetIndoorNoList()
                 },
             };

@@ -7,6 +7,7 @@ using VALRIVIA.Framework.Globalization.Localizer;
 using VALRIVIA.Framework.Serialization;
 using VALRIVIA.Framework.UI.Forms.Control;
 using VALRIVIA.Framework.Util;
+using AppUtils = VALRIVIA.Framework.Util.AppUtils;
 
 using ServiceTool.WebActivation;
 
@@ -14,7 +15,7 @@ using Midarel.DynaDoctor.Common.Util;
 
 namespace Midarel.DynaDoctor.Utils
 {
-    internal class CommonUtils
+    internal static class CommonUtils
     {
         internal static CultureEntity GetCultureEntity()
         {
@@ -28,7 +29,7 @@ namespace Midarel.DynaDoctor.Utils
             return xmlDialog.Deserialize(path);
         }
 
-        internal static void SetTopFormIcon(Form self)
+        internal static void SetTopFormIcon(this Form self)
         {
             // Only owned forms take the top form's icon; a form with no owner keeps its own.
             if (self.Owner == null) return;
@@ -45,7 +46,7 @@ namespace Midarel.DynaDoctor.Utils
             self.Font = new Font(form.Font.Name, self.Font.Size, self.Font.Style, self.Font.Unit, self.Font.GdiCharSet, self.Font.GdiVerticalFont);
         }
 
-        internal static void SetFormFontAllTargetControls<T>(StyleManager manager)
+        internal static void SetFormFontAllTargetControls<T>(this StyleManager manager)
             where T : Control
         {
             foreach (var control in manager?.Controls.Select(x => x.Control).OfType<T>())

@@ -65,8 +65,8 @@ Namespace Common.Util
         ''' </summary>
         ''' <typeparam name="T">Attibute型</typeparam>
         ''' <returns></returns>
-        Private Shared Function GetCustomAttribute(Of T As Attribute)() As T
-            Return DirectCast(Attribute.GetCustomAttribute(GetAvailableAssembly(), GetType(T)), T)
+        Private Shared Function GetCustomAttribute(Of T As System.Attribute)() As T
+            Return DirectCast(System.Attribute.GetCustomAttribute(GetAvailableAssembly(), GetType(T)), T)
         End Function
 
         ''' <summary>

@@ -25,7 +25,7 @@ Namespace Common.Util
             Dim fileNameOld As String = String.Empty
             ' Every cycle except OneDay adds the hour, giving names like yyMMdd_HH_%no%.DAT.
             ' OneDay uses yyMMdd_%no%.DAT.
-            If cycle <> Midarel.DynaDoctor.Common.Cycle.OneDay Then
+            If cycle <> Midarel.DynaDoctor.Cycle.OneDay Then
                 fileNameOld = String.Format("{0}_%no%{1}", DateTime.Now.ToString("yyMMdd_HH"), extension)
             Else
                 fileNameOld = String.Format("{0}_%no%{1}", DateTime.Now.ToString("yyMMdd"), extension)
@@ -37,7 +37,7 @@ Namespace Common.Util
             ' created here, so the name stays free only until a file is written.
             Dim index As Integer = 1
             Dim fileNameNew As String = VALRIVIA.Framework.Util.StringUtils.ToAlphabet(index)
-            While File.Exists(folder.Replace("%no%", fileNameNew))
+            While IO.File.Exists(folder.Replace("%no%", fileNameNew))
                 index += 1
                 fileNameNew = VALRIVIA.Framework.Util.StringUtils.ToAlphabet(index)
             End While

@@ -122,7 +122,7 @@ Namespace Common.Util
                 Throw New ArgumentException("列挙型ではありません。")
             End If
 
-            If Not [Attribute].IsDefined(GetType(T), GetType(FlagsAttribute)) Then
+            If Not System.Attribute.IsDefined(GetType(T), GetType(FlagsAttribute)) Then
                 Throw New ArgumentException("FlagsAttribute 属性がありません。")
             End If
         End Sub

@@ -41,7 +41,27 @@ Public Class AppUtils
         End If
     End Function
 
-    Private Shared Function GetCustomAttribute(Of T As Attribute)() As T
+    ''' <summary>
+    ''' The framework's application folder; the settings, entry assembly and copyright below come
+    ''' from the framework as well.
+    ''' </summary>
+    Public Shared Function GetAppPath() As String
+        Return VALRIVIA.Framework.Util.AppUtils.GetAppPath()
+    End Function
+
+    Public Shared Function GetAppSetting(ByVal key As String) As String
+        Return VALRIVIA.Framework.Util.AppUtils.GetAppSetting(key)
+    End Function
+
+    Public Shared Function GetEntryAssembly() As Assembly
+        Return VALRIVIA.Framework.Util.AppUtils.GetEntryAssembly()
+    End Function
+
+    Public Shared Function GetAssemblyCopyrightAttribute() As AssemblyCopyrightAttribute
+        Return VALRIVIA.Framework.Util.AppUtils.GetAssemblyCopyrightAttribute()
+    End Function
+
+    Private Shared Function GetCustomAttribute(Of T As System.Attribute)() As T
         ' GetEntryAssembly returns Nothing when called from unmanaged code, so the executing
         ' assembly is used instead.
         Return CType(System.Attribute.GetCustomAttribute(If(Assembly.GetEntryAssembly(), Assembly.GetExecutingAssembly()), GetType(T)), T)

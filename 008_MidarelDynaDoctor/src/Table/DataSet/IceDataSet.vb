@@ -60,17 +60,16 @@ Namespace Table.DataSet
 
         ''' <summary>
         ''' Writes the same report number to the information record and to every model and result,
-        ''' keeping the three parts consistent. Each element is converted to IndoorModel or
-        ''' IndoorResult, and an element that cannot convert throws InvalidCastException.
+        ''' keeping the three parts consistent.
         ''' </summary>
         Public Sub ChangeReportNo(no As Integer)
             _information.ReportNo = no
 
-            For Each model As IndoorModel In _models
+            For Each model As IceModel In _models
                 model.ReportNo = no
             Next
 
-            For Each result As IndoorResult In _results
+            For Each result As IceResult In _results
                 result.ReportNo = no
             Next
         End Sub

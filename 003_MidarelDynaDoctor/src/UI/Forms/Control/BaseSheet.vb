@@ -199,7 +199,7 @@ Namespace UI.Forms.Control
 		''' One shared measuring surface serves every sheet. The 1x1 bitmap only supplies a Graphics
 		''' for MeasureString.
 		''' </summary>
-		Private Shared _textMeasureGraphics As Graphics = Graphics.FromImage(New Bitmap(1, 1))
+		Private Shared _textMeasureGraphics As Drawing.Graphics = Drawing.Graphics.FromImage(New Bitmap(1, 1))
 
 		Protected Overrides Sub OnCellNotify(ByVal e As CellNotifyEventArgs)
 			' The base handler runs first. The notification is then re-raised as its specific

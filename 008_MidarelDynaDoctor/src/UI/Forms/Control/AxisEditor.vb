@@ -70,7 +70,7 @@ Namespace UI.Forms.Control
             End Get
         End Property
 #End Region
-        Public Overrides Sub Draw(g As Graphics, rectangle As Rectangle, backColor As Color, foreColor As Color, font As Font, textEffect As TextEffect, alignHorizontal As AlignHorizontal, alignVertical As AlignVertical, enabled As Boolean, printBlackWhite As Boolean, value As Object)
+        Public Overrides Sub Draw(g As Drawing.Graphics, rectangle As Rectangle, backColor As Color, foreColor As Color, font As Font, textEffect As TextEffect, alignHorizontal As AlignHorizontal, alignVertical As AlignVertical, enabled As Boolean, printBlackWhite As Boolean, value As Object)
 
             g.FillRectangle(New SolidBrush(backColor), rectangle)
             ' Tick i sits at rectangle.X + Width / DivideCount * i.

@@ -12,8 +12,8 @@ namespace VALRIVIA.Framework.UI.Forms.Control
 
         private string _headerText = string.Empty;
         private string _descriptionText = string.Empty;
-        private VerticalAlign _imageVerticalAlign = VerticalAlign.Top;
-        private VerticalAlign _textVerticalAlign = VerticalAlign.Top;
+        private VerticalAlign _imageVerticalAlign = VerticalAlign.Middle;
+        private VerticalAlign _textVerticalAlign = VerticalAlign.Middle;
 
         #endregion
 
@@ -65,9 +65,8 @@ namespace VALRIVIA.Framework.UI.Forms.Control
 
         private int Align(VerticalAlign align, int height)
         {
-            if (align == VerticalAlign.Middle) return (ClientSize.Height - height) / 2;
-            if (align == VerticalAlign.Bottom) return ClientSize.Height - height - 8;
-            return 8;
+            // VerticalAlign は Middle (中央) だけです。
+            return (ClientSize.Height - height) / 2;
         }
 
         #endregion

@@ -20,11 +20,7 @@ namespace VALRIVIA.Framework.UI.Forms.Control
     /// </summary>
     public enum VerticalAlign
     {
-        /// <summary>上端。</summary>
-        Top,
         /// <summary>中央。</summary>
-        Middle,
-        /// <summary>下端。</summary>
-        Bottom
+        Middle
     }
 }

@@ -1,0 +1,73 @@
+Imports System.IO
+Imports Midarel.DynaDoctor.Entity.Buffer
+Imports Midarel.DynaDoctor.Entity.Enumerates
+Imports Midarel.DynaDoctor.File
+Imports Xunit
+
+Namespace Core
+    Public Class RecordFileTests
+
+        Private Shared Function TempFile(ByVal name As String) As String
+            Return Path.Combine(Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName, name)
+        End Function
+
+        Private Shared Function ReadAll(ByVal filePath As String, ByVal type As FileType) As List(Of FrameBuffer)
+            Dim pool As New BufferPool
+            Using stream = CType(New FileStreamFactory().GetFileStream(type, 0, CommunicationFormat.Serial, filePath), DataFileStream)
+                stream.Seek(0, SeekMode.DataStart)
+                stream.Read(pool)
+            End Using
+            Return pool.Frame
+        End Function
+
+        <Fact>
+        Public Sub Dd5RecordFile_IsWrittenRecognizedAndReadBack()
+            ' The save dialog records under FileType.DynaDoctorData, which is the DD5 stream.
+            Dim filePath = TempFile("run.ddw")
+            Dim t As New DateTime(2026, 5, 6, 7, 0, 0, 120)
+            Using stream = CType(New FileStreamFactory().GetFileStream(FileType.DynaDoctorData, 0, CommunicationFormat.Serial, filePath, FileMode.Create, FileAccess.ReadWrite), DataFileStream)
+                Assert.IsType(Of Dd5FileStream)(stream)
+                stream.Write(New FileHeaderFactory().GetFileHeader(FileType.DD5, SystemType.Custom, CommunicationFormat.Serial))
+                stream.Write(New FrameBuffer(t, New Byte() {&H10, 0, &H5A, &HFF}))
+                stream.Write(New FrameBuffer(t.AddSeconds(1), New Byte() {&H10, 1, 0, 7}))
+            End Using
+
+            Assert.Equal(FileType.DD5, FileTypeRecognizer.Recognize(filePath))
+            Dim frames = ReadAll(filePath, FileType.DD5)
+            Assert.Equal(2, frames.Count)
+            Assert.Equal(t, frames(0).Time)
+            Assert.Equal(New Byte() {&H10, 0, &H5A, &HFF}, frames(0).Value)
+            Assert.Equal(New Byte() {&H10, 1, 0, 7}, frames(1).Value)
+        End Sub
+
+        <Fact>
+        Public Sub Dd4RecordFile_IsRecognizedAndSplitIntoUnitFrames()
+            ' One header block and one record of the new DD4 format (file version 2, 8638 bytes each).
+            Dim bytes(2 * 8638 - 1) As Byte
+            bytes(108) = 2
+            Dim record As Integer = 8638
+            ' Outdoor data is interleaved over five units: byte 7 is unit 2, data position 1.
+            bytes(record + 7) = &H42
+            Text.Encoding.ASCII.GetBytes("07:00:00").CopyTo(bytes, record + 8620)
+            Text.Encoding.ASCII.GetBytes("2026/05/06").CopyTo(bytes, record + 8628)
+            Dim filePath = TempFile("old.dd4")
+            IO.File.WriteAllBytes(filePath, bytes)
+
+            Assert.Equal(FileType.DD4, FileTypeRecognizer.Recognize(filePath))
+            Dim frames = ReadAll(filePath, FileType.DD4)
+            ' Five outdoor frames; indoor units without data give none.
+            Assert.Equal(5, frames.Count)
+            Assert.Equal(New DateTime(2026, 5, 6, 7, 0, 0), frames(0).Time)
+            Assert.Equal(2, frames(2).Value(1))
+            Assert.Equal(&H42, frames(2).Value(3))
+        End Sub
+
+        <Fact>
+        Public Sub UnknownFile_IsNotRecognized()
+            Dim filePath = TempFile("notes.txt")
+            IO.File.WriteAllText(filePath, "not a record file")
+            Assert.Equal(FileType.None, FileTypeRecognizer.Recognize(filePath))
+        End Sub
+
+    End Class
+End Namespace
