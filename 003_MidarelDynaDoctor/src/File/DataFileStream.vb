@@ -271,10 +271,10 @@ Namespace File
             Dim day As Integer = buffer(dayIndex)
             ' Hour, minute, second and millisecond bytes are BCD: 0x23 gives 2 × 10 + 3 = 23. The
             ' millisecond byte holds hundredths, so 0x45 becomes 450 ms.
-            Dim hour As Integer = buffer(hourIndex) \ 16 * 10 + buffer(hourIndex) Mod 16
-            Dim minute As Integer = buffer(minuteIndex) \ 16 * 10 + buffer(minuteIndex) Mod 16
-            Dim second As Integer = buffer(secondIndex) \ 16 * 10 + buffer(secondIndex) Mod 16
-            Dim millisecond As Integer = buffer(millisecondIndex) \ 16 * 10 + buffer(millisecondIndex) Mod 16
+            Dim hour As Integer = (buffer(hourIndex) \ 16) * 10 + buffer(hourIndex) Mod 16
+            Dim minute As Integer = (buffer(minuteIndex) \ 16) * 10 + buffer(minuteIndex) Mod 16
+            Dim second As Integer = (buffer(secondIndex) \ 16) * 10 + buffer(secondIndex) Mod 16
+            Dim millisecond As Integer = (buffer(millisecondIndex) \ 16) * 10 + buffer(millisecondIndex) Mod 16
 
             '範囲外の場合は丸める
             year = NumberUtils.Saturate(DateTime.MaxValue.Year, 2000, year)

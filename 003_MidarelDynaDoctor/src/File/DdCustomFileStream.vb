@@ -281,16 +281,16 @@ Namespace File
             '日
             buffer(251) = Convert.ToByte(entity.Time.Day)
             '時
-            buffer(252) = Convert.ToByte(entity.Time.Hour \ 10 * 16 + entity.Time.Hour Mod 10)
+            buffer(252) = Convert.ToByte((entity.Time.Hour \ 10) * 16 + entity.Time.Hour Mod 10)
             '分
-            buffer(253) = Convert.ToByte(entity.Time.Minute \ 10 * 16 + entity.Time.Minute Mod 10)
+            buffer(253) = Convert.ToByte((entity.Time.Minute \ 10) * 16 + entity.Time.Minute Mod 10)
             '秒
-            buffer(254) = Convert.ToByte(entity.Time.Second \ 10 * 16 + entity.Time.Second Mod 10)
+            buffer(254) = Convert.ToByte((entity.Time.Second \ 10) * 16 + entity.Time.Second Mod 10)
             '10ms
             temp = entity.Time.Millisecond \ 10
             ' Milliseconds are cut to hundredths in BCD: 537 ms gives 53, stored as 0x53, which
             ' reads back as 530 ms.
-            buffer(255) = Convert.ToByte(temp \ 10 * 16 + temp Mod 10)
+            buffer(255) = Convert.ToByte((temp \ 10) * 16 + temp Mod 10)
 
             ' RecordCount is raised only after the write returns, so a failed write leaves it
             ' unchanged.

@@ -231,15 +231,15 @@ Namespace File
                 '日
                 buffer(129) = Convert.ToByte(entity.Time.Day)
                 '時
-                buffer(130) = Convert.ToByte(entity.Time.Hour \ 10 * 16 + entity.Time.Hour Mod 10)
+                buffer(130) = Convert.ToByte((entity.Time.Hour \ 10) * 16 + entity.Time.Hour Mod 10)
                 '分
-                buffer(131) = Convert.ToByte(entity.Time.Minute \ 10 * 16 + entity.Time.Minute Mod 10)
+                buffer(131) = Convert.ToByte((entity.Time.Minute \ 10) * 16 + entity.Time.Minute Mod 10)
                 '秒
-                buffer(132) = Convert.ToByte(entity.Time.Second \ 10 * 16 + entity.Time.Second Mod 10)
+                buffer(132) = Convert.ToByte((entity.Time.Second \ 10) * 16 + entity.Time.Second Mod 10)
                 '10ms
                 Dim temp As Byte = entity.Time.Millisecond \ 10
                 ' Milliseconds are cut to hundredths in BCD: 537 ms gives 53, stored as 0x53.
-                buffer(133) = Convert.ToByte(temp \ 10 * 16 + temp Mod 10)
+                buffer(133) = Convert.ToByte((temp \ 10) * 16 + temp Mod 10)
             Else
                 System.Array.Resize(buffer, 256)
                 ' The plain copy is overwritten below, where each byte ends as its low nibble
@@ -263,14 +263,14 @@ Namespace File
                 '日
                 buffer(251) = Convert.ToByte(entity.Time.Day)
                 '時
-                buffer(252) = Convert.ToByte(entity.Time.Hour \ 10 * 16 + entity.Time.Hour Mod 10)
+                buffer(252) = Convert.ToByte((entity.Time.Hour \ 10) * 16 + entity.Time.Hour Mod 10)
                 '分
-                buffer(253) = Convert.ToByte(entity.Time.Minute \ 10 * 16 + entity.Time.Minute Mod 10)
+                buffer(253) = Convert.ToByte((entity.Time.Minute \ 10) * 16 + entity.Time.Minute Mod 10)
                 '秒
-                buffer(254) = Convert.ToByte(entity.Time.Second \ 10 * 16 + entity.Time.Second Mod 10)
+                buffer(254) = Convert.ToByte((entity.Time.Second \ 10) * 16 + entity.Time.Second Mod 10)
                 '10ms
                 Dim temp As Byte = entity.Time.Millisecond \ 10
-                buffer(255) = Convert.ToByte(temp \ 10 * 16 + temp Mod 10)
+                buffer(255) = Convert.ToByte((temp \ 10) * 16 + temp Mod 10)
             End If
             ' RecordCount rises only after the write returns.
             MyBase.Write(buffer)

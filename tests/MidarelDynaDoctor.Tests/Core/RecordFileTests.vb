@@ -1,7 +1,9 @@
 Imports System.IO
 Imports Midarel.DynaDoctor.Entity.Buffer
 Imports Midarel.DynaDoctor.Entity.Enumerates
+Imports Midarel.DynaDoctor.Entity
 Imports Midarel.DynaDoctor.File
+Imports Midarel.DynaDoctor.Manager
 Imports Xunit
 
 Namespace Core
@@ -60,6 +62,41 @@ Namespace Core
             Assert.Equal(New DateTime(2026, 5, 6, 7, 0, 0), frames(0).Time)
             Assert.Equal(2, frames(2).Value(1))
             Assert.Equal(&H42, frames(2).Value(3))
+        End Sub
+
+        <Fact>
+        Public Sub SwrtRecordFile_ReadsItsPackedDecimalTime()
+            ' A 268-byte serial header, then one 134-byte row: data, then year (low byte first),
+            ' month, day and hour, minute, second, hundredths as packed decimal.
+            Dim bytes(268 + 134 - 1) As Byte
+            Dim row As Integer = 268
+            bytes(row + 2) = &H5A
+            Dim time As Byte() = {&HEA, &H7, 5, 6, &H12, &H34, &H56, &H78}
+            time.CopyTo(bytes, row + 126)
+            Dim filePath = TempFile("old.dat")
+            IO.File.WriteAllBytes(filePath, bytes)
+
+            Dim frame = ReadAll(filePath, FileType.SWRT).Single()
+            Assert.Equal(New DateTime(2026, 5, 6, 12, 34, 56, 780), frame.Time)
+            Assert.Equal(&H5A, frame.Value(2))
+        End Sub
+
+        <Fact>
+        Public Sub ProjectFile_KeepsTheUnitsAndMarksBesideTheRecord()
+            ' RecordController writes "<record>.cfg"; NavigateWindow.OpenFile looks up the outdoor
+            ' unit there under the program's type name.
+            Dim filePath = TempFile("run.ddw.cfg")
+            Dim project As New ProjectEntity With {.SystemType = SystemType.Custom}
+            project.SystemUnitCollection.Add(New SystemUnitEntity(1, EquipmentType.Outdoor, True) With {.Group = 2})
+            project.MarkCollection.Add(New MarkEntity(3, New DateTime(2026, 5, 6, 7, 0, 0)))
+            Dim manager As New ProjectFileManager
+            manager.Write(filePath, project)
+
+            Dim read = manager.Read(filePath)
+            Dim unit = read.SystemUnitCollection.FirstOrDefault(Function(s) s.No = 1 AndAlso s.Type = EquipmentType.OutdoorPca)
+            Assert.Equal(2, unit.Group)
+            Assert.Equal(2, read.MarkCollection.SearchMark(0, True))
+            Assert.Equal(SystemType.Custom, read.SystemType)
         End Sub
 
         <Fact>
