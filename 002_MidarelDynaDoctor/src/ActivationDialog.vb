@@ -32,7 +32,7 @@ Partial Public Class ActivationDialog : Inherits BaseWindow
     Private ReadOnly Property UserInfoPath As String
         Get
             ' Stored next to the application as "<entry assembly name>.Information.bin".
-            Return Path.Combine(AppUtils.GetAppPath, AppUtils.GetEntryAssembly.GetName.Name + ".Information.bin")
+            Return Path.Combine(VALRIVIA.Framework.Util.AppUtils.GetAppPath, VALRIVIA.Framework.Util.AppUtils.GetEntryAssembly.GetName.Name + ".Information.bin")
         End Get
     End Property
 
@@ -113,7 +113,7 @@ Partial Public Class ActivationDialog : Inherits BaseWindow
     Private Sub UserInfoTextBox_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
         Dim invalidChar As Char
         Try
-            If StringUtils.HasInvalidFileNameChar(CType(sender, TextBox).Text, invalidChar) Then
+            If Common.Util.StringUtils.HasInvalidFileNameChar(CType(sender, TextBox).Text, invalidChar) Then
                 Throw New ApplicationException( _
                     MessageManager.GetMessage( _
                         9014, invalidChar))
@@ -220,9 +220,9 @@ Partial Public Class ActivationDialog : Inherits BaseWindow
                                                      .Title = TitleTextBox.Text,
                                                      .Telephone = TelephoneTextBox.Text,
                                                      .MachineKey = Controller.GetMachineKey,
-                                                     .License = Convert.ToBase64String(File.ReadAllBytes(GetLicensePath)),
-                                                     .AssemblyTitle = AppUtils.GetAssemblyTitleAttribute.Title,
-                                                     .AssemblyVersion = AppUtils.GetEntryAssembly.GetName.Version.ToString,
+                                                     .License = Convert.ToBase64String(IO.File.ReadAllBytes(GetLicensePath)),
+                                                     .AssemblyTitle = VALRIVIA.Framework.Util.AppUtils.GetAssemblyTitleAttribute.Title,
+                                                     .AssemblyVersion = VALRIVIA.Framework.Util.AppUtils.GetEntryAssembly.GetName.Version.ToString,
                                                      .Created = DateTime.Now}
             UserInformation.Write(SavePathTextBox.Text, userInfo)
 
@@ -266,7 +266,7 @@ Partial Public Class ActivationDialog : Inherits BaseWindow
                 Throw New ApplicationException( _
                     String.Format(MessageManager.GetMessage(9004), LoadPathLabel.Text))
             End If
-            If Not File.Exists(LoadPathTextBox.Text) Then
+            If Not IO.File.Exists(LoadPathTextBox.Text) Then
                 Throw New ApplicationException( _
                     String.Format(MessageManager.GetMessage(9005), LoadPathLabel.Text))
             End If
@@ -298,8 +298,8 @@ Partial Public Class ActivationDialog : Inherits BaseWindow
 
     Protected Overrides Sub Initialize()
         MyBase.Initialize()
-        ' The wizard has no status line, so the base window's status bar is hidden.
-        Me.BasicStatusBar1.Visible = False
+        ' The wizard has no status line, so any status bar of the base window is hidden.
+        Me.Controls.OfType(Of StatusStrip)().ToList().ForEach(Sub(bar) bar.Visible = False)
         WizardSelectPanel.Parent = Me
         LicenseCreateRadioButton.Checked = True
         ActivationAddressLinkLabel.Text = MessageManager.GetMessage(9002)
@@ -338,7 +338,7 @@ Partial Public Class ActivationDialog : Inherits BaseWindow
     Private Function GetLicensePath() As String
         ' The file name comes from the "LicenseKey" app setting, relative to the application
         ' folder.
-        Return Path.Combine(AppUtils.GetAppPath, AppUtils.GetAppSetting("LicenseKey"))
+        Return Path.Combine(VALRIVIA.Framework.Util.AppUtils.GetAppPath, VALRIVIA.Framework.Util.AppUtils.GetAppSetting("LicenseKey"))
     End Function
 
     Private Function MakeMailCommand(info As UserInformation) As String

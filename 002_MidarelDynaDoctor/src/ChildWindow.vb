@@ -83,8 +83,8 @@ Public Class ChildWindow
         End Get
         Set(ByVal value As RecordState)
             _recordState = value
-            ' Every assignment calls ChangeRecordEnabled, which throws unless a subclass overrides
-            ' it.
+            ' Every assignment calls ChangeRecordEnabled, which does nothing unless a subclass
+            ' overrides it.
             ChangeRecordEnabled()
         End Set
     End Property
@@ -191,12 +191,11 @@ Public Class ChildWindow
     End Sub
 
     Protected Overridable Sub ChangeRecordEnabled()
-        Throw New NotSupportedException("ChangeRecordEnabled")
     End Sub
 
-    Protected Function GetPassageTime(ByVal position As Integer) As DateTime
+    Protected Function GetPassageTime(ByVal position As Integer) As TimeSpan
         ' Recorder must be set; position is passed to the view buffer unchanged.
-        Return Me.Recorder.ViewBuffer.GetPassageTime(position)
+        Return Me.Recorder.ViewBuffer.GetPassageTimeSpan(position)
     End Function
 
     Protected Function GetHistoryTime(ByVal position As Integer) As DateTime

@@ -11,6 +11,9 @@ Module Startup
     ' shown.
     AddUnhandledExceptionHandler()
 
+    ' The core library reaches the program's OS information only through this interface.
+    Common.Util.AppUtil.SetOpenAppUtil(New OpenAppUtil)
+
     Dim paramManager As New Manager.ParameterManager
     Dim parameter As Entity.Parameter = paramManager.Read()
     Preference.Language = parameter.Language.Current

@@ -65,7 +65,7 @@ Public NotInheritable Class CodeListWindow
         Dim connect As ConnectableEquipmentEntity = Parameter.GetConnectedEquipment
         ' The file path is relative to the application folder and then converted to its localized
         ' form.
-        Dim checkCodePath As String = LocalizeUtil.ConvertToLocalizePath(Path.Combine(AppUtils.GetAppPath, connect.CheckCode))
+        Dim checkCodePath As String = LocalizeUtil.ConvertToLocalizePath(Path.Combine(VALRIVIA.Framework.Util.AppUtils.GetAppPath, connect.CheckCode))
         Dim ser As New XmlFileSerializer(Of CheckCodeCollection)
         Me._checkCode = ser.Deserialize(checkCodePath)
     End Sub

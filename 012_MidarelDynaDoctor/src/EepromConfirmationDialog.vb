@@ -33,7 +33,7 @@ Partial Public Class EepromConfirmationDialog
     ''' <param name="e"></param>
     Private Sub BrowseButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BrowseButton.Click
         Using dialog As New SaveFileDialog()
-            dialog.Filter = Me.MessageManager.GetMessage(MessageType.UI4101)
+            dialog.Filter = Me.MessageManager.GetMessage(MessageID.M4101)
             ' Opens at the current path; cancelling the dialog leaves FilePath unchanged.
             dialog.FileName = Me.FilePath
             If (dialog.ShowDialog(Me) = DialogResult.OK) Then

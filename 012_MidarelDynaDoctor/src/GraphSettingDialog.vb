@@ -368,7 +368,7 @@ Public NotInheritable Class GraphSettingDialog
         ' they are excluded.
         If (indicationItem.SeriesAppearance.UseCustomAxis) Then
             Return False
-        ElseIf (indicationItem.HasGraphAttribute(Entity.GraphAttribute.Temperature)) Then
+        ElseIf (indicationItem.HasGraphAttribute(GraphAttribute.Temperature)) Then
             Return False
         Else
             Return True

@@ -247,7 +247,7 @@ Public NotInheritable Class GraphWindow : Inherits ChildWindow : Implements IRet
 			Dim chart = CType(cms.SourceControl, BaseChart)
 			' Saves the right-clicked chart's template in the application folder as a .ten file
 			' named after the chart.
-			chart.Export.Template.Save(System.IO.Path.Combine(AppUtils.GetAppPath(), chart.Name) + ".ten")
+			chart.Export.Template.Save(System.IO.Path.Combine(VALRIVIA.Framework.Util.AppUtils.GetAppPath(), chart.Name) + ".ten")
 		Catch ex As Exception
 			ShowException(ex)
 		End Try
@@ -311,7 +311,7 @@ Public NotInheritable Class GraphWindow : Inherits ChildWindow : Implements IRet
 				.PressureUnit = Parameter.PressureUnit
 			}
 
-			Dim translatoPath = LocalizeUtil.ConvertToLocalizePath(System.IO.Path.Combine(AppUtils.GetAppPath(), equipment.Translate))
+			Dim translatoPath = LocalizeUtil.ConvertToLocalizePath(System.IO.Path.Combine(VALRIVIA.Framework.Util.AppUtils.GetAppPath(), equipment.Translate))
 
 			Dim keyValueManager As New KeyValueManager()
 			keyValueManager.Load(translatoPath)
@@ -324,7 +324,7 @@ Public NotInheritable Class GraphWindow : Inherits ChildWindow : Implements IRet
 	Private Shared Function CreateChartControl() As BaseChart
 
 		Dim chart As New BaseChart()
-		Dim templatePath = IO.Path.Combine(AppUtils.GetAppPath(), AppUtils.GetAppSetting("ChartTemplate"))
+		Dim templatePath = IO.Path.Combine(VALRIVIA.Framework.Util.AppUtils.GetAppPath(), VALRIVIA.Framework.Util.AppUtils.GetAppSetting("ChartTemplate"))
 		chart.Import.Template.Load(templatePath)
 
 		Return chart
@@ -584,7 +584,7 @@ Public NotInheritable Class GraphWindow : Inherits ChildWindow : Implements IRet
 
 			' All graphs are suspended and emptied before the replay. The Finally resumes them
 			' even if analysis throws partway.
-			For Each graphics In graphicsList
+			For Each graphics As FlexibleChartGraphics In graphicsList
 				graphics.BeginUpdate()
 				graphics.ClearValue()
 			Next
@@ -601,7 +601,7 @@ Public NotInheritable Class GraphWindow : Inherits ChildWindow : Implements IRet
 
 			Next
 		Finally
-			For Each graphics In graphicsList
+			For Each graphics As FlexibleChartGraphics In graphicsList
 				graphics.EndUpdate()
 			Next
 		End Try
@@ -743,8 +743,8 @@ Public NotInheritable Class GraphWindow : Inherits ChildWindow : Implements IRet
 		For Each ctrl As Control In searchControls
 			If TypeOf ctrl Is BaseChart Then
 				ctrls.Add(CType(ctrl, BaseChart))
-			ElseIf TypeOf ctrl Is Panel Then
-				ctrls.AddRange(GetChartControls(CType(ctrl, Panel).Controls))
+			ElseIf TypeOf ctrl Is Windows.Forms.Panel Then
+				ctrls.AddRange(GetChartControls(CType(ctrl, Windows.Forms.Panel).Controls))
 			End If
 		Next
 
@@ -772,14 +772,14 @@ Public NotInheritable Class GraphWindow : Inherits ChildWindow : Implements IRet
 
 	Private Function GetColumnCount() As Integer
 		' At most three graphs per column, rounded up, so 7 graphs give 3 columns.
-		Return Convert.ToInt32(NumberUtils.RoundUp(Setting.Items.Count / 3, 0))
+		Return Convert.ToInt32(VALRIVIA.Framework.Util.NumberUtils.RoundUp(Setting.Items.Count / 3, 0))
 	End Function
 
 	Private Function GetRowCount() As Integer
 		' Reads the ColumnCount that SetTableLayout has just assigned, so columns must be set
 		' first. For 7 graphs and 3 columns this gives 3 rows. For 4 graphs it gives 2 columns and
 		' 2 rows.
-		Return Convert.ToInt32(NumberUtils.RoundUp(Setting.Items.Count / GraphTableLayoutPanel.ColumnCount, 0))
+		Return Convert.ToInt32(VALRIVIA.Framework.Util.NumberUtils.RoundUp(Setting.Items.Count / GraphTableLayoutPanel.ColumnCount, 0))
 	End Function
 
 	Private Function GetCursorTool(chart As BaseChart) As CursorTool
@@ -976,7 +976,7 @@ Public NotInheritable Class GraphWindow : Inherits ChildWindow : Implements IRet
 	End Sub
 
 	Private Sub SetRangeControl(chartControl As BaseChart, graphics As FlexibleChartGraphics)
-		Dim panel = CType(chartControl.Parent, Panel)
+		Dim panel = CType(chartControl.Parent, Windows.Forms.Panel)
 
 		' Any previous range control is removed first, so repeated calls from SelectedUnitChanged
 		' leave one per panel.
@@ -1113,7 +1113,7 @@ Public NotInheritable Class GraphWindow : Inherits ChildWindow : Implements IRet
 		For index As Integer = 0 To Setting.Items.Count - 1
 
 			Dim item = Setting.Items(index)
-			Dim controlPanel = DirectCast(GraphTableLayoutPanel.GetControlFromPosition(GetLayoutColumnIndex(index), GetLayoutRowIndex(index)), Panel)
+			Dim controlPanel = DirectCast(GraphTableLayoutPanel.GetControlFromPosition(GetLayoutColumnIndex(index), GetLayoutRowIndex(index)), Windows.Forms.Panel)
 
 			For Each ctrl As Control In controlPanel.Controls
 

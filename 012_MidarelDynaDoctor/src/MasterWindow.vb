@@ -216,7 +216,7 @@ Partial Public Class MasterWindow
 
             ' Recording stops before the dialog is shown, so cancelling the dialog leaves the
             ' earlier recording stopped and its file name cleared.
-            If Me.Recorder.RecordState = File.RecordState.Recording Then
+            If Me.Recorder.RecordState = DynaDoctor.RecordState.Recording Then
                 Me.Recorder.Stop()
                 Me.Parameter.RecordSetting.FileName = String.Empty
                 Me.ChangeStatusStrip()
@@ -259,7 +259,7 @@ Partial Public Class MasterWindow
                 Return
             End If
 
-            If Me.Recorder.RecordState = File.RecordState.Recording Then
+            If Me.Recorder.RecordState = DynaDoctor.RecordState.Recording Then
                 Me.Recorder.Stop()
                 Me.Parameter.RecordSetting.FileName = String.Empty
                 Me.ChangeStatusStrip()
@@ -483,7 +483,7 @@ Partial Public Class MasterWindow
                 Dim _window As ChildWindow = Nothing
                 ' The StandardCompare flag in the selected attributes chooses the comparison
                 ' window over the plain graph.
-                If NumberUtils.HasFrag(Of GraphAttribute)(_dialog.SelectedGraphAttribute, GraphAttribute.StandardCompare) Then
+                If Common.Util.NumberUtils.HasFrag(Of GraphAttribute)(_dialog.SelectedGraphAttribute, GraphAttribute.StandardCompare) Then
                     _window = New GraphCompareWindow With {.Setting = _dialog.Setting}
                 Else
                     _window = New GraphWindow With {.Setting = _dialog.Setting}
@@ -1137,7 +1137,7 @@ Partial Public Class MasterWindow
     ''' </summary>
     Private Function ConfirmFileChange() As Boolean
         Dim message As String = String.Empty
-        If Me.Recorder.RecordState = File.RecordState.Recording Then
+        If Me.Recorder.RecordState = DynaDoctor.RecordState.Recording Then
             message = String.Format(Me.MessageManager.GetMessage(MessageID.M204), Me.Parameter.RecordSetting.FileName)
         ElseIf Not String.IsNullOrEmpty(Me.Parameter.RecordSetting.FileName) Then
             message = String.Format(Me.MessageManager.GetMessage(MessageID.M203), Me.Parameter.RecordSetting.FileName)
@@ -1223,7 +1223,7 @@ Partial Public Class MasterWindow
     Private Sub ChangeLanguageMenuVisible()
         If Me.Parameter.RecordSetting.HiddenMode Then
             Dim languageMenuItems As ToolStripMenuItem() = MenuLanguagesToolStripMenuItem.DropDownItems.OfType(Of ToolStripMenuItem)().ToArray()
-            Dim localizePath As String = Path.Combine(AppUtils.GetAppPath(), AppUtils.GetAppSetting("Culture"))
+            Dim localizePath As String = Path.Combine(VALRIVIA.Framework.Util.AppUtils.GetAppPath(), VALRIVIA.Framework.Util.AppUtils.GetAppSetting("Culture"))
             Dim avairableToolStripMenuItems = languageMenuItems.Select(
                 Function(m) New With {.Item = m,
                                       .Exists = System.IO.File.Exists(LocalizeUtil.ConvertToLocalizePath(localizePath, m.Tag.ToString()))}).ToArray()

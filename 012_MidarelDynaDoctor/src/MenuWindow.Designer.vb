@@ -132,9 +132,9 @@ Partial Class MenuWindow
         Me.CopyrightLabel.CustomFormatter = CustomFormatter1
         Me.CopyrightLabel.Font = New System.Drawing.Font("MS UI Gothic", 9.0!)
         Me.CopyrightLabel.ForeColor = System.Drawing.Color.Black
-        Me.CopyrightLabel.Location = New System.Drawing.Point(12, 364)
+        Me.CopyrightLabel.Location = New System.Drawing.Point(12, 358)
         Me.CopyrightLabel.Name = "CopyrightLabel"
-        Me.CopyrightLabel.Size = New System.Drawing.Size(491, 12)
+        Me.CopyrightLabel.Size = New System.Drawing.Size(491, 18)
         Me.CopyrightLabel.TabIndex = 8
         Me.CopyrightLabel.Text = "Copyright (C) 2006-2010 Example Corporation."
         Me.CopyrightLabel.TextAlign = System.Drawing.ContentAlignment.BottomRight
@@ -205,7 +205,7 @@ Partial Class MenuWindow
         Me.ActivationLinkLabel.Name = "ActivationLinkLabel"
         Me.ActivationLinkLabel.Size = New System.Drawing.Size(357, 34)
         Me.ActivationLinkLabel.TabIndex = 0
-        Me.ActivationLinkLabel.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.ActivationLinkLabel.TextAlign = System.Drawing.ContentAlignment.TopLeft
         '
         'AdditionalOutdoorGroupBox
         '

@@ -124,7 +124,7 @@ Public NotInheritable Class MenuWindow
         ' A button already in the additional panel with the same text is reused in place;
         ' otherwise a new one goes into the outdoor panel. Designer buttons that match no
         ' equipment stay hidden.
-        For Each equipment As Entity.AbstractEquipment In Me.Parameter.GetConnectableEquipments(Entity.EquipmentType.Outdoor)
+        For Each equipment As Entity.AbstractEquipment In Me.Parameter.GetConnectableEquipments(EquipmentType.Outdoor)
             Dim e As Entity.AbstractEquipment = equipment
             '' → ボタンを生成する
             Dim button As VALRIVIA.Framework.UI.Forms.Control.BasicButton = _
@@ -162,6 +162,9 @@ Public NotInheritable Class MenuWindow
 
         ' Bottom-aligns the auto-sized additional box with the outdoor box.
         Me.AdditionalOutdoorGroupBox.Top = Me.OutdoorGroupBox.Bottom - Me.AdditionalOutdoorGroupBox.Height
+        ' Mono sizes the auto-sized box by its hidden designer buttons too, so an empty box would
+        ' cover the labels beside it; a box holding no equipment button is not shown.
+        Me.AdditionalOutdoorGroupBox.Visible = additionals.Any(Function(x) x.Tag IsNot Nothing)
 
         Dim total As Integer = additionals.Count
         ' Reverses child order so that, with BottomUp flow, the lowest TabIndex ends up at the
@@ -297,6 +300,7 @@ Public NotInheritable Class MenuWindow
     End Sub
 
     Private Sub UpdateActivation()
-        Me.controller.Update()
+        ' No controller is made while the licence cannot be read, so there is nothing to update.
+        Me.controller?.Update()
     End Sub
 End Class

@@ -15,10 +15,10 @@ Public NotInheritable Class MonitorWindow
 
 #Region "Field"
     Private _selectedDisplayIndex As Integer = 0
-    Private _canvas As Control
+    Private _canvas As System.Windows.Forms.Control
     Private _analyzer As DisplayAnalyzer
     Private _monitor As MonitorGraphics
-    Private _drawFont As Font = Control.DefaultFont
+    Private _drawFont As Font = System.Windows.Forms.Control.DefaultFont
     Private _redraw As Boolean = False
     Private _settings As New List(Of DisplaySetting)
 #End Region
@@ -199,7 +199,7 @@ Public NotInheritable Class MonitorWindow
         Dim filePath = LocalizeUtil.ConvertToLocalizePath(IO.Path.Combine(VALRIVIA.Framework.Util.AppUtils.GetAppPath, tableFile))
 
         ' A missing file leaves the previous table source in use.
-        If Not File.Exists(filePath) Then Return
+        If Not IO.File.Exists(filePath) Then Return
 
         Dim tableSourceManager As New TableSourceManager
         _analyzer.TableSource = tableSourceManager.Read(filePath)
@@ -211,7 +211,7 @@ Public NotInheritable Class MonitorWindow
         displayFile = If(String.IsNullOrWhiteSpace(displayFile), equip.Display, displayFile)
         Dim filePath = LocalizeUtil.ConvertToLocalizePath(IO.Path.Combine(VALRIVIA.Framework.Util.AppUtils.GetAppPath, displayFile))
 
-        If Not File.Exists(filePath) Then Return
+        If Not IO.File.Exists(filePath) Then Return
 
         Dim manager As New DisplayManager With {.ForceAddressFormatHexString = True}
         ' Clearing happens only once the file is found, so a missing display file keeps the old

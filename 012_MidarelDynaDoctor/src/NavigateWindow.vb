@@ -141,7 +141,7 @@ Public Class NavigateWindow
     ''' <summary>
     ''' スクロールポジションを取得／設定します。
     ''' </summary>
-    Public Overridable Property ScrollPosition() As Integer
+    Public Overridable Property ScrollPosition() As Integer Implements INavigatable.ScrollPosition
         Get
             Return _scrollPosition
         End Get
@@ -308,7 +308,7 @@ Public Class NavigateWindow
         ' The config name is the log name plus a suffix, e.g. "run.log" becomes "run.log.cfg".
         ' Without that file, no group check is made.
         Dim configFile = _recorder.RecordEntity.FileName & ".cfg"
-        If File.Exists(configFile) Then
+        If IO.File.Exists(configFile) Then
             Dim projectFile = New ProjectFileManager().Read(configFile)
 
             ' Only the outdoor unit whose No matches the current unit is compared.
@@ -339,7 +339,7 @@ Public Class NavigateWindow
         Dim connected = GetConnectedEquipment()
 
         ' インジケーション取得
-        Dim indicationFile = LocalizeUtil.ConvertToLocalizePath(System.IO.Path.Combine(AppUtils.GetAppPath(), connected.Indication))
+        Dim indicationFile = LocalizeUtil.ConvertToLocalizePath(System.IO.Path.Combine(VALRIVIA.Framework.Util.AppUtils.GetAppPath(), connected.Indication))
         Dim indicationManager = New IndicationManager()
         _indicationCollection = indicationManager.Read(indicationFile, True)
     End Sub
@@ -348,7 +348,7 @@ Public Class NavigateWindow
         Dim connected = GetConnectedEquipment()
 
         ' 変換テーブル読み込み
-        Dim translateFile = LocalizeUtil.ConvertToLocalizePath(System.IO.Path.Combine(AppUtils.GetAppPath(), connected.Translate))
+        Dim translateFile = LocalizeUtil.ConvertToLocalizePath(System.IO.Path.Combine(VALRIVIA.Framework.Util.AppUtils.GetAppPath(), connected.Translate))
         Dim translater = New KeyValueManager()
         translater.Load(translateFile)
         _analyzer.KeyValueManager = translater

@@ -173,7 +173,7 @@ Public Class ProductInformationDialog
             .EepromRecovering = True
         }
         _analyzer.KeyValueManager = New KeyValueManager
-        _analyzer.KeyValueManager.Load(LocalizeUtil.ConvertToLocalizePath(Path.Combine(AppUtils.GetAppPath, specific.Translate)))
+        _analyzer.KeyValueManager.Load(LocalizeUtil.ConvertToLocalizePath(Path.Combine(VALRIVIA.Framework.Util.AppUtils.GetAppPath, specific.Translate)))
     End Sub
 
     Private Sub InitializeBuffer()
@@ -195,8 +195,8 @@ Public Class ProductInformationDialog
     Private Sub SaveFile(fileName As String)
         ' AppendData adds to the file, and both sheets write to the same file, outdoor first.
         ' Deleting the file first keeps an earlier export from being kept in front of the new one.
-        If File.Exists(fileName) Then
-            File.Delete(fileName)
+        If IO.File.Exists(fileName) Then
+            IO.File.Delete(fileName)
         End If
         ReadIndication()
         Dim pdvOutdoor = New ProductViewer(OutdoorSheet, _analyzer, Nothing)
@@ -249,7 +249,7 @@ Public Class ProductInformationDialog
 
     Private Function ReadIndication() As IndicationCollection
         Dim specific = Parameter.GetConnectedEquipment()
-        Dim productPath As String = LocalizeUtil.ConvertToLocalizePath(Path.Combine(AppUtils.GetAppPath, specific.Product))
+        Dim productPath As String = LocalizeUtil.ConvertToLocalizePath(Path.Combine(VALRIVIA.Framework.Util.AppUtils.GetAppPath, specific.Product))
         Dim im As New IndicationManager
         Return im.Read(productPath, True)
     End Function

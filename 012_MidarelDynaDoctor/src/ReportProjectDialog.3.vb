@@ -149,7 +149,7 @@ Partial Public NotInheritable Class ReportProjectDialog
             ' manager.Read() may return Nothing, and then outdoor is Nothing too. The
             ' null-conditional test below then yields Nothing, which If treats as False, so
             ' the no-group branch is used.
-            Dim outdoor As OutdoorModel = manager.Read()?.OutdoorModels.FirstOrDefault(Function(o) o.SystemType = Parameter.SystemUnit.No)
+            Dim outdoor As Entity.OutdoorModel = manager.Read()?.OutdoorModels.FirstOrDefault(Function(o) o.SystemType = Parameter.SystemUnit.No)
             ' Captured before the dialog opens because the calculation dialog can change
             ' Parameter.SystemUnit.Group. It is compared afterwards to decide whether the
             ' report display must be cleared.

@@ -70,7 +70,7 @@ Public Class ReportProjectPresenter
 		Dim connectedEquipment = _parameter.GetConnectedEquipment()
 		' 表示項目ファイル
 		Dim indFile = LocalizeUtil.ConvertToLocalizePath(
-			System.IO.Path.Combine(AppUtils.GetAppPath(), connectedEquipment.Indication))
+			System.IO.Path.Combine(VALRIVIA.Framework.Util.AppUtils.GetAppPath(), connectedEquipment.Indication))
 		Dim indmngr As IndicationManager = New IndicationManager
 		_indicationCollection = indmngr.Read(indFile, True)
 	End Sub
@@ -78,7 +78,7 @@ Public Class ReportProjectPresenter
 	Private Sub LoadTranslateTable()
 		Dim connectedEquipment = _parameter.GetConnectedEquipment()
 		' 変換テーブルファイル
-		Dim trfile = LocalizeUtil.ConvertToLocalizePath(System.IO.Path.Combine(AppUtils.GetAppPath(), connectedEquipment.Translate))
+		Dim trfile = LocalizeUtil.ConvertToLocalizePath(System.IO.Path.Combine(VALRIVIA.Framework.Util.AppUtils.GetAppPath(), connectedEquipment.Translate))
 		Dim trmngr As KeyValueManager = New KeyValueManager()
 		trmngr.Load(trfile)
 		_analyzer.KeyValueManager = trmngr

@@ -262,7 +262,7 @@ Public Class TranslatorWindow
     Private Sub Check()
         ' File.Exists also returns false for an empty or invalid path or a file that cannot be
         ' accessed, so all of these fail here.
-        If (Not File.Exists(SourceFileTextBox.Text)) Then
+        If (Not IO.File.Exists(SourceFileTextBox.Text)) Then
             Throw New ApplicationException(MessageManager.GetMessage(3401))
         End If
     End Sub

@@ -4,6 +4,7 @@ using System.Collections;
 using System.Collections.Generic;
 using System.Drawing;
 using System.Globalization;
+using System.Windows.Forms;
 using Steema.TeeChart.Drawing;
 using Steema.TeeChart.Styles;
 using Steema.TeeChart.Tools;
@@ -87,6 +88,59 @@ namespace Steema.TeeChart
         public ChartBrush Brush { get; private set; }
     }
 
+    /// <summary>The list of series titles beside the chart, under its own title.</summary>
+    public class Legend
+    {
+        public Legend()
+        {
+            Title = new TextShape();
+            Visible = true;
+        }
+
+        public TextShape Title { get; private set; }
+        /// <summary>Extra pixels between the rows.</summary>
+        public int VertSpacing { get; set; }
+        public bool Visible { get; set; }
+
+        internal Font Font
+        {
+            get { return Title.Font; }
+        }
+
+        internal IEnumerable<string> Lines(Chart chart)
+        {
+            if (!string.IsNullOrEmpty(Title.Text)) yield return Title.Text;
+            foreach (Series s in chart.Series) yield return s.Title;
+        }
+
+        /// <summary>The width the legend takes, 0 when it is not drawn.</summary>
+        internal int Width(Chart chart)
+        {
+            if (!Visible || chart.Series.Count == 0) return 0;
+            int w = 0;
+            foreach (var line in Lines(chart)) w = Math.Max(w, TextRenderer.MeasureText(line ?? string.Empty, Font).Width);
+            return w + 30;
+        }
+
+        internal void Draw(System.Drawing.Graphics g, Chart chart, ChartLayout layout)
+        {
+            int width = Width(chart);
+            if (width == 0) return;
+            int x = layout.Rect.Right + 8, y = layout.Rect.Top;
+            if (!string.IsNullOrEmpty(Title.Text))
+            {
+                g.DrawString(Title.Text, Font, Brushes.Black, x, y);
+                y += Font.Height + VertSpacing;
+            }
+            foreach (Series s in chart.Series)
+            {
+                using (var b = new SolidBrush(s.Color)) g.FillRectangle(b, x, y + Font.Height / 2 - 3, 14, 6);
+                g.DrawString(s.Title, Font, Brushes.Black, x + 18, y);
+                y += TextRenderer.MeasureText(s.Title ?? string.Empty, Font).Height + VertSpacing;
+            }
+        }
+    }
+
     /// <summary>What a chart holds and how it draws itself into a rectangle.</summary>
     public class Chart
     {
@@ -100,6 +154,7 @@ namespace Steema.TeeChart
             Header = new TextShape();
             Panel = new Panel();
             Tools = new ToolsCollection(this);
+            Legend = new Legend();
             BackColor = Color.White;
         }
 
@@ -108,6 +163,7 @@ namespace Steema.TeeChart
         public TextShape Header { get; private set; }
         public Panel Panel { get; private set; }
         public ToolsCollection Tools { get; private set; }
+        public Legend Legend { get; private set; }
         /// <summary>The colour inside the axes.</summary>
         public Color BackColor { get; set; }
 
@@ -149,6 +205,7 @@ namespace Steema.TeeChart
             }
             g.Clip = clip;
             foreach (Tool t in Tools) t.Draw(g, layout);
+            Legend.Draw(g, this, layout);
         }
 
         private void DrawVerticalAxis(System.Drawing.Graphics g, ChartLayout layout, Axis axis)
@@ -241,7 +298,7 @@ namespace Steema.TeeChart
             this.chart = chart;
             Bounds = bounds;
             int top = string.IsNullOrEmpty(chart.Header.Text) || !chart.Header.Visible ? 10 : 24;
-            Rect = Rectangle.FromLTRB(bounds.Left + 50, bounds.Top + top, bounds.Right - 15, bounds.Bottom - 24);
+            Rect = Rectangle.FromLTRB(bounds.Left + 50, bounds.Top + top, bounds.Right - 15 - chart.Legend.Width(chart), bounds.Bottom - 24);
         }
 
         public Rectangle Bounds { get; private set; }

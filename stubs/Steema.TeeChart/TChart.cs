@@ -55,6 +55,11 @@ namespace Steema.TeeChart
             get { return Chart.Tools; }
         }
 
+        public Legend Legend
+        {
+            get { return Chart.Legend; }
+        }
+
         /// <summary>A picture of the chart at the control's size.</summary>
         public Bitmap Bitmap
         {
@@ -117,9 +122,9 @@ namespace Steema.TeeChart
     }
 
     /// <summary>
-    /// Writes the chart's settings (header, panel, the four axes and cursor tools; not the series or
-    /// their data) to an XML template file:
-    /// &lt;ChartTemplate&gt;&lt;Header Text=".."/&gt;&lt;Panel Color=".."/&gt;&lt;Axis Name="Left" Automatic=".." .../&gt;...&lt;CursorTool Active=".." Color=".." UseChartRect=".."/&gt;&lt;/ChartTemplate&gt;
+    /// Writes the chart's settings (header, panel, legend, the four axes and cursor tools; not the
+    /// series or their data) to an XML template file:
+    /// &lt;ChartTemplate&gt;&lt;Header Text=".."/&gt;&lt;Panel Color=".."/&gt;&lt;Legend Visible=".." VertSpacing=".."/&gt;&lt;Axis Name="Left" Automatic=".." .../&gt;...&lt;CursorTool Active=".." Color=".." UseChartRect=".."/&gt;&lt;/ChartTemplate&gt;
     /// </summary>
     public class TemplateExport
     {
@@ -135,6 +140,7 @@ namespace Steema.TeeChart
             var root = new XElement("ChartTemplate",
                 new XElement("Header", new XAttribute("Text", chart.Header.Text ?? string.Empty), new XAttribute("Visible", chart.Header.Visible)),
                 new XElement("Panel", new XAttribute("Color", ColorTranslator.ToHtml(chart.Panel.Brush.Color)), new XAttribute("BackColor", ColorTranslator.ToHtml(chart.BackColor))),
+                new XElement("Legend", new XAttribute("Visible", chart.Legend.Visible), new XAttribute("VertSpacing", chart.Legend.VertSpacing)),
                 AxisElement("Left", chart.Axes.Left),
                 AxisElement("Bottom", chart.Axes.Bottom),
                 AxisElement("Right", chart.Axes.Right),
@@ -198,6 +204,12 @@ namespace Steema.TeeChart
             {
                 chart.Panel.Brush.Color = Col(panel, "Color", chart.Panel.Brush.Color);
                 chart.BackColor = Col(panel, "BackColor", chart.BackColor);
+            }
+            var legend = root.Element("Legend");
+            if (legend != null)
+            {
+                chart.Legend.Visible = Bool(legend, "Visible", chart.Legend.Visible);
+                chart.Legend.VertSpacing = (int)Dbl(legend, "VertSpacing", chart.Legend.VertSpacing);
             }
             foreach (var e in root.Elements("Axis"))
             {

@@ -238,10 +238,12 @@ Public Class IndoorInformationAccess
 		Dim entity As New IndoorInformation
 		entity.ReportNo = reader.GetInt32("ReportNo")
 		entity.Quantity = reader.GetInt32("Quantity")
+		entity.TestType = reader.GetInt32("TestType")
 		entity.RefrigerantName = reader.GetString("RefrigerantName")
 		entity.TestDate = reader.GetInt64("TestDate")
 		entity.Tester = reader.GetString("Tester")
 		entity.BreakerType = reader.GetInt32("BreakerType")
+		entity.BreakerResult = reader.GetDouble("BreakerResult")
 		entity.VoltageResult1 = reader.GetDouble("VoltageResult1")
 		entity.VoltageResult2 = reader.GetDouble("VoltageResult2")
 		entity.VoltageResult3 = reader.GetDouble("VoltageResult3")

@@ -155,7 +155,7 @@ Namespace Sheets
             BaseSheets.SetValue(Columns.TestFinalDate, rowIndex, result.TestFinalDate)
             ' Only the file name is shown; the full path stays in the row's Tag.
             BaseSheets.SetValue(Columns.FilePath, rowIndex, IO.Path.GetFileName(result.FilePath))
-            BaseSheets.SetValue(Columns.VersionNo, rowIndex, result.OutdoorQuantity)
+            BaseSheets.SetValue(Columns.VersionNo, rowIndex, result.VersionNo)
             BaseSheets.SetValue(Columns.OutdoorQuantity, rowIndex, result.OutdoorQuantity)
             BaseSheets.SetValue(Columns.IndoorQuantity, rowIndex, result.IndoorQuantity)
             BaseSheets.Rows(rowIndex).Tag = result

@@ -21,7 +21,7 @@ Namespace Common.Util
         Private Shared Function GetProductName() As String
             ' Throws NullReferenceException if the executing assembly has no
             ' AssemblyProductAttribute.
-            Return CType(Attribute.GetCustomAttribute(Assembly.GetExecutingAssembly(), GetType(AssemblyProductAttribute)), AssemblyProductAttribute).Product
+            Return CType(System.Attribute.GetCustomAttribute(Assembly.GetExecutingAssembly(), GetType(AssemblyProductAttribute)), AssemblyProductAttribute).Product
         End Function
     End Class
 

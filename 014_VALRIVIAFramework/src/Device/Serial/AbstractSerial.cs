@@ -6,7 +6,7 @@ namespace VALRIVIA.Framework.Device.Serial
     /// <summary>
     /// SerialPort によるシリアル通信の基本クラスです。
     /// </summary>
-    public abstract class AbstractSerial : IDevice
+    public abstract class AbstractSerial : IDevice, IDisposable
     {
         #region フィールド変数
 
@@ -110,6 +110,14 @@ namespace VALRIVIA.Framework.Device.Serial
                 throw new InvalidOperationException("The port is not open.");
 
             _serialPort.Write(buffer, offset, count);
+        }
+
+        /// <summary>
+        /// ポートを閉じてリソースを解放します。
+        /// </summary>
+        public void Dispose()
+        {
+            Close();
         }
 
         #endregion
