@@ -25,5 +25,13 @@ Public Class TableGridSheets
         Return value
     End Function
 
+    ''' <summary>
+    ''' SetValue takes each value from GetContentValue, so a derived sheet can prepare the analyzer
+    ''' per item.
+    ''' </summary>
+    Protected Overrides Function GetItemValue(ByVal item As Entity.IndicationItem, ByVal column As Integer, ByVal row As Integer) As String
+        Return GetContentValue(item, column, row)
+    End Function
+
 End Class
 End Namespace
