@@ -309,7 +309,7 @@ Public Class FileConverterDialog
 
 			For Each item As ListViewItem In Me.FileListView.SelectedItems
 				Dim filePath As String = CType(item.Tag, String)
-				If Not File.Exists(filePath) Then
+				If Not IO.File.Exists(filePath) Then
 					Throw New ApplicationException(String.Format(Me.MessageManager.GetMessage(1005), Path.GetFileName(filePath)))
 				End If
 			Next
@@ -321,11 +321,11 @@ Public Class FileConverterDialog
 	''' </summary>
 	Private Sub Execute()
 		Dim eb As New Entity.ConvertEntity()
-		eb.CommunicationFormat = CommunicationFormat.HostFormat
-		eb.FileType = FileType.BinaryFormat
+		eb.CommunicationFormat = CommunicationFormat.Serial
+		eb.FileType = FileType.Binary
 		Dim ea As New Entity.ConvertEntity()
-		ea.CommunicationFormat = CommunicationFormat.HostFormat
-		ea.FileType = FileType.SwrtFormat
+		ea.CommunicationFormat = CommunicationFormat.Serial
+		ea.FileType = FileType.SWRT
 
 		If FolderRadioButton.Checked Then
 			For Each item As ListViewItem In Me.FileListView.Items

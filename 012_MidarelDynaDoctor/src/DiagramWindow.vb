@@ -271,7 +271,8 @@ Public NotInheritable Class DiagramWindow
     Private Sub IndoorHScrollBar_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles IndoorHScrollBar.ValueChanged
         Try
             _current.IndoorNo = Me.IndoorHScrollBar.Value
-            If Parameter.RecordSetting.OperatingMode <> OperatingMode.ReplayMode Then
+            ' Mono raises ValueChanged while the designer sets the scroll range, before Parameter is set.
+            If Parameter Is Nothing OrElse Parameter.RecordSetting.OperatingMode <> OperatingMode.ReplayMode Then
                 Exit Sub
             End If
 

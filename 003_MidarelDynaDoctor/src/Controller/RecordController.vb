@@ -372,10 +372,10 @@ Namespace Controller
         _viewBuffer.Stream = _factory.GetFileStream(RecordEntity.FileType, RecordEntity.FileVersion, SerialSetting.CommunicationFormat, RecordEntity.FileName, FileMode.Open, FileAccess.Read, FileShare.Read)
         _viewBuffer.Force(IsCompactable)
 
-        ' Both Complete and Abort are raised from the background thread.
-        OnProcessStateChange(VALRIVIA.Framework.UI.Forms.Control.ProcessState.Complete)
+        ' Both Succeeded and Faulted are raised from the background thread.
+        OnProcessStateChange(VALRIVIA.Framework.UI.Forms.Control.ProcessState.Succeeded)
       Catch ex As Exception
-        OnProcessStateChange(VALRIVIA.Framework.UI.Forms.Control.ProcessState.Abort, ex)
+        OnProcessStateChange(VALRIVIA.Framework.UI.Forms.Control.ProcessState.Faulted, ex)
       End Try
     End Sub
 #End Region
