@@ -20,8 +20,9 @@ namespace VALRIVIA.Framework.Util
 
             foreach (string portName in System.IO.Ports.SerialPort.GetPortNames())
             {
-                // Assumes every name is "COM" plus a number; any other name makes int.Parse throw.
-                int portNo = int.Parse(portName.Replace("COM", "")); ;
+                // Only names of "COM" plus a number are ports here; Mono on Linux also lists /dev/tty* names.
+                int portNo;
+                if (!int.TryParse(portName.Replace("COM", ""), out portNo)) continue;
                 // The sorted list orders ports by number, so COM10 comes after COM2; a repeated
                 // number makes Add throw.
                 temp.Add(portNo, portName);
