@@ -119,8 +119,8 @@ Public Class ChildWindow
         ' is cancelled and retried until that thread ends.
         If _threadDraw IsNot Nothing AndAlso _threadDraw.Join(0) = False Then
             e.Cancel = True
-            ' Exposed through ThreadStopWaiting; this class never stops the thread itself, so the
-            ' close completes only after the thread ends on its own.
+            ' Exposed through ThreadStopWaiting; the close completes once the stopped thread ends.
+            [Stop]()
             _threadStopWaiting = True
             ' Captured so the retry can close the MDI parent when the parent was the one closing.
             Dim reason As CloseReason = e.CloseReason

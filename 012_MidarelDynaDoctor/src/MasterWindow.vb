@@ -639,6 +639,8 @@ Partial Public Class MasterWindow
                 _combineDialog.CombineErrorMessageID = 3505
                 _combineDialog.UseExtensions.AddRange(GetCombinatableExtensions())
                 _combineDialog.UseFileFilter = GetCombinatableFileFilter()
+                _combineDialog.CombineFileType = FileType.DynaDoctorData
+                _combineDialog.CombineFileVersion = Parameter.RecordSetting.FileVersion
                 _combineDialog.UseToolBar = False
                 _combineDialog.ShowDialog(Me)
             End Using

@@ -31,6 +31,9 @@ Partial Public NotInheritable Class OpenRecordDialog
         End Using
 
         Me._historiesCache(fileName) = New Entity.FileRecognizedHistory With {.FilePath = fileName, .FileType = type}
+        ' The designer disables the comment; only the Edit mode lets it be written back.
+        Me.CommentTextBox.Enabled = Me._editable
+        Me.CommentTextBox.ReadOnly = Not Me._editable
     End Sub
 
     ''' <summary>

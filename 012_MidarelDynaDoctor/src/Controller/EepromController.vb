@@ -41,7 +41,7 @@ Namespace Controller
             ' is reported and the thread still ends.
             Try
 
-                OnProcessStateChange(VALRIVIA.Framework.UI.Forms.Control.ProcessState.Execute)
+                OnProcessStateChange(VALRIVIA.Framework.UI.Forms.Control.ProcessState.Running)
 
                 ' 空コマンド待ち
                 Dim frames = WaitCycleFrames()
@@ -71,7 +71,7 @@ Namespace Controller
 
             Catch ex As Threading.ThreadAbortException
                 ' AbortExceptionが発生する時は、コマンドをキャンセルしたときなので中断ステータスを設定
-                OnProcessStateChange(VALRIVIA.Framework.UI.Forms.Control.ProcessState.Abort)
+                OnProcessStateChange(VALRIVIA.Framework.UI.Forms.Control.ProcessState.Aborted)
             Catch ex As Exception
                 OnProcessStateChange(VALRIVIA.Framework.UI.Forms.Control.ProcessState.Fault, ex)
             End Try

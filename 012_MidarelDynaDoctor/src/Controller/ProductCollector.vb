@@ -53,7 +53,7 @@ Namespace Controller
             ' ms.
             Try
 
-                OnProcessStateChange(VALRIVIA.Framework.UI.Forms.Control.ProcessState.Execute)
+                OnProcessStateChange(VALRIVIA.Framework.UI.Forms.Control.ProcessState.Running)
 
                 ' 送信制御
                 Dim controller = New SendDataPreserver(SerialSetting.CommunicationFormat, _uart.SendDataQueue, _scrutineer.BufferPool)
@@ -79,7 +79,7 @@ Namespace Controller
 
             Catch ex As Threading.ThreadAbortException
                 ' AbortExceptionが発生する時は、コマンドをキャンセルしたときなので中断ステータスを設定
-                OnProcessStateChange(VALRIVIA.Framework.UI.Forms.Control.ProcessState.Abort)
+                OnProcessStateChange(VALRIVIA.Framework.UI.Forms.Control.ProcessState.Aborted)
             Catch ex As Exception
                 OnProcessStateChange(VALRIVIA.Framework.UI.Forms.Control.ProcessState.Fault, ex)
             End Try
