@@ -601,6 +601,14 @@ Partial Public NotInheritable Class ReportProjectDialog
 
         'グラフ定義リスト
         _graphItems = New GraphItemCollection
+        ' The designer leaves these combo boxes empty: the outdoor combination (1 to OutdoorMaxCount),
+        ' the model type (0 cool and heat, 1 cool only, 2 heat only) and the supported refrigerants.
+        For Each target In {New With {.Box = CombinationComboBox, .Values = Enumerable.Range(1, OutdoorMaxCount)}, New With {.Box = ModelTypeComboBox, .Values = Enumerable.Range(0, 3)}}
+            target.Box.DisplayMember = "Key"
+            target.Box.ValueMember = "Value"
+            target.Box.DataSource = target.Values.Select(Function(n) New KeyValuePair(Of String, Integer)(n.ToString(), n)).ToList()
+        Next
+        RefrigerantComboBox.Items.AddRange(New Object() {"R410A", "R32", "R22"})
         ' コンボボックスの基本設定
         SetComboBoxItem()
         ' 基本表示としてテスト後の内容
