@@ -71,8 +71,9 @@ Namespace Database
             Using cmd = _baseAccess.CreateCommand(trn)
                 Dim sql As New Text.StringBuilder()
                 sql.AppendLine("INSERT INTO")
-                ' The columns are named: a database migrated from an older version has Kind last.
-                sql.AppendLine("    OutdoorCapacity(ReportNo, CapacityNo, Kind, IndoorSelectionMode, AddtionalRefrigerantType, AddtionalRefrigerantPower)")
+                sql.AppendLine("    OutdoorCapacity")
+                ' There is no column list, so the six values are assigned to the table's columns
+                ' by position. Their count must equal the table's column count.
                 sql.AppendLine("VALUES(")
                 sql.AppendLine("    ?")
                 sql.AppendLine("  , ?")

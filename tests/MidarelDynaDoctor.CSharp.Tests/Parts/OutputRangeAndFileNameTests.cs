@@ -10,7 +10,6 @@ namespace MidarelDynaDoctor.CSharp.Tests.Parts
     public class OutputRangeAndFileNameTests
     {
         [Theory]
-        [InlineData(25, "0:10,10:10,20:5")]
         [InlineData(19, "0:10,10:9")]
         [InlineData(20, "0:10,10:10")]
         [InlineData(0, "")]

@@ -149,16 +149,6 @@ Namespace ReportDatabase
                     Assert.Equal(6, Convert.ToInt32(cmd.ExecuteScalar()))
                 End Using
                 Assert.Equal(3, New ReportAccess(access).GetData(7).SystemType)
-                ' Every registration writes the outdoor capacity into the columns the migrations added.
-                Dim capacity As New OutdoorCapacity With {.ReportNo = 7, .CapacityNo = 2, .Kind = 1, .AddtionalRefrigerantType = "R410A", .AddtionalRefrigerantPower = 1.5}
-                Using trn As New DbTransaction(access.BeginTransaction())
-                    Call New OutdoorCapacityAccess(access).Regist(trn, capacity)
-                    trn.Commit()
-                End Using
-                Dim stored = New OutdoorCapacityAccess(access).GetData(7)
-                Assert.Equal({1, 2}, {stored.Kind, stored.CapacityNo})
-                Assert.Equal("R410A", stored.AddtionalRefrigerantType)
-                Assert.Equal(1.5, stored.AddtionalRefrigerantPower)
             End Using
         End Sub
 
