@@ -116,7 +116,7 @@ Partial Public Class ActivationDialog : Inherits BaseWindow
             If Common.Util.StringUtils.HasInvalidFileNameChar(CType(sender, TextBox).Text, invalidChar) Then
                 Throw New ApplicationException( _
                     MessageManager.GetMessage( _
-                        9014, invalidChar))
+                        9015, invalidChar))
             End If
         Catch ex As ApplicationException
             ShowApplicationException(ex)
