@@ -37,8 +37,8 @@ Namespace ShippedData
             For Each key In {"Initial", "Command", "Retrieve", "ChartTemplate", "SheetTemplate", "Database"}
                 Assert.True(IO.File.Exists(PlainPath(value(key))), key)
             Next
-            ' No licence ships: every equipment and report button stays locked.
-            Assert.False(IO.File.Exists(PlainPath(value("LicenseKey"))))
+            ' The licence resource ships locked: every equipment and report button stays locked.
+            Assert.False(Activation.LicenseResource.Read(PlainPath(value("LicenseKey"))).Disabled)
             Assert.Equal("Parameter.xml", value("Parameter"))
             Assert.Equal(1000, Integer.Parse(value("TransmissionInterval"), NumberStyles.None))
             Assert.EndsWith("/" & value("Database"), String.Format(value("ConnectionString"), "docs"))

@@ -21,7 +21,7 @@ Namespace Program
             Try
                 domain.DoCallBack(AddressOf OpenMasterWindow)
 
-                ' No licence ships: no days remain and the user menu stays locked.
+                ' The shipped licence is refused: no days remain and the user menu stays locked.
                 Assert.Equal(0, domain.GetData("RemainDays"))
                 Assert.Equal(False, domain.GetData("UserMenuEnabled"))
                 Assert.Contains("FileToolStripMenuItem", CStr(domain.GetData("Menus")).Split(","c))
