@@ -21,12 +21,17 @@ Partial Public NotInheritable Class OpenRecordDialog
         Using stream As DataFileStream = OpenDataStream(type, fileName, FileAccess.Read)
             Dim header As AbstractFileHeader = ReadHeader(stream, type)
             Me.CommentTextBox.Text = If(header Is Nothing, String.Empty, CStr(CObj(header).Comment).TrimEnd(ChrW(0), " "c))
-            Me.DataCountTextBox.Text = stream.GetRecordCount().ToString()
+            Dim count As Integer = stream.GetRecordCount()
+            Me.DataCountTextBox.Text = count.ToString()
 
             Dim startDate As DateTime
             Dim finalDate As DateTime
             If stream.GetRange(startDate, finalDate) Then
                 Me.CreateDateTimePicker.Value = startDate
+                ' The header holds no interval, so the mean spacing of the records shows the largest
+                ' interval it reaches (half a second is allowed for the unit's timing).
+                Dim spacing As Double = (finalDate - startDate).TotalSeconds / Math.Max(count - 1, 1)
+                Me.DataSamplingComboBox.SelectedValue = [Enum].GetValues(GetType(Interval)).Cast(Of Integer)().Where(Function(value) value <= spacing + 0.5).Max()
             End If
         End Using
 
@@ -53,10 +58,16 @@ Partial Public NotInheritable Class OpenRecordDialog
             If header Is Nothing Then
                 Throw New ApplicationException(MyBase.MessageManager.GetMessage(MessageID.M407))
             End If
-            ' Only the comment changes; the other header values are written back as read.
+            ' Only the comment changes; the other header values are written back as read. The header
+            ' length follows the comment, so the data behind it is read first and written back after it.
+            stream.Seek(0, SeekMode.DataStart)
+            Dim data(CInt(stream.Length - stream.Position) - 1) As Byte
+            stream.Read(data, 0, data.Length)
             CObj(header).Comment = Me.CommentTextBox.Text
             stream.Seek(0, SeekMode.Begin)
             stream.Write(header)
+            stream.Write(data, 0, data.Length)
+            stream.SetLength(stream.Position)
         End Using
     End Sub
 

@@ -112,6 +112,10 @@ Public NotInheritable Class OpenRecordDialog : Inherits BaseWindow
             Me.MessageToolStripStatusLabel.Text = MyBase.MessageManager.GetMessage(406)
         End If
 
+        ' The intervals are filled as the Save dialog fills them: the Interval values with messages 223 to 231.
+        Me.DataSamplingComboBox.DisplayMember = "Value"
+        Me.DataSamplingComboBox.ValueMember = "Key"
+        Me.DataSamplingComboBox.DataSource = [Enum].GetValues(GetType(Interval)).Cast(Of Integer)().Distinct().Select(Function(value, index) New KeyValuePair(Of Integer, String)(value, MyBase.MessageManager.GetMessage(223 + index))).ToArray()
 
         ' OK starts disabled. It is enabled only through FileNameTextBox_TextChanged once the name
         ' is non-empty.

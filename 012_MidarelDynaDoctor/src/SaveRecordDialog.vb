@@ -82,6 +82,10 @@ Public NotInheritable Class SaveRecordDialog
     ''' </summary>
     Protected Overrides Sub Initialize()
         MyBase.Initialize()
+        ' The intervals are the Interval values in order, shown by messages 223 to 231 as the status bar shows them.
+        DataSamplingComboBox.DisplayMember = "Value"
+        DataSamplingComboBox.ValueMember = "Key"
+        DataSamplingComboBox.DataSource = [Enum].GetValues(GetType(Interval)).Cast(Of Integer)().Distinct().Select(Function(value, index) New KeyValuePair(Of Integer, String)(value, MessageManager.GetMessage(223 + index))).ToArray()
         ' Stored as Int32 to mirror SetValues, which turns the selected value back into an
         ' Interval with CInt and CType.
         DataSamplingComboBox.SelectedValue = Convert.ToInt32(Parameter.RecordSetting.Interval)

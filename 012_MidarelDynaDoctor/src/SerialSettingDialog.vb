@@ -37,6 +37,14 @@ Partial Public NotInheritable Class SerialSettingDialog
         ' SelectedValue can only match once the items exist.
         PortComboBox.DataSource = SerialUtils.GetPorts
         PortComboBox.SelectedValue = CType(Parameter.SerialSetting, SerialSetting).PortNo
+        ' The cycles are the Cycle values that carry a ValueAttribute, shown by its text; None (0h) is left
+        ' out, as RecordController would start a new file on every pass with it.
+        CycleComboBox.DisplayMember = "Value"
+        CycleComboBox.ValueMember = "Key"
+        CycleComboBox.DataSource = (From field In GetType(Cycle).GetFields()
+                                    From text In field.GetCustomAttributes(GetType(VALRIVIA.Framework.Attribute.ValueAttribute), False).Cast(Of VALRIVIA.Framework.Attribute.ValueAttribute)()
+                                    Where CInt(field.GetValue(Nothing)) <> Cycle.None
+                                    Select New KeyValuePair(Of Integer, String)(CInt(field.GetValue(Nothing)), text.Value)).ToArray()
         CycleComboBox.SelectedValue = Convert.ToInt32(Parameter.RecordSetting.Cycle)
     End Sub
 

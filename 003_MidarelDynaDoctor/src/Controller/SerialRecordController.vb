@@ -5,6 +5,11 @@ Namespace Controller
 	Public Class SerialRecordController
 		Inherits RecordController
 
+		''' <summary>
+		''' 最後に保存したフレームの時刻
+		''' </summary>
+		Private _lastFrameTime As DateTime = DateTime.MinValue
+
 		Friend Sub New()
 		End Sub
 
@@ -12,19 +17,17 @@ Namespace Controller
 		''' フレームを保存する
 		''' </summary>
 		Protected Overrides Sub SaveFrame()
-			Dim ptr As Integer
 			SyncLock BufferPool.Frame
-				' Count before the loop, to tell whether any frame was saved.
-				ptr = _saveRecordCount
+				' The pool stays whole for the live windows, so frames already saved are skipped by their time.
 				For Each Frame As Entity.Buffer.FrameBuffer In BufferPool.GetOneCycleFrames
+					If Frame.Time <= _lastFrameTime Then Continue For
 
 					WriteStream.Write(Frame)
 
 					History.AddHistory(Frame.Clone)
 					_saveRecordCount += 1
+					_lastFrameTime = Frame.Time
 				Next
-				' Clear only when at least one frame was saved; otherwise the buffer stays.
-				If (ptr < _saveRecordCount) Then BufferPool.Frame.Clear()
 			End SyncLock
 		End Sub
 

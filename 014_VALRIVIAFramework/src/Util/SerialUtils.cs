@@ -18,7 +18,12 @@ namespace VALRIVIA.Framework.Util
         {
             SortedList<int, string> temp = new SortedList<int, string>();
 
-            foreach (string portName in System.IO.Ports.SerialPort.GetPortNames())
+            List<string> portNames = new List<string>(System.IO.Ports.SerialPort.GetPortNames());
+            // Mono opens "COM<n>" as a file in the working folder, so the COM<n> entries there are ports too.
+            if (Environment.OSVersion.Platform == PlatformID.Unix)
+                foreach (string path in System.IO.Directory.GetFiles(".", "COM*")) portNames.Add(System.IO.Path.GetFileName(path));
+
+            foreach (string portName in portNames)
             {
                 // Only names of "COM" plus a number are ports here; Mono on Linux also lists /dev/tty* names.
                 int portNo;
