@@ -105,8 +105,25 @@ Partial Public Class ChildWindow
     Protected Overridable Function CreateBitmap() As Bitmap Implements UI.Forms.Control.IPrintable.CreateBitmap
         Dim bmp As New Bitmap(Me.Width, Me.Height)
         Me.DrawToBitmap(bmp, New Rectangle(0, 0, Me.Width, Me.Height))
+        ' Mono's DrawToBitmap paints the control alone, not its children, so the shown child
+        ' controls are painted over it at their places in the window.
+        DrawChildren(Me, bmp)
         Return bmp
     End Function
+
+    ''' <summary>表示中の子コントロールを、背面から順に画面と同じ位置へ描きます。</summary>
+    Private Sub DrawChildren(ByVal parent As Control, ByVal bmp As Bitmap)
+        For i As Integer = parent.Controls.Count - 1 To 0 Step -1
+            Dim child As Control = parent.Controls(i)
+            If Not child.Visible Then Continue For
+            ' Client points are shifted by the frame and caption, as the derived windows place
+            ' their sheets and charts.
+            Dim p As Point = Me.PointToClient(parent.PointToScreen(child.Location))
+            p.Offset(SystemInformation.HorizontalResizeBorderThickness, SystemInformation.HorizontalResizeBorderThickness + SystemInformation.CaptionHeight)
+            child.DrawToBitmap(bmp, New Rectangle(p, child.Size))
+            DrawChildren(child, bmp)
+        Next
+    End Sub
 #End Region
 
 End Class

@@ -101,7 +101,7 @@ e As System.EventArgs) Handles PrinterSettingButton.Click
                     ' Setting Value raises ValueChanged, which writes the count back into the
                     ' settings.
                     CopiesNumericUpDown.Value = CType(_printerSettings.Copies, Integer)
-                    CopiesNumericUpDown.Maximum = _printerSettings.MaximumCopies
+                    CopiesNumericUpDown.Maximum = Math.Max(1, _printerSettings.MaximumCopies)
                 End If
             End Using
 
@@ -161,8 +161,9 @@ e As System.EventArgs) Handles PrinterSettingButton.Click
 
             'デフォルトのプリンタ名を設定
             PrinterNameLabel.Text = _printerSettings.PrinterName
-            ' This limits the copies box to what the printer reports it supports.
-            CopiesNumericUpDown.Maximum = _printerSettings.MaximumCopies
+            ' This limits the copies box to what the printer reports it supports (at least one copy
+            ' where it reports no maximum, as Mono does).
+            CopiesNumericUpDown.Maximum = Math.Max(1, _printerSettings.MaximumCopies)
         Else
             PrinterSettingButton.Enabled = False
             CopiesNumericUpDown.Enabled = False

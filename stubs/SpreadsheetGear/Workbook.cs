@@ -177,8 +177,11 @@ namespace SpreadsheetGear
         internal double RowHeight(int row)
         {
             var r = Sheet.GetRow(row);
-            if (r == null) return Sheet.DefaultRowHeightInPoints;
-            return r.ZeroHeight ? 0 : r.HeightInPoints;
+            if (r != null && r.ZeroHeight) return 0;
+            double height = r == null ? Sheet.DefaultRowHeightInPoints : r.HeightInPoints;
+            // A sheet that sets no row heights and no default reads as 0: its rows have the
+            // spreadsheet's standard height of 15 points.
+            return height > 0 ? height : 15;
         }
     }
 
