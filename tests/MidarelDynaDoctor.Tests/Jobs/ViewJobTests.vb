@@ -57,7 +57,7 @@ Namespace Jobs
                 If name = "MessageBoxForm" Then
                     rule = Sub(box)
                                Messages.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)))
-                               All(Of Button)(box).First(Function(b) b.Text = "OK" OrElse b.Text = "Yes").PerformClick()
+                               All(Of Button)(box).First(Function(b) {"OK", "Yes"}.Contains(b.Text.Replace("&", ""))).PerformClick()
                            End Sub
                 End If
                 If f.Visible AndAlso f.IsHandleCreated AndAlso (rule IsNot Nothing OrElse Answers.TryGetValue(name, rule)) AndAlso Answered.Add(f) Then
@@ -92,10 +92,10 @@ Namespace Jobs
             Return Application.OpenForms.OfType(Of MasterWindow)().Single()
         End Function
 
-        ''' <summary>A record of one outdoor frame: TD 65.5, frequency 42, mode HEAT, operation on, PMV 300, TO 25.5, 2 outdoor and 3 indoor units.</summary>
+        ''' <summary>A record of ten seconds of one outdoor frame: TD 65.5, frequency 42, mode HEAT, operation on, PMV 300, TO 25.5, 2 outdoor and 3 indoor units.</summary>
         Friend Function WriteRecord() As String
             Dim file = TempPath("run.ddw")
-            WriteDd5(file, Packet(New DateTime(2026, 3, 4, 10, 0, 0), 0, 0, 0, &H8F, 2, 0, 0, 0, 0, 0, 0, 42, 2, 1, &H2C, 1, 0, &HFF, 0, 2, 3))
+            WriteDd5(file, Enumerable.Range(0, 10).Select(Function(i) Packet(New DateTime(2026, 3, 4, 10, 0, i), 0, 0, 0, &H8F, 2, 0, 0, 0, 0, 0, 0, 42, 2, 1, &H2C, 1, 0, &HFF, 0, 2, 3)).ToArray())
             Return file
         End Function
 

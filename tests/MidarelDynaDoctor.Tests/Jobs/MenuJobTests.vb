@@ -1,0 +1,91 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Midarel.DynaDoctor.Tests.Controller.RecordFileFixture
+Imports Midarel.DynaDoctor.Tests.Jobs.ProgramSession
+Imports Xunit
+
+Namespace Jobs
+    ''' <summary>
+    ''' MasterWindow's menus that change the session: Help &gt; Version's hidden mode, Connect &gt; Select Type,
+    ''' File &gt; CSV Output.
+    ''' </summary>
+    Public Class MenuJobTests
+
+        ''' <summary>Help &gt; Version: the splash's hidden area is double-clicked and the password typed.</summary>
+        Private Shared Sub EnterPassword(ByVal window As MasterWindow, ByVal password As String)
+            Answers("SplashWindow") = Sub(f) GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {New MouseEventArgs(MouseButtons.Left, 2, 350, 50, 0)})
+            Answers("PasswordDialog") = Sub(f)
+                                            Find(Of TextBox)(f, "PasswordTextBox").Text = password
+                                            Find(Of Button)(f, "OkActionButton").PerformClick()
+                                        End Sub
+            Click(window, "HelpAboutToolStripMenuItem")
+        End Sub
+
+        <Fact>
+        Public Sub HelpVersion_RightPasswordGivesHiddenModeAndItsMenus_WrongOneChangesNothing()
+            RunInProgram(AddressOf HiddenMode)
+        End Sub
+        Private Shared Sub HiddenMode()
+            Dim window = OpenMaster()
+            Dim hiddenMenus = Function() {"MenuSwrtToolStripMenuItem", "MenuProductToolStripMenuItem", "FileCsvOutputToolStripMenuItem"}.Select(Function(n) MenuItem(window, n).Available)
+
+            EnterPassword(window, "dyna")
+            Assert.Equal(Permissions.Normal, window.Parameter.Permission)
+            Assert.Equal({False, False, False}, hiddenMenus())
+            EnterPassword(window, "DYNA")
+            Assert.Equal(Permissions.Hidden, window.Parameter.Permission)
+            Assert.Equal({True, True, True}, hiddenMenus())
+        End Sub
+
+        <Fact>
+        Public Sub SelectType_ClosesTheSessionAndReturnsToTheMenu()
+            RunInProgram(AddressOf SelectType)
+        End Sub
+        Private Shared Sub SelectType()
+            Dim window = OpenMaster()
+            Dim menu = Application.OpenForms.OfType(Of MenuWindow)().Single()
+            Assert.False(menu.Visible)
+
+            Click(window, "ConnectSelectTypeToolStripMenuItem")
+            Assert.True(window.IsDisposed)
+            Assert.True(menu.Visible)
+        End Sub
+
+        <Fact>
+        Public Sub CsvOutput_WritesTheRecordsValues()
+            RunInProgram(AddressOf CsvOutput)
+        End Sub
+        Private Shared Sub CsvOutput()
+            Dim window = OpenMaster()
+            Dim record = WriteRecord()
+            Browse(window, record)
+            EnterPassword(window, "DYNA")
+
+            Dim folder = Path.GetDirectoryName(TempPath("csv"))
+            Answers("DialogForm") = Sub(f)
+                                        Dim tree = All(Of TreeView)(f).Single()
+                                        DirectCast(tree.GetType().GetField("parentDialog", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(tree), FolderBrowserDialog).SelectedPath = folder
+                                        Find(Of Button)(f, "OK").PerformClick()
+                                    End Sub
+            Answers("CsvOutputDialog") = Sub(f)
+                                             Find(Of Button)(f, "ReferenceButton").PerformClick()
+                                             Find(Of Button)(f, "OutputButton").PerformClick()
+                                             ' The dialog is closed once the output's end is reported.
+                                             Dim timer As New Timer With {.Interval = 100, .Enabled = True}
+                                             AddHandler timer.Tick, Sub()
+                                                                        If Messages.Count < 2 Then Return
+                                                                        timer.Dispose()
+                                                                        f.Close()
+                                                                    End Sub
+                                         End Sub
+            Click(window, "FileCsvOutputToolStripMenuItem")
+
+            ' One file for the one outdoor unit the Csv file has a section for; its first row holds the record's first frame.
+            Dim csv = Directory.GetFiles(folder).Single()
+            Assert.Equal("run__OU1.csv", Path.GetFileName(csv))
+            Assert.Equal({"TD", "TS", "Pd", "Ps", "Frequency", "65.5", "0.0", "0.00", "0.00", "42"}, IO.File.ReadLines(csv).Take(2).SelectMany(Function(l) l.Split(","c).Skip(1)))
+        End Sub
+
+    End Class
+End Namespace
