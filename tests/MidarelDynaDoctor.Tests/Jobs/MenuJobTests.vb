@@ -81,10 +81,9 @@ Namespace Jobs
                                          End Sub
             Click(window, "FileCsvOutputToolStripMenuItem")
 
-            ' One file for the one outdoor unit the Csv file has a section for; its first row holds the record's first frame.
-            Dim csv = Directory.GetFiles(folder).Single()
-            Assert.Equal("run__OU1.csv", Path.GetFileName(csv))
-            Assert.Equal({"TD", "TS", "Pd", "Ps", "Frequency", "65.5", "0.0", "0.00", "0.00", "42"}, IO.File.ReadLines(csv).Take(2).SelectMany(Function(l) l.Split(","c).Skip(1)))
+            ' One file a unit the Csv file has a section for; the row after the names holds the record's first frame.
+            Dim rows = Directory.GetFiles(folder).OrderBy(Function(f) f).Select(Function(f) Path.GetFileName(f) & ":" & IO.File.ReadLines(f).ElementAt(1).Split({","c}, 2)(1))
+            Assert.Equal({"run__IU1.csv:23.2,0.0,0.0,FAN", "run__OU1.csv:65.5,0.0,0.00,0.00,42"}, rows)
         End Sub
 
     End Class
