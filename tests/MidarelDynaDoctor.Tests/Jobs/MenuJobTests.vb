@@ -1,6 +1,11 @@
 Imports System.IO
 Imports System.Reflection
+Imports System.Threading
 Imports System.Windows.Forms
+Imports Midarel.DynaDoctor.Controller
+Imports Midarel.DynaDoctor.Entity.Buffer
+Imports Midarel.DynaDoctor.Measurement
+Imports Midarel.DynaDoctor.Tests.Controller.FrameFixture
 Imports Midarel.DynaDoctor.Tests.Controller.RecordFileFixture
 Imports Midarel.DynaDoctor.Tests.Jobs.ProgramSession
 Imports Xunit
@@ -8,7 +13,7 @@ Imports Xunit
 Namespace Jobs
     ''' <summary>
     ''' MasterWindow's menus that change the session: Help &gt; Version's hidden mode, Connect &gt; Select Type,
-    ''' File &gt; CSV Output.
+    ''' File &gt; CSV Output, Menu &gt; Outdoor/Indoor Serial.
     ''' </summary>
     Public Class MenuJobTests
 
@@ -72,7 +77,7 @@ Namespace Jobs
                                              Find(Of Button)(f, "ReferenceButton").PerformClick()
                                              Find(Of Button)(f, "OutputButton").PerformClick()
                                              ' The dialog is closed once the output's end is reported.
-                                             Dim timer As New Timer With {.Interval = 100, .Enabled = True}
+                                             Dim timer As New Windows.Forms.Timer With {.Interval = 100, .Enabled = True}
                                              AddHandler timer.Tick, Sub()
                                                                         If Messages.Count < 2 Then Return
                                                                         timer.Dispose()
@@ -84,6 +89,39 @@ Namespace Jobs
             ' One file a unit the Csv file has a section for; the row after the names holds the record's first frame.
             Dim rows = Directory.GetFiles(folder).OrderBy(Function(f) f).Select(Function(f) Path.GetFileName(f) & ":" & IO.File.ReadLines(f).ElementAt(1).Split({","c}, 2)(1))
             Assert.Equal({"run__IU1.csv:23.2,0.0,0.0,FAN", "run__OU1.csv:65.5,0.0,0.00,0.00,42"}, rows)
+        End Sub
+
+        <Fact>
+        Public Sub OutdoorIndoorSerial_CollectsEachUnitsFrameAtItsAddress()
+            RunInProgram(AddressOf ProductSerial)
+        End Sub
+        Private Shared Sub ProductSerial()
+            Dim window = OpenMaster()
+            ' As MasterWindow.Start joins the port's queues and the scrutineer, whose pool the unit's answers reach.
+            Dim buffer As New QueuingBuffer()
+            Dim uart As New UartController(window.Parameter.SerialSetting) With {.ReceivedDataQueue = buffer.ReceivedData, .SendDataQueue = buffer.SendData}
+            Dim scrutineer = New ScrutineerFactory().GetScrutineer(window.Parameter.SerialSetting.CommunicationFormat, window.Parameter.SerialSetting.ScrutineerCapacity)
+            ' The unit answers by turns with the frames (command 96) of its 1 outdoor and 1 indoor unit, both at address 1.
+            Dim unit As New Thread(Sub()
+                                       For i = 0 To 200
+                                           Dim frame = If(i Mod 2 = 0, Packet(DateTime.Now, 96, &H11, 0, 0, 1, 1, 1, &H5A), Packet(DateTime.Now, 96, &H22, 8, 0, 0, 1, 1, &HB6, 0, 0, 0, 1))
+                                           SyncLock scrutineer.BufferPool.Frame
+                                               scrutineer.BufferPool.Frame.Add(frame)
+                                           End SyncLock
+                                           Thread.Sleep(400)
+                                       Next
+                                   End Sub) With {.IsBackground = True}
+            unit.Start()
+
+            ' Tool &gt; Outdoor/Indoor Data Collection of ProductInformationDialog.
+            Dim file = TempPath("product.dat")
+            Using dialog As New EepromProgressDialog With {.CollectMode = CollectMode.Product, .FilePath = file, .Parameter = window.Parameter, .UartController = uart, .Scrutineer = scrutineer}
+                Assert.Equal(DialogResult.OK, dialog.ShowDialog(window))
+            End Using
+            ' The outdoor unit's slot is first, the indoor units' follow the four outdoor slots.
+            Dim data = New Documents.InfoFile().Read(file)
+            Assert.Equal(Of Byte)({&H11, &H5A, &H22, &HB6}, {data(0), data(6), data(512), data(518)})
+            Assert.NotEmpty(buffer.SendData)
         End Sub
 
     End Class
