@@ -128,7 +128,7 @@ Namespace Jobs
 
         Friend Function MenuItem(ByVal window As Form, ByVal name As String) As ToolStripItem
             Dim items As IEnumerable(Of ToolStripItem) = window.MainMenuStrip.Items.Cast(Of ToolStripItem)()
-            While Not items.Any(Function(i) i.Name = name)
+            While items.Any() AndAlso Not items.Any(Function(i) i.Name = name)
                 items = items.OfType(Of ToolStripMenuItem)().SelectMany(Function(i) i.DropDownItems.Cast(Of ToolStripItem)())
             End While
             Return items.First(Function(i) i.Name = name)
@@ -144,9 +144,10 @@ Namespace Jobs
             Return If(controls.FirstOrDefault(Function(c) c.Name = key), controls.First(Function(c) c.Text = key))
         End Function
 
-        Friend Function Column(ByVal window As Form, ByVal sheet As String, Optional ByVal col As Integer = 0) As String()
+        ''' <summary>The texts of a sheet's first column.</summary>
+        Friend Function Column(ByVal window As Form, ByVal sheet As String) As String()
             Dim s = Find(Of Sheet)(window, sheet)
-            Return Enumerable.Range(0, s.MaxRows).Select(Function(r) s.GetText(col, r)).ToArray()
+            Return Enumerable.Range(0, s.MaxRows).Select(Function(r) s.GetText(0, r)).ToArray()
         End Function
 
         ''' <summary>Lets the program work until the condition holds (at most 30 seconds).</summary>
