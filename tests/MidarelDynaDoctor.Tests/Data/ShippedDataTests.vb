@@ -52,6 +52,9 @@ Namespace ShippedData
             Dim parameter As New Parameter With {.Equipments = ReadEquipment()}
             Assert.Equal(2, parameter.GetConnectableEquipments(EquipmentType.Outdoor).Count())
             Assert.Equal(1, parameter.GetConnectableEquipments(EquipmentType.Indoor).Count())
+            ' One outdoor unit offers the renewal check (Menu > System).
+            Assert.Equal({"Outdoor A"}, parameter.GetConnectableEquipments(EquipmentType.Outdoor).OfType(Of ConnectableEquipmentEntity)().
+                                        Where(Function(e) e.AllowSystemRenewalCheck).Select(Function(e) e.Name))
             For Each equipment As ConnectableEquipmentEntity In parameter.Equipments.Equipment
                 ' As MenuWindow.SetValues selects it: every unit kind must offer a usable unit.
                 parameter.SystemUnit.No = equipment.No
@@ -99,6 +102,20 @@ Namespace ShippedData
                     Assert.All(items, Sub(item) Assert.NotEqual(Drawing.Point.Empty, item.Point))
                 Next
                 Assert.NotNull(layouts.GetLayout(equipment.Layout, LocalizedPath("Data/Layout.xml")))
+                If equipment.Type <> EquipmentType.Outdoor Then Continue For
+                ' The diagram's outdoor selector, the list data grids and the system data list.
+                Assert.Contains(indications.GetIndicationCollection(IndicationGroup.Monitor, "BaseData"), Function(i) i.Name = "OutdoorCountWithBackup")
+                For Each section In {"SystemDataOutdoorSubList", "SystemDataIndoorSubList1", "SystemDataIndoorSubList2", "SystemDataIndoorSubList3", "SystemDataIndoorMainList2",
+                                     "SystemDataOutdoorSubList2", "SystemDataOutdoorSubList3", "SystemDataOutdoorSubList4", "SystemDataOutdoorSubList5", "SystemDataOutdoorSubList6",
+                                     "SystemControlReleaseProtection"}
+                    Assert.NotEmpty(indications.GetIndicationCollection(IndicationGroup.Grid, section))
+                Next
+                ' The indoor main lists take a row per indoor unit: one name, the quantities in its columns.
+                For Each section In {"SystemDataIndoorMainList", "SystemDataIndoorMainList2"}
+                    Dim items = indications.GetIndicationCollection(IndicationGroup.Grid, section)
+                    Assert.Single(items.Select(Function(i) i.Name).Distinct())
+                    Assert.Equal(Enumerable.Range(0, items.Count), items.Select(Function(i) i.Order))
+                Next
             Next
         End Sub
 
@@ -130,16 +147,15 @@ Namespace ShippedData
             analyzer.DrawingBuffer.Accumulate(New FrameBuffer(Date.Now, indoor))
 
             Dim indications = New IndicationManager().Read(LocalizedPath("Data/OutdoorA/Indication.xml"))
-            Dim shown = Function(section As String, name As String)
-                            Dim item = indications.GetEntityBySection(section).Items.First(Function(i) i.Name = name)
-                            Return String.Format(CultureInfo.InvariantCulture, item.Format, analyzer.Analyze(item.Address, item.Type, item.SubParameter))
-                        End Function
+            Dim shownItem = Function(item As IndicationItem) String.Format(CultureInfo.InvariantCulture, item.Format, analyzer.Analyze(item.Address, item.Type, item.SubParameter))
+            Dim shown = Function(section As String, name As String) shownItem(indications.GetEntityBySection(section).Items.First(Function(i) i.Name = name))
+            Dim indoor1 = indications.GetEntityBySection("SystemDataIndoorMainList").Items
             Assert.Equal("70.0", shown("SystemDataOutdoorList", "TD"))
             Assert.Equal("60", shown("SystemDataOutdoorList", "Frequency"))
             Assert.Equal("COOL", shown("SystemDataOutdoorList", "Mode"))
             Assert.Equal("E04", shown("SystemDataOutdoorList", "Check code"))
-            Assert.Equal("24.0", shown("SystemDataIndoorMainList", "TA"))
-            Assert.Equal("HEAT", shown("SystemDataIndoorMainList", "Mode"))
+            Assert.Equal("24.0", shownItem(indoor1(0)))
+            Assert.Equal("HEAT", shownItem(indoor1(6)))
             ' The mode names the defaults count with are the translated mode texts.
             Dim defaults = New DefaultsManager().Read(LocalizedPath("Data/Defaults.xml")).GetDefault(1)
             Assert.Equal({"FAN", "COOL", "HEAT"}, {defaults.FanModeName, defaults.CoolModeName, defaults.HeatModeName})
@@ -159,7 +175,10 @@ Namespace ShippedData
                 Assert.Equal(2, product.GetEntityBySection("UnitCount").Items.Count)
                 Assert.NotNull(product.GetEntityBySection("Outdoor"))
                 Assert.NotNull(product.GetEntityBySection("Indoor"))
-                Assert.NotEmpty(New XmlFileSerializer(Of CheckCodeCollection)().Deserialize(LocalizedPath("Data/" & folder & "/CheckCode.xml")))
+                Dim codes = New XmlFileSerializer(Of CheckCodeCollection)().Deserialize(LocalizedPath("Data/" & folder & "/CheckCode.xml"))
+                Assert.NotEmpty(codes)
+                ' The outdoor units' list shows an IPDU sheet for P20: one row per IPDU bit.
+                If folder <> "Indoor" Then Assert.Equal(3, codes.Single(Function(c) c.Ipdu.Items.Count > 0).Ipdu.Columns.Sum(Function(c) c.BitCount))
             Next
         End Sub
 
@@ -229,6 +248,8 @@ Namespace ShippedData
             Assert.NotEmpty(New RetrieveManager().Read(PlainPath("Data/Retrieve.xml")))
             Dim model = New ModelManager().Read(LocalizedPath("Data/Model.xml"))
             Assert.Equal(1, model.OutdoorModels.Single(Function(m) m.SystemType = 1).Groups.Single().No)
+            ' Outdoor B's model has two groups, so the capacity group dialog asks.
+            Assert.Equal({1, 2}, model.OutdoorModels.Single(Function(m) m.SystemType = 2).Groups.Select(Function(g) g.No))
         End Sub
 
         <Fact>
