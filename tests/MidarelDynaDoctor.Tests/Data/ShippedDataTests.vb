@@ -31,10 +31,11 @@ Namespace ShippedData
             Dim settings = ConfigurationManager.OpenMappedExeConfiguration(map, ConfigurationUserLevel.None).AppSettings.Settings
             Dim value = Function(key As String) settings(key).Value
 
-            For Each key In {"Equipment", "culture", "Defaults", "Model", "Layout", "Animation", "Template", "Csv", "Range", "TransmissionTemplateLanguage", "OutputGroup"}
+            For Each key In {"Equipment", "culture", "Defaults", "Model", "Layout", "Animation", "Csv", "Range", "TransmissionTemplateLanguage", "OutputGroup"}
                 Assert.True(IO.File.Exists(LocalizedPath(value(key))), key)
             Next
-            For Each key In {"Initial", "Command", "Retrieve", "ChartTemplate", "SheetTemplate", "Database"}
+            ' Template falls back to the plain path, which serves every language.
+            For Each key In {"Initial", "Command", "Retrieve", "ChartTemplate", "SheetTemplate", "Database", "Template"}
                 Assert.True(IO.File.Exists(PlainPath(value(key))), key)
             Next
             ' No licence ships: every equipment and report button stays locked.
@@ -74,6 +75,35 @@ Namespace ShippedData
                     Assert.True(IO.File.Exists(PlainPath(plain)), plain)
                 Next
             Next
+        End Sub
+
+        <Fact>
+        Public Sub Japanese_files_resolve_for_every_localized_setting_and_unit_file_and_hold_every_message()
+            Try
+                Preference.Language = "ja"
+                For Each relative In {"Data/Equipment.xml", "Data/Culture.xml", "Data/Defaults.xml", "Data/Model.xml", "Data/Layout.xml", "Data/Animation.xml",
+                                      "Data/Csv.xml", "Data/Range.xml", "Data/TransferLanguage.xml", "Data/OutputGroup.xml"}
+                    Assert.True(IO.File.Exists(LocalizeUtil.ConvertToLocalizePath(PlainPath(relative))), relative)
+                Next
+                Dim japanese = New EquipmentManager().Read(LocalizeUtil.ConvertToLocalizePath(PlainPath("Data/Equipment.xml")))
+                For Each equipment As ConnectableEquipmentEntity In japanese.Equipment
+                    For Each localized In {equipment.Indication, equipment.Translate, equipment.Eeprom, equipment.Product, equipment.Csv,
+                                           equipment.CheckCode, equipment.CheckSheet, equipment.Report, equipment.Display, equipment.Table,
+                                           Path.ChangeExtension(equipment.TransferInput, ".language.xml")}
+                        Assert.True(IO.File.Exists(LocalizeUtil.ConvertToLocalizePath(PlainPath(localized))), localized)
+                    Next
+                Next
+                ' The mode counts compare the translated mode texts with the defaults' names.
+                Dim translate As New KeyValueManager
+                translate.Load(LocalizeUtil.ConvertToLocalizePath(PlainPath("Data/Translate.xml")))
+                Dim defaults = New DefaultsManager().Read(LocalizeUtil.ConvertToLocalizePath(PlainPath("Data/Defaults.xml"))).GetDefault(1)
+                Assert.Equal({translate.GetValue("Mode", "0"), translate.GetValue("Mode", "1"), translate.GetValue("Mode", "2")},
+                             {defaults.FanModeName, defaults.CoolModeName, defaults.HeatModeName})
+                Dim messages = Function(path As String) New XmlFileSerializer(Of CultureEntity)().Deserialize(path).MessageResource.Items.Select(Function(i) i.Value)
+                Assert.Equal(messages(LocalizedPath("Data/Culture.xml")), messages(LocalizeUtil.ConvertToLocalizePath(PlainPath("Data/Culture.xml"), "ja")))
+            Finally
+                Preference.Language = "en"
+            End Try
         End Sub
 
         <Fact>

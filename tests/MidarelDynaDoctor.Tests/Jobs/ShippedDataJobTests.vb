@@ -5,8 +5,8 @@ Imports Xunit
 
 Namespace Jobs
     ''' <summary>
-    ''' Jobs that only the shipped data opens: the renewal menu of an equipment that allows it and the
-    ''' capacity group choice of a model with two groups. MasterWindow is opened behind the licence, in a
+    ''' Jobs that only the shipped data opens: the renewal menu of an equipment that allows it, the
+    ''' capacity group choice of a model with two groups and the Japanese language. MasterWindow is opened behind the licence, in a
     ''' domain that reads the program's settings, for the unit chosen as MenuWindow.SetValues chooses it.
     ''' </summary>
     Public Class ShippedDataJobTests
@@ -14,14 +14,22 @@ Namespace Jobs
         <Fact>
         Public Sub RenewalMenuOfOutdoorAMarksTheTypeLabel()
             Dim result = RunInProgram("Outdoor A", AddressOf ChooseRenewal)
-            Assert.Equal("True|Outdoor AR", result)
+            Assert.Equal("True|Outdoor AR|", result)
         End Sub
 
         <Fact>
         Public Sub CapacityGroupChosenAtStartIsTheUnitsGroup()
             ' Outdoor B's model has two groups: the dialog opens, its second row is clicked and OK pressed.
             Dim result = RunInProgram("Outdoor B", AddressOf ReadGroup)
-            Assert.Equal("True|2", result)
+            Assert.Equal("True|2|", result)
+        End Sub
+
+        <Fact>
+        Public Sub JapaneseChosenInTheLanguagesMenuShowsAfterARestart()
+            ' The menu is offered (hidden mode, both cultures ship), tells that the change waits for the next
+            ' start, and a window opened after the start's language step shows its Japanese text.
+            Dim result = RunInProgram("Outdoor A", AddressOf ChooseJapanese)
+            Assert.Equal("True|ja|お待ちください|The language changes at the next start.", result)
         End Sub
 
         Private Shared Sub ChooseRenewal()
@@ -30,6 +38,21 @@ Namespace Jobs
                                  FindItem(window, "MenuSystemRenewalToolStripMenuItem").PerformClick()
                                  Return system.Available & "|" & FindItem(window, "TypeToolStripStatusLabel").Text
                              End Function)
+        End Sub
+
+        Private Shared Sub ChooseJapanese()
+            OpenMasterWindow(Function(window)
+                                 Dim japanese = FindItem(window, "MenuLanguagesJapaneseToolStripMenuItem")
+                                 Dim offered = japanese.Available
+                                 japanese.PerformClick()
+                                 ' As Startup does when the menu closes and when the program starts again.
+                                 window.Parameter.Determine()
+                                 Preference.Language = window.Parameter.Language.Current
+                                 Using dialog As New WaitDialog()
+                                     dialog.Show()
+                                     Return offered & "|" & Preference.Language & "|" & dialog.Text
+                                 End Using
+                             End Function, Permissions.Hidden)
         End Sub
 
         Private Shared Sub ReadGroup()
@@ -44,8 +67,7 @@ Namespace Jobs
             Try
                 domain.SetData("Equipment", equipmentName)
                 domain.DoCallBack(job)
-                Assert.Equal("", domain.GetData("Errors"))
-                Return CStr(domain.GetData("Result"))
+                Return domain.GetData("Result") & "|" & domain.GetData("Errors")
             Finally
                 AppDomain.Unload(domain)
             End Try
@@ -53,11 +75,12 @@ Namespace Jobs
 
         ''' <summary>
         ''' Opens MasterWindow for the equipment named in the domain's data, answers the start-up dialogs as
-        ''' a user would (splash OK, capacity group: second row, port question: History) and stores what
-        ''' <paramref name="read"/> reads from the open window.
+        ''' a user would (splash OK, capacity group: second row, port question: History, message boxes:
+        ''' noted and closed) and stores what <paramref name="read"/> reads from the open window.
         ''' </summary>
-        Private Shared Sub OpenMasterWindow(read As Func(Of MasterWindow, String))
+        Private Shared Sub OpenMasterWindow(read As Func(Of MasterWindow, String), Optional permission As Permissions = Permissions.Normal)
             Dim parameter As Parameter = New Manager.ParameterManager().Read()
+            parameter.Permission = permission
             Preference.Language = parameter.Language.Current
             parameter.Equipments = New Manager.EquipmentManager().Read()
             Dim equipment = parameter.GetConnectableEquipments(EquipmentType.Outdoor).OfType(Of ConnectableEquipmentEntity)().
@@ -89,8 +112,8 @@ Namespace Jobs
                                              End Sub
                 AddHandler Application.Idle, answer
                 window.Show()
-                RemoveHandler Application.Idle, answer
                 AppDomain.CurrentDomain.SetData("Result", read(window))
+                RemoveHandler Application.Idle, answer
                 AppDomain.CurrentDomain.SetData("Errors", String.Join("|", errors))
                 window.Close()
             End Using
