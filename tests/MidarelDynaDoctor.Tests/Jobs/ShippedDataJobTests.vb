@@ -6,8 +6,9 @@ Imports Xunit
 Namespace Jobs
     ''' <summary>
     ''' Jobs that only the shipped data opens: the renewal menu of an equipment that allows it, the
-    ''' capacity group choice of a model with two groups and the Japanese language. MasterWindow is opened behind the licence, in a
-    ''' domain that reads the program's settings, for the unit chosen as MenuWindow.SetValues chooses it.
+    ''' capacity group choice of a model with two groups and the Japanese language. MasterWindow is
+    ''' opened behind the licence, in a domain that reads the program's settings, for the unit chosen
+    ''' as MenuWindow.SetValues chooses it.
     ''' </summary>
     Public Class ShippedDataJobTests
 
