@@ -337,6 +337,8 @@ Partial Public Class EepromInformationDialog
         ' Redraw is suspended on every sheet while values are filled, and resumed together at the
         ' end.
         sheets.Iterate(Sub(sheet) sheet.BeginUpdate())
+        ' The viewers add their rows to the sheets, so the rows of a file shown before are removed first.
+        sheets.Iterate(Sub(sheet) sheet.MaxRows = 0)
 
         'システム情報
         Dim systemInformationSheetView As New EepromViewer(SystemInformationSheet, _analyzer, _eepromBuffer, Nothing) With {.Section = "SystemInformation"}

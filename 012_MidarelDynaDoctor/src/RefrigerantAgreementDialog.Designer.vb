@@ -143,6 +143,7 @@ Partial Public NotInheritable Class RefrigerantAgreementDialog
         Me.CautionTextBox.Size = New System.Drawing.Size(463, 237)
         Me.CautionTextBox.TabIndex = 0
         Me.CautionTextBox.TabStop = False
+        Me.CautionTextBox.Text = resources.GetString("CautionTextBox.Text")
         '
         'RefrigerantAgreementDialog
         '

@@ -69,7 +69,8 @@ namespace OutdoorUnit
     /// fills nibbles 2k to 2k + 3. Page 0 is the outdoor unit, page 1 the indoor unit:
     /// 0-1 cycle counter, then page 0: 2-3 TD, 4-5 TS (0.1 degC), 6-7 Pd, 8-9 Ps (kPa), 10 compressor Hz,
     /// 11 mode 0-3, 12 on/off, 13-14 PMV pulses, 15 check code, 16-17 TO (0.1 degC), 18 outdoor and 19 indoor
-    /// unit count;
+    /// unit count, then the refrigerant check: 20 judgement (FF checking, 0 adequate, 1 shortage, 2 overcharge),
+    /// 21 liquid level (%), 22 shortage rate (%, signed), 23-24 refrigerant to add (0.1 kg);
     /// page 1: 2-3 TA, 4-5 TC1, 6-7 TC2, 8-9 TCJ (0.1 degC), 10 fan tap 0-4, 11 mode, 12 on/off,
     /// 13-14 PMV pulses, 15 check code, 16 connected (1). Pages 2 and 3 hold a ramp (byte k = 16p + k + cycle).
     /// The Indication files in 012_MidarelDynaDoctor/data name these addresses.
@@ -103,6 +104,9 @@ namespace OutdoorUnit
         // Test operation: on/off and a mode code set by the program (none: the mode follows the clock).
         private bool _running = true;
         private int? _mode;
+        // The refrigerant check runs for CheckSeconds from the start and from each switch-on, then judges.
+        private const int CheckSeconds = 30;
+        private DateTime _checkStart = DateTime.Now;
 
         public Unit(PseudoTerminal pty)
         {
@@ -175,6 +179,7 @@ namespace OutdoorUnit
                     Put16(data, 16, Wave(250, 50, t, 40));
                     data[18] = 1;
                     data[19] = 1;
+                    PutRefrigerantCheck(data, t);
                     break;
                 case 1:
                     Put16(data, 0, _cycle);
@@ -193,6 +198,17 @@ namespace OutdoorUnit
                     break;
             }
             return Frame(page, data);
+        }
+
+        private void PutRefrigerantCheck(byte[] data, double t)
+        {
+            // The shortage rate drifts slowly; the judgement follows it once the check has run long enough.
+            int shortage = Wave(5, 20, t, 600);
+            data[21] = (byte)(100 - shortage);
+            data[22] = (byte)(sbyte)shortage;
+            bool checking = !_running || (DateTime.Now - _checkStart).TotalSeconds < CheckSeconds;
+            data[20] = checking ? (byte)0xFF : (byte)(shortage > 10 ? 1 : shortage < -10 ? 2 : 0);
+            Put16(data, 23, checking || shortage <= 0 ? 0 : shortage * 3);
         }
 
         private static byte[] EepromFrame(int block)
@@ -296,6 +312,7 @@ namespace OutdoorUnit
             else if (address == TestOperationAddress)
             {
                 // data[0] target unit (FF all), data[1] 1 on, 2 off, 3 test, data[2] mode 1 cool, 2 heat, 3 dry, 4 fan.
+                if ((data[1] == 1 || data[1] == 3) && !_running) _checkStart = DateTime.Now;
                 if (data[1] == 1 || data[1] == 3) _running = true;
                 else if (data[1] == 2) _running = false;
                 int[] modes = { -1, 1, 2, 3, 0 };

@@ -503,6 +503,11 @@ Namespace Sheets
 		''' </summary>
 		Private Sub UpdateRound()
 			If _indicationCollection IsNot Nothing Then
+				' The rows of the round shown before are replaced, and its hidden columns shown again.
+				BaseSheets.MaxRows = 0
+				For column = 0 To BaseSheets.MaxColumns - 1
+					BaseSheets.Columns(column).Hidden = False
+				Next
 				SetItem(_indicationCollection, _pointer)
 				SetValue()
 			End If
