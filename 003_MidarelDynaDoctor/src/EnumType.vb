@@ -190,7 +190,6 @@ Public Enum OperatingMode
     CollectMode = Record
     RecordMode = Record
     Recording = Record
-    Online = Record
     Chart = Record
     Debug = Record
     Continuity = Record
@@ -202,6 +201,8 @@ Public Enum OperatingMode
     File = History
     ReplayMode = History
     Receive = History
+    ' GraphSettingDialog sets the record range of the horizontal axis in this mode, which GraphWindow applies to a replay.
+    Online = History
     RecallMode = History
     Reproduce = History
     Playback = History

@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public NotInheritable Class GraphSettingDialog
     Inherits Midarel.DynaDoctor.BaseWindow
 

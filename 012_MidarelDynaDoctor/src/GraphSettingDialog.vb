@@ -295,6 +295,17 @@ Public NotInheritable Class GraphSettingDialog
             Me.VerticalAxisComboBox.SelectedIndex = 0
         End If
 
+        ' The horizontal combo boxes offer Integer values, as SelectedValue is read: the record interval
+        ' with its display text, and the label unit.
+        Me.HorizontalIntervalValueComboBox.DisplayMember = "Key"
+        Me.HorizontalIntervalValueComboBox.ValueMember = "Value"
+        Me.HorizontalIntervalValueComboBox.DataSource = (From field In GetType(Interval).GetFields()
+                                                         From value In field.GetCustomAttributes(GetType(VALRIVIA.Framework.Attribute.ValueAttribute), False).Cast(Of VALRIVIA.Framework.Attribute.ValueAttribute)()
+                                                         Select New KeyValuePair(Of String, Integer)(value.Value, CInt(field.GetValue(Nothing)))).ToList()
+        Me.HorizontalUnitComboBox.DisplayMember = "Key"
+        Me.HorizontalUnitComboBox.ValueMember = "Value"
+        Me.HorizontalUnitComboBox.DataSource = {New KeyValuePair(Of String, Integer)(NameOf(DateTimeSteps.Second), DateTimeSteps.Second), New KeyValuePair(Of String, Integer)(NameOf(DateTimeSteps.Minute), DateTimeSteps.Minute)}
+
         'バリデーション範囲を設定
         Me.SetValidRange()
 

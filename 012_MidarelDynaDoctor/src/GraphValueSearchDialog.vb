@@ -79,6 +79,11 @@ Public NotInheritable Class GraphValueSearchDialog
         ' This makes SelectedValue the IndicationItem itself, which SearchPattern tests for.
         Me.GraphElementComboBox.ValueMember = "Value"
 
+        ' SearchPattern reads the chosen search type as an Integer SelectedValue.
+        Me.SearchForMaximumComboBox.DataSource = {New KeyValuePair(Of String, Integer)(NameOf(SearchValueType.Maximum), SearchValueType.Maximum), New KeyValuePair(Of String, Integer)(NameOf(SearchValueType.Minimum), SearchValueType.Minimum)}
+        Me.SearchForMaximumComboBox.DisplayMember = "Key"
+        Me.SearchForMaximumComboBox.ValueMember = "Value"
+
         Me.OkActionButton.Enabled = graphElemneList.Count <> 0
     End Sub
 

@@ -157,11 +157,9 @@ Public Class NavigateWindow
                 End If
                 ' バッファの解析、状態の更新
                 _scrollPosition = value
-                ' Unit status is only decoded from the buffer in Record mode.
-                If (RecordSetting.OperatingMode = OperatingMode.Record) Then
-                    SetStatusValue()
-                    ChangeDriveComment()
-                End If
+                ' Unit status is decoded from the frame at the new position, in replay as in Record mode.
+                SetStatusValue()
+                ChangeDriveComment()
             End If
             ' 子画面に位置を通知
             If _scrollPosition >= 0 Then
