@@ -37,5 +37,10 @@ Namespace Entity
                 Return _hiddenIndications
             End Get
         End Property
+
+        ''' <summary>GraphSettingDialog のグラフ要素コンボボックスに表示する名前</summary>
+        Public Overrides Function ToString() As String
+            Return Me.Name
+        End Function
     End Class
 End Namespace
