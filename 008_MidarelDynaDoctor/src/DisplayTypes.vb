@@ -51,14 +51,14 @@ Public Enum DisplayTypes
     DiagramCycle
 
     ''' <summary>
-    ''' 取込画面の表示種類
+    ''' 取込画面の表示種類(上の表示種類の別名)
     ''' </summary>
-    Graph
-    GraphList
-    GraphSingle
-    Diagram
-    Plot
-    HeatMap
-    WaveForm
-    Impulse
+    Graph = OutdoorGraph
+    GraphList = IceGraph
+    GraphSingle = OutdoorGraph
+    Diagram = RefrigerantCycle
+    Plot = SystemDataTable
+    HeatMap = IndoorOperation
+    WaveForm = DiagramCommunication
+    Impulse = DiagramCycle
 End Enum

@@ -157,7 +157,7 @@ Public NotInheritable Class ImportWindow
             Select Case RetrieveMode
                 Case RetrieveMode.Image
                     SetRetrieveTargetImage()
-                Case RetrieveMode.Value
+                Case RetrieveMode.Value, RetrieveMode.Grouping
                     SetRetrieveTargetValues()
             End Select
             Me.DialogResult = Windows.Forms.DialogResult.OK
@@ -187,7 +187,7 @@ Public NotInheritable Class ImportWindow
                 win = New GridWindow With {.SelectedTabPageIndex = 0}
             Case DisplayTypes.HeatMap
                 win = New GridWindow With {.SelectedTabPageIndex = 1}
-            Case DisplayTypes.Graph
+            Case DisplayTypes.Graph, DisplayTypes.GraphList
                 Dim gw As New GraphWindow With {.Setting = Me.GraphSetting}
                 gw.Text = Me.MessageManager.GetMessage(1101) 'グラフ
                 win = gw
