@@ -123,7 +123,9 @@ Namespace Report
         End Sub
 
         Private Shared Function Member(Of T)(target As Object, name As String) As T
-            Return CType(target.GetType().GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).GetValue(target), T)
+            Dim flags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
+            Dim p = target.GetType().GetProperty(name, flags)
+            Return CType(If(p IsNot Nothing, p.GetValue(target), target.GetType().GetField(name, flags).GetValue(target)), T)
         End Function
 
         Private Shared Function Invoke(target As Object, name As String, ParamArray args As Object()) As Object
@@ -149,6 +151,8 @@ Namespace Report
                              If display.Rows(row).Hidden Then Continue For
                              Invoke(window, "CheckImport", row)
                              Invoke(window, "ImportDisplay", row)
+                             ' The image kept for preview and print is drawn again from the row's data position, unseen.
+                             Member(Of Sheets.DisplayImportEditor)(window, "_displayImportEditor").GetCache(CType(row, DisplayTypes)).Image = Nothing
                              Assert.NotNull(Invoke(window, "GetImportImage", row))
                              opened.Add(CStr(AppDomain.CurrentDomain.GetData("child")))
                          Next
