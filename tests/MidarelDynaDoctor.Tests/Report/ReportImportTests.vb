@@ -69,7 +69,8 @@ Namespace Report
             parameter.SystemUnit.Type = equipment.Type
             parameter.SystemUnit.Use = True
             parameter.UpdateSelectedUnit()
-            parameter.SystemUnit.Group = If(New Manager.ModelManager().GetOutdoorGroupCount(equipment.No) = 1, New Manager.ModelManager().GetOutdoorSingleGroupNo(equipment.No), 0)
+            ' As the menu sets it: the model's one group, or the first group chosen in the capacity group dialog.
+            parameter.SystemUnit.Group = If(New Manager.ModelManager().GetOutdoorGroupCount(equipment.No) = 1, New Manager.ModelManager().GetOutdoorSingleGroupNo(equipment.No), 1)
 
             Dim file = TempPath("run.ddw")
             Dim t As New DateTime(2026, 12, 1, 9, 0, 0)
