@@ -25,11 +25,7 @@ Namespace Jobs
         End Sub
         Private Shared Sub ReportStart()
             ' Outdoor B's model has two groups: the second is clicked in the capacity group dialog.
-            Answers("CapacityGroupDialog") = Sub(f)
-                                                 Dim clicked As New GrapeCity.Win.ElTabelleSheet.CellNotifyEventArgs(GrapeCity.Win.ElTabelleSheet.CellNotifyEvents.SelectedIndexChanged, New GrapeCity.Win.ElTabelleSheet.Position(0, 1))
-                                                 GetType(CapacityGroupDialog).GetMethod("CapacityGroupSheet_CellSelectedIndexChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f.Controls.Find("CapacityGroupSheet", True).Single(), clicked})
-                                                 Find(Of Button)(f, "OkActionButton").PerformClick()
-                                             End Sub
+            AnswerCapacityGroup(1)
             Dim report = OpenReport(1)
             Assert.Equal({2, 2}, {report.Parameter.SystemUnit.No, report.Parameter.SystemUnit.Group})
             Assert.False(Application.OpenForms.OfType(Of MenuWindow)().Single().Visible)
