@@ -1,52 +1,66 @@
-Imports System.IO
 Imports System.Reflection
 Imports System.Windows.Forms
-Imports Midarel.DynaDoctor.Entity
 Imports Midarel.DynaDoctor.Tests.Controller.FrameFixture
 Imports Midarel.DynaDoctor.Tests.Controller.RecordFileFixture
 Imports Midarel.DynaDoctor.UI.Forms.Control
+Imports Steema.TeeChart.Styles
 Imports Xunit
 
 Namespace Jobs
     ''' <summary>
     ''' The Graph menu on a replayed record file, as a user reaches it: MasterWindow opens behind the licence
-    ''' (as MasterWindowTests opens it), File &gt; Browse loads the file, the Graph menu's item dialog is ticked
-    ''' and its window opens. The window runs in an application domain that reads the program's own settings file.
+    ''' (ProgramSession), File &gt; Browse loads the file, the Graph menu's item dialog is ticked and its window
+    ''' opens. The window runs in an application domain that reads the program's own settings file.
     ''' </summary>
     Public Class GraphJobTests
 
         <Fact>
         Public Sub OutdoorGraphDrawsEverySeriesWithinItsAxisAndTheRangeSettingLimitsTheRecords()
-            Dim result = Run("Outdoor")
-            Assert.Equal("", result("Errors"))
+            RunInProgram(AddressOf OutdoorGraph)
+        End Sub
+        Private Shared Sub OutdoorGraph()
+            Dim graph = OpenGraph("Outdoor")
             ' TD rises 70.0, 71.0, ... with each cycle; Pd is 2.80 MPa; every point lies within the left axis.
-            Assert.Equal("TD=70..73 TS=10..10 Pd=2.8..2.8 Ps=0.9..0.9 Frequency=60..60", result("Series"))
-            Assert.Equal("True", result("WithinAxis"))
+            Assert.Equal("TD=70..73 TS=10..10 Pd=2.8..2.8 Ps=0.9..0.9 Frequency=60..60", Ranges(graph))
+            Assert.True(WithinAxis(graph))
             ' The range setting takes records 3 to 4: the first two records are no longer drawn.
-            Assert.Equal("True,True,False", result("HiddenAfterRange"))
+            Dim td = Drawn(graph).First()
+            graph.GetType().GetMethod("GraphSettingToolStripMenuItem_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(graph, {Nothing, EventArgs.Empty})
+            Assert.Equal("True,True,False", String.Join(",", td.IsNull(0), td.IsNull(1), td.IsNull(2)))
+            Assert.Empty(Messages)
         End Sub
 
         <Fact>
         Public Sub IndoorGraphDrawsTheTickedUnitsTemperatures()
-            Dim result = Run("Temperatures")
-            Assert.Equal("", result("Errors"))
-            Assert.Equal("TA=25..25 TC1=12..12 TC2=10..10 TCJ=9..9", result("Series"))
-            Assert.Equal("True", result("WithinAxis"))
+            RunInProgram(AddressOf IndoorGraph)
+        End Sub
+        Private Shared Sub IndoorGraph()
+            Dim graph = OpenGraph("Temperatures")
+            Assert.Empty(Messages)
+            Assert.Equal("TA=25..25 TC1=12..12 TC2=10..10 TCJ=9..9", Ranges(graph))
+            Assert.True(WithinAxis(graph))
         End Sub
 
         <Fact>
         Public Sub StandardCompareOpensTheCompareWindowWithItsGridFilled()
-            Dim result = Run("Standard compare")
-            Assert.Equal("", result("Errors"))
-            Assert.Equal("GraphCompareWindow", result("Window"))
-            Assert.Equal("25.0|12.0|10.0|9.0", result("Grid"))
+            RunInProgram(AddressOf StandardCompare)
+        End Sub
+        Private Shared Sub StandardCompare()
+            Dim graph = OpenGraph("Standard compare")
+            Assert.Empty(Messages)
+            Assert.Equal("GraphCompareWindow", graph.GetType().Name)
+            Assert.Equal("25.0|12.0|10.0|9.0", String.Join("|", All(Of BaseSheet)(graph).Select(Function(g) String.Join("|", Enumerable.Range(0, g.MaxRows).Select(Function(r) g(0, r).Text)))))
         End Sub
 
-        ''' <summary>Four cycles of the outdoor page (TD 70.0 + cycle, TS 10.0, Pd 2800 kPa, Ps 900 kPa, 60 Hz, one indoor unit) and the indoor page.</summary>
-        Private Shared Function Run(ByVal job As String) As Dictionary(Of String, String)
+        ''' <summary>
+        ''' File &gt; Browse on four cycles of the outdoor page (TD 70.0 + cycle, TS 10.0, Pd 2800 kPa, Ps 900 kPa, 60 Hz,
+        ''' one indoor unit) and the indoor page, then the job's graph: each dialog is answered and OK pressed when it is
+        ''' enabled, else closed, so that the job goes on to its result.
+        ''' </summary>
+        Private Shared Function OpenGraph(ByVal job As String) As Form
             Dim file = TempPath("graph.ddw")
             Dim t As New DateTime(2026, 1, 5, 9, 0, 0)
-            Dim frames As New List(Of Buffer.FrameBuffer)
+            Dim frames As New List(Of Midarel.DynaDoctor.Entity.Buffer.FrameBuffer)
             For cycle As Integer = 0 To 3
                 Dim td = 700 + 10 * cycle
                 ' One cycle: the outdoor page, then the indoor page (the file reads them as one record).
@@ -55,104 +69,41 @@ Namespace Jobs
             Next
             WriteDd5(file, frames.ToArray())
 
-            Dim folder As String = AppDomain.CurrentDomain.BaseDirectory
-            Dim setup As New AppDomainSetup With {.ApplicationBase = folder,
-                                                  .ConfigurationFile = Path.Combine(folder, "MidarelDynaDoctor.exe.config")}
-            Dim domain As AppDomain = AppDomain.CreateDomain("program", Nothing, setup)
-            Try
-                domain.SetData("Job", job)
-                domain.SetData("File", file)
-                domain.DoCallBack(AddressOf OpenGraph)
-                Return {"Errors", "Series", "WithinAxis", "HiddenAfterRange", "Window", "Grid"}.ToDictionary(Function(k) k, Function(k) CStr(domain.GetData(k)))
-            Finally
-                AppDomain.Unload(domain)
-            End Try
-        End Function
-
-        Private Shared Sub OpenGraph()
-            Dim job = CStr(AppDomain.CurrentDomain.GetData("Job"))
-            Dim file = CStr(AppDomain.CurrentDomain.GetData("File"))
-            Dim parameter As Parameter = New Manager.ParameterManager().Read()
-            Preference.Language = parameter.Language.Current
-            parameter.Equipments = New Manager.EquipmentManager().Read()
-            ' MenuWindow.SetValues for the first outdoor unit on the menu.
-            Dim equipment As ConnectableEquipmentEntity = parameter.GetConnectableEquipments(EquipmentType.Outdoor).OfType(Of ConnectableEquipmentEntity)().First()
-            parameter.SystemUnit.No = equipment.No
-            parameter.SystemUnit.Type = equipment.Type
-            parameter.SystemUnit.Use = True
-            parameter.SerialSetting.BaudRate = equipment.BaudRate
-            parameter.SerialSetting.DataBits = equipment.DataBits
-            parameter.SerialSetting.Parity = equipment.Parity
-            parameter.SerialSetting.StopBits = equipment.StopBits
-            parameter.SerialSetting.CommunicationFormat = equipment.Format
-            parameter.RecordSetting.FileVersion = equipment.FileVersion
-            parameter.UpdateSelectedUnit()
-
-            Dim errors As New List(Of String)
-            Dim answered As New HashSet(Of Form)
-            Dim find = Function(f As Form, name As String) f.Controls.Find(name, True).First()
-            ' OK when it is enabled; else the dialog is closed, so that the job goes on to its result.
             Dim ok = Sub(f As Form)
-                         Dim button = DirectCast(find(f, "OkActionButton"), Button)
+                         Dim button = Find(Of Button)(f, "OkActionButton")
                          If button.Enabled Then button.PerformClick() Else f.Close()
                      End Sub
-            Dim invoke = Sub(target As Object, name As String) target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {Nothing, EventArgs.Empty})
-            Using window As New MasterWindow With {.Parameter = parameter}
-                ' Each dialog is answered once, as a user would answer it; an error box is recorded.
-                Dim answer As EventHandler = Sub(s, e)
-                                                 For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso answered.Add(x)).ToArray()
-                                                     If TypeOf f Is SplashWindow Then
-                                                         f.DialogResult = DialogResult.OK
-                                                     ElseIf TypeOf f Is UserActionDialog Then
-                                                         DirectCast(f, UserActionDialog).UserAction = UserAction.History
-                                                         f.DialogResult = DialogResult.OK
-                                                     ElseIf TypeOf f Is OpenRecordDialog Then
-                                                         f.GetType().GetMethod("GetFileInformation", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {file})
-                                                         find(f, "FileNameTextBox").Text = file
-                                                         ok(f)
-                                                     ElseIf TypeOf f Is GraphOutdoorItemDialog Then
-                                                         DirectCast(find(f, "HeaderSheet"), BaseSheet).SetValue(0, 0, True)
-                                                         ok(f)
-                                                     ElseIf TypeOf f Is GraphIndoorItemDialog Then
-                                                         DirectCast(find(f, "AllSelectButton"), Button).PerformClick()
-                                                         Dim contents = DirectCast(find(f, "ContentsSheet"), BaseSheet)
-                                                         contents.SetValue(0, Enumerable.Range(0, contents.MaxRows).First(Function(r) contents.RowHeaders(1, r).Caption = job), True)
-                                                         ok(f)
-                                                     ElseIf TypeOf f Is GraphSettingDialog Then
-                                                         DirectCast(find(f, "HorizontalBeginRecordNoNumericUpDown"), NumericUpDown).Value = 3
-                                                         ok(f)
-                                                     ElseIf f.GetType().Name = "MessageBoxForm" Then
-                                                         errors.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(f)))
-                                                         f.Close()
-                                                     End If
-                                                 Next
-                                             End Sub
-                AddHandler Application.Idle, answer
-                window.Show()
-                invoke(window, "FileBrowseToolStripMenuItem_Click")
-                invoke(window, If(job = "Outdoor", "GraphOutdoorToolStripMenuItem_Click", "GraphIndoorToolStripMenuItem_Click"))
+            Answers("GraphOutdoorItemDialog") = Sub(f)
+                                                    Find(Of BaseSheet)(f, "HeaderSheet").SetValue(0, 0, True)
+                                                    ok(f)
+                                                End Sub
+            Answers("GraphIndoorItemDialog") = Sub(f)
+                                                   Find(Of Button)(f, "AllSelectButton").PerformClick()
+                                                   Dim contents = Find(Of BaseSheet)(f, "ContentsSheet")
+                                                   contents.SetValue(0, Enumerable.Range(0, contents.MaxRows).First(Function(r) contents.RowHeaders(1, r).Caption = job), True)
+                                                   ok(f)
+                                               End Sub
+            Answers("GraphSettingDialog") = Sub(f)
+                                                Find(Of NumericUpDown)(f, "HorizontalBeginRecordNoNumericUpDown").Value = 3
+                                                ok(f)
+                                            End Sub
+            Dim window = OpenMaster()
+            Browse(window, file)
+            Click(window, If(job = "Outdoor", "GraphOutdoorToolStripMenuItem", "GraphIndoorToolStripMenuItem"))
+            Return window.MdiChildren.Last()
+        End Function
 
-                Dim graph = window.MdiChildren.Last()
-                AppDomain.CurrentDomain.SetData("Window", graph.GetType().Name)
-                Dim charts = Descendants(graph).OfType(Of BaseChart)().ToList()
-                Dim series = charts.SelectMany(Function(c) c.Series.Cast(Of Steema.TeeChart.Styles.Series)()).ToList()
-                AppDomain.CurrentDomain.SetData("Series", String.Join(" ", series.Select(Function(x) String.Format("{0}={1}..{2}", x.Title, x.YValues.Cast(Of Double)().Min(), x.YValues.Cast(Of Double)().Max()))))
-                AppDomain.CurrentDomain.SetData("WithinAxis", charts.All(Function(c) c.Series.Cast(Of Steema.TeeChart.Styles.Series)().All(
-                    Function(x) x.YValues.Cast(Of Double)().All(Function(v) c.Axes.Left.Minimum <= v AndAlso v <= c.Axes.Left.Maximum))).ToString())
-                AppDomain.CurrentDomain.SetData("Grid", String.Join("|", Descendants(graph).OfType(Of BaseSheet)().Select(Function(g) String.Join("|", Enumerable.Range(0, g.MaxRows).Select(Function(r) g(0, r).Text)))))
-                If job = "Outdoor" Then
-                    invoke(graph, "GraphSettingToolStripMenuItem_Click")
-                    Dim td = series.First()
-                    AppDomain.CurrentDomain.SetData("HiddenAfterRange", String.Join(",", td.IsNull(0), td.IsNull(1), td.IsNull(2)))
-                End If
-                RemoveHandler Application.Idle, answer
-                AppDomain.CurrentDomain.SetData("Errors", String.Join("|", errors))
-                window.Close()
-            End Using
-        End Sub
+        Private Shared Function Drawn(ByVal graph As Form) As IEnumerable(Of Series)
+            Return All(Of BaseChart)(graph).SelectMany(Function(c) c.Series.Cast(Of Series)())
+        End Function
 
-        Private Shared Function Descendants(ByVal parent As Control) As IEnumerable(Of Control)
-            Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c}.Concat(Descendants(c)))
+        ''' <summary>Each series' title with its lowest and highest value.</summary>
+        Private Shared Function Ranges(ByVal graph As Form) As String
+            Return String.Join(" ", Drawn(graph).Select(Function(x) String.Format("{0}={1}..{2}", x.Title, x.YValues.Cast(Of Double)().Min(), x.YValues.Cast(Of Double)().Max())))
+        End Function
+
+        Private Shared Function WithinAxis(ByVal graph As Form) As Boolean
+            Return All(Of BaseChart)(graph).All(Function(c) c.Series.Cast(Of Series)().All(Function(x) x.YValues.Cast(Of Double)().All(Function(v) c.Axes.Left.Minimum <= v AndAlso v <= c.Axes.Left.Maximum)))
         End Function
 
     End Class
