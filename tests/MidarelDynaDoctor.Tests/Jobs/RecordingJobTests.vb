@@ -21,7 +21,7 @@ Namespace Jobs
             Dim created As Boolean = Not IO.File.Exists("COM1")
             If created Then IO.File.WriteAllText("COM1", "")
             Try
-                Assert.Equal("COM1|1h,6h,12h,1d|1|TwelveHour", RunInProgram(AddressOf SetUp))
+                RunInProgram(AddressOf SetUp)
             Finally
                 If created Then IO.File.Delete("COM1")
             End Try
@@ -39,18 +39,13 @@ Namespace Jobs
                 port.SelectedValue = 1
                 cycle.SelectedIndex = 2
                 Find(Of Button)(dialog, "OkActionButton").PerformClick()
-                AppDomain.CurrentDomain.SetData("Result", String.Join("|", ports, cycles, parameter.SerialSetting.PortNo, parameter.RecordSetting.Cycle))
+                Assert.Equal("COM1|1h,6h,12h,1d|1|TwelveHour", String.Join("|", ports, cycles, parameter.SerialSetting.PortNo, parameter.RecordSetting.Cycle))
             End Using
         End Sub
 
         <Fact>
         Public Sub SavingAtTheChosenIntervalKeepsAboutOneRecordEachInterval()
-            Dim chosen = CStr(RunInProgram(AddressOf ChooseOneSecond)).Split("|"c)
-            Assert.Equal("0s,1s,5s,10s,30s,1m,2m,5m,10m", chosen(0))
-            Dim entity As New RecordEntity With {.FileName = TempPath("save.ddw"), .Interval = CType([Enum].Parse(GetType(Interval), chosen(1)), Interval)}
-            ' Four cycles a second for 3.5 seconds; the first record is due a second after the start.
-            Record(entity, 14, 250)
-            Assert.InRange(Read(entity.FileName, FileType.DD5).Count, 2, 4)
+            RunInProgram(AddressOf ChooseOneSecond)
         End Sub
 
         Private Shared Sub ChooseOneSecond()
@@ -63,8 +58,12 @@ Namespace Jobs
                 sampling.SelectedIndex = 1
                 Find(Of TextBox)(dialog, "FileNameTextBox").Text = "save.ddw"
                 Find(Of Button)(dialog, "OkActionButton").PerformClick()
-                AppDomain.CurrentDomain.SetData("Result", texts & "|" & parameter.RecordSetting.Interval.ToString())
+                Assert.Equal("0s,1s,5s,10s,30s,1m,2m,5m,10m", texts)
             End Using
+            Dim entity As New RecordEntity With {.FileName = TempPath("save.ddw"), .Interval = parameter.RecordSetting.Interval}
+            ' Four cycles a second for 3.5 seconds; the first record is due a second after the start.
+            Record(entity, 14, 250)
+            Assert.InRange(Read(entity.FileName, FileType.DD5).Count, 2, 4)
         End Sub
 
         <Fact>
@@ -86,7 +85,6 @@ Namespace Jobs
             Dim file = TempPath("edit.ddw")
             WriteDd5(file, Packet(t, 0, 1), Packet(t.AddSeconds(1), 0, 2), Packet(t.AddSeconds(2), 0, 3))
             RunInProgram(AddressOf EditComment, file)
-
             Assert.Equal({1, 2, 3}, Read(file, FileType.DD5).Select(Function(f) CInt(f.Value(2))))
             Using stream = CType((New FileStreamFactory).GetFileStream(FileType.DD5, 0, CommunicationFormat.Serial, file, FileMode.Open, FileAccess.Read, FileShare.Read), DataFileStream)
                 Dim header As New Dd5FileHeader
@@ -96,26 +94,17 @@ Namespace Jobs
         End Sub
 
         Private Shared Sub EditComment()
-            Dim file = CStr(AppDomain.CurrentDomain.GetData("Input"))
-            Dim done As Boolean = False
+            Dim file = Input()(0)
+            ' As the Browse button once the file is chosen; then the comment is typed and OK pressed.
+            Answers("OpenRecordDialog") = Sub(dialog)
+                                              GetType(OpenRecordDialog).GetMethod("GetFileInformation", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dialog, {file})
+                                              Find(Of TextBox)(dialog, "FileNameTextBox").Text = file
+                                              Find(Of TextBox)(dialog, "CommentTextBox").Text = "a comment longer than none"
+                                              Find(Of Button)(dialog, "OkActionButton").PerformClick()
+                                              dialog.Close()
+                                          End Sub
             Using dialog As New OpenRecordDialog With {.Parameter = ReadParameter()}
-                ' As the Browse button once the file is chosen; then the comment is typed and OK pressed. An error
-                ' box is closed, and the dialog with it.
-                Dim answer As EventHandler = Sub(s, e)
-                                                 For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToArray()
-                                                     box.Close()
-                                                 Next
-                                                 If done Then Return
-                                                 done = True
-                                                 GetType(OpenRecordDialog).GetMethod("GetFileInformation", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dialog, {file})
-                                                 Find(Of TextBox)(dialog, "FileNameTextBox").Text = file
-                                                 Find(Of TextBox)(dialog, "CommentTextBox").Text = "a comment longer than none"
-                                                 Find(Of Button)(dialog, "OkActionButton").PerformClick()
-                                                 dialog.Close()
-                                             End Sub
-                AddHandler Application.Idle, answer
                 dialog.ShowDialog(Nothing, True)
-                RemoveHandler Application.Idle, answer
             End Using
         End Sub
 
@@ -143,29 +132,6 @@ Namespace Jobs
                 recorder.ViewBuffer.Stream = Nothing
             End Try
         End Sub
-
-        ''' <summary>Runs the action in a domain that reads the program's settings file, as MasterWindowTests does.</summary>
-        Private Shared Function RunInProgram(ByVal action As CrossAppDomainDelegate, Optional ByVal input As Object = Nothing) As Object
-            Dim folder As String = AppDomain.CurrentDomain.BaseDirectory
-            Dim domain = AppDomain.CreateDomain("program", Nothing, New AppDomainSetup With {.ApplicationBase = folder, .ConfigurationFile = Path.Combine(folder, "MidarelDynaDoctor.exe.config")})
-            Try
-                domain.SetData("Input", input)
-                domain.DoCallBack(action)
-                Return domain.GetData("Result")
-            Finally
-                AppDomain.Unload(domain)
-            End Try
-        End Function
-
-        Private Shared Function ReadParameter() As Parameter
-            Dim parameter As Parameter = New Manager.ParameterManager().Read()
-            Preference.Language = parameter.Language.Current
-            Return parameter
-        End Function
-
-        Private Shared Function Find(Of T As Control)(ByVal form As Form, ByVal name As String) As T
-            Return DirectCast(form.Controls.Find(name, True)(0), T)
-        End Function
 
     End Class
 End Namespace
