@@ -9,16 +9,6 @@ Namespace Jobs
     ''' </summary>
     Public Class ReportStartJobTests
 
-        ''' <summary>The menu's report button with the model at this place of the type dialog's list.</summary>
-        Private Shared Function OpenReport(ByVal model As Integer) As ReportProjectDialog
-            Answers("ReportTypeDialog") = Sub(f)
-                                              Find(Of ComboBox)(f, "ModelComboBox").SelectedIndex = model
-                                              Find(Of Button)(f, "OkActionButton").PerformClick()
-                                          End Sub
-            Choose(OpenMenu(), "ReportButton_Click")
-            Return Application.OpenForms.OfType(Of ReportProjectDialog)().Single()
-        End Function
-
         <Fact>
         Public Sub ReportButton_OpensTheReportForTheChosenModel()
             RunInProgram(AddressOf ReportStart)
@@ -26,7 +16,7 @@ Namespace Jobs
         Private Shared Sub ReportStart()
             ' Outdoor B's model has two groups: the second is clicked in the capacity group dialog.
             AnswerCapacityGroup(1)
-            Dim report = OpenReport(1)
+            Dim report = OpenReport("Outdoor B")
             Assert.Equal({2, 2}, {report.Parameter.SystemUnit.No, report.Parameter.SystemUnit.Group})
             Assert.False(Application.OpenForms.OfType(Of MenuWindow)().Single().Visible)
             Assert.Empty(Messages)
@@ -37,7 +27,7 @@ Namespace Jobs
             RunInProgram(AddressOf LoadRecord)
         End Sub
         Private Shared Sub LoadRecord()
-            Dim report = OpenReport(0)
+            Dim report = OpenReport("Outdoor A")
             AnswerFileDialog(WriteRecord())
             Find(Of Button)(report, "SearchButton").PerformClick()
 
