@@ -101,6 +101,20 @@ Namespace ShippedData
                              {defaults.FanModeName, defaults.CoolModeName, defaults.HeatModeName})
                 Dim messages = Function(path As String) New XmlFileSerializer(Of CultureEntity)().Deserialize(path).MessageResource.Items.Select(Function(i) i.Value)
                 Assert.Equal(messages(LocalizedPath("Data/Culture.xml")), messages(LocalizeUtil.ConvertToLocalizePath(PlainPath("Data/Culture.xml"), "ja")))
+                ' Each unit's Japanese files hold what its English ones hold: the sections with as many items, the
+                ' translation tables, the diagram designs; the axis ranges have no text and are the same.
+                Dim ja = Function(relative As String) LocalizeUtil.ConvertToLocalizePath(PlainPath(relative), "ja")
+                Dim sections = Function(file As String) New IndicationManager().Read(file).Select(Function(e) e.Section & e.Items.Count)
+                Dim tables = Function(file As String) New XmlFileSerializer(Of TranslateCollection)().Deserialize(file).Select(Function(t) t.Key & t.Items.Count)
+                Dim designs = Function(layout As String, file As String) New LayoutManager().GetLayout(layout, file).Designs.Select(Function(d) d.Key)
+                For Each english As ConnectableEquipmentEntity In ReadEquipment().Equipment
+                    Dim unit = japanese.Equipment.Cast(Of ConnectableEquipmentEntity)().Single(Function(e) e.No = english.No)
+                    Assert.Equal(sections(LocalizedPath(english.Indication)), sections(ja(unit.Indication)))
+                    Assert.Equal(sections(LocalizedPath(english.Eeprom)), sections(ja(unit.Eeprom)))
+                    Assert.Empty(tables(LocalizedPath(english.Translate)).Except(tables(ja(unit.Translate))))
+                    Assert.Equal(designs(english.Layout, LocalizedPath("Data/Layout.xml")), designs(unit.Layout, ja("Data/Layout.xml")))
+                Next
+                Assert.Equal(IO.File.ReadAllText(LocalizedPath("Data/Range.xml")), IO.File.ReadAllText(ja("Data/Range.xml")))
             Finally
                 Preference.Language = "en"
             End Try
