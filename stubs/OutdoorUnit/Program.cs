@@ -70,9 +70,11 @@ namespace OutdoorUnit
     /// 0-1 cycle counter, then page 0: 2-3 TD, 4-5 TS (0.1 degC), 6-7 Pd, 8-9 Ps (kPa), 10 compressor Hz,
     /// 11 mode 0-3, 12 on/off, 13-14 PMV pulses, 15 check code, 16-17 TO (0.1 degC), 18 outdoor and 19 indoor
     /// unit count, then the refrigerant check: 20 judgement (FF checking, 0 adequate, 1 shortage, 2 overcharge),
-    /// 21 liquid level (%), 22 shortage rate (%, signed), 23-24 refrigerant to add (0.1 kg);
+    /// 21 liquid level (%), 22 shortage rate (%, signed), 23-24 refrigerant to add (0.1 kg), then 25 renewal
+    /// (1 in every second minute, 0 otherwise);
     /// page 1: 2-3 TA, 4-5 TC1, 6-7 TC2, 8-9 TCJ (0.1 degC), 10 fan tap 0-4, 11 mode, 12 on/off,
-    /// 13-14 PMV pulses, 15 check code, 16 connected (1). Pages 2 and 3 hold a ramp (byte k = 16p + k + cycle).
+    /// 13-14 PMV pulses, 15 check code, 16 connected (1). Page 2 is the second outdoor unit: bytes 2-17 as on
+    /// page 0, its own values. Page 3 holds a ramp (byte k = 16p + k + cycle).
     /// The Indication files in 012_MidarelDynaDoctor/data name these addresses.
     /// </summary>
     internal sealed class Unit
@@ -165,21 +167,26 @@ namespace OutdoorUnit
             switch (page)
             {
                 case 0:
+                case 2:
+                    // The second unit (page 2) runs lower than the first.
+                    int lower = page / 2;
                     Put16(data, 0, _cycle);
-                    Put16(data, 2, Wave(700, 100, t, 20));
+                    Put16(data, 2, Wave(700 - 100 * lower, 100, t, 20));
                     Put16(data, 4, Wave(100, 30, t, 15));
-                    Put16(data, 6, Wave(2800, 150, t, 30));
+                    Put16(data, 6, Wave(2800 - 200 * lower, 150, t, 30));
                     Put16(data, 8, Wave(900, 60, t, 25));
-                    data[10] = (byte)(_running ? Wave(60, 25, t, 10) : 0);
+                    data[10] = (byte)(_running ? Wave(60 - 20 * lower, 25, t, 10) : 0);
                     data[11] = (byte)mode;
                     data[12] = on;
                     Put16(data, 13, Wave(250, 200, t, 12));
                     // Check code 4 shows for 20 s of every 2 minutes, 0 (none) otherwise.
                     data[15] = (byte)((int)(t / 20) % 6 == 5 ? 4 : 0);
-                    Put16(data, 16, Wave(250, 50, t, 40));
-                    data[18] = 1;
+                    Put16(data, 16, Wave(250 - 30 * lower, 50, t, 40));
+                    if (page == 2) break;
+                    data[18] = 2;
                     data[19] = 1;
                     PutRefrigerantCheck(data, t);
+                    data[25] = (byte)((int)(t / 60) % 2);
                     break;
                 case 1:
                     Put16(data, 0, _cycle);

@@ -107,9 +107,12 @@ Namespace ShippedData
                 Dim sections = Function(file As String) New IndicationManager().Read(file).Select(Function(e) e.Section & e.Items.Count)
                 Dim tables = Function(file As String) New XmlFileSerializer(Of TranslateCollection)().Deserialize(file).Select(Function(t) t.Key & t.Items.Count)
                 Dim designs = Function(layout As String, file As String) New LayoutManager().GetLayout(layout, file).Designs.Select(Function(d) d.Key)
+                ' The diagram's outdoor selector takes the system data items titled Outdoor, by their Order, in every language.
+                Dim outdoors = Function(file As String) New IndicationManager().Read(file).GetIndicationCollection(IndicationGroup.Layout, "SystemData").Where(Function(i) i.Title = "Outdoor").Select(Function(i) i.Order & i.Address)
                 For Each english As ConnectableEquipmentEntity In ReadEquipment().Equipment
                     Dim unit = japanese.Equipment.Cast(Of ConnectableEquipmentEntity)().Single(Function(e) e.No = english.No)
                     Assert.Equal(sections(LocalizedPath(english.Indication)), sections(ja(unit.Indication)))
+                    Assert.Equal(outdoors(LocalizedPath(english.Indication)), outdoors(ja(unit.Indication)))
                     Assert.Equal(sections(LocalizedPath(english.Eeprom)), sections(ja(unit.Eeprom)))
                     Assert.Empty(tables(LocalizedPath(english.Translate)).Except(tables(ja(unit.Translate))))
                     Assert.Equal(designs(english.Layout, LocalizedPath("Data/Layout.xml")), designs(unit.Layout, ja("Data/Layout.xml")))

@@ -28,8 +28,18 @@ Namespace Jobs
         Private Shared Sub ChooseRenewal()
             Dim window = OpenMaster("Outdoor A")
             Dim system = MenuItem(window, "MenuSystemToolStripMenuItem")
+            Dim type = MenuItem(window, "TypeToolStripStatusLabel")
+            ' Auto (the start's choice) takes the unit's renewal flag, which the record sets, after three equal readings
+            ' (the records at positions 0 to 2); Normal and Renewal override it.
+            Browse(window, WriteRecord())
+            Dim first = type.Text
+            window.ScrollPosition = 1
+            window.ScrollPosition = 2
+            Dim judged = type.Text
+            Click(window, "MenuSystemNormalToolStripMenuItem")
+            Dim normal = type.Text
             Click(window, "MenuSystemRenewalToolStripMenuItem")
-            Assert.Equal("True|Outdoor AR|", system.Available & "|" & MenuItem(window, "TypeToolStripStatusLabel").Text & "|" & String.Join("|", Messages))
+            Assert.Equal("True|Outdoor A|Outdoor AR|Outdoor A|Outdoor AR|", String.Join("|", system.Available, first, judged, normal, type.Text, String.Join("|", Messages)))
         End Sub
 
         Private Shared Sub ChooseJapanese()

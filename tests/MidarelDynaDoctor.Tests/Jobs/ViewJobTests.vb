@@ -23,15 +23,21 @@ Namespace Jobs
         Private Shared Sub RefCycleDiagram()
             Dim window = Replay()
             Click(window, "CycleRefToolStripMenuItem")
-            Dim draw = Find(Of BTIS.MetaDraw.MetaDraw)(window.MdiChildren.OfType(Of DiagramWindow)().Single(), "SystemMetaDraw")
-            Dim texts As New List(Of String)
-            draw.ObjMove(BTIS.MetaDraw.ObjMove.First)
-            While draw.Current <> 0
-                texts.Add(draw.Text)
-                draw.ObjMove(BTIS.MetaDraw.ObjMove.Next)
-            End While
-            Assert.Contains("25.5", texts)
-            Assert.Contains("42", texts)
+            Dim diagram = window.MdiChildren.OfType(Of DiagramWindow)().Single()
+            Dim draw = Find(Of BTIS.MetaDraw.MetaDraw)(diagram, "SystemMetaDraw")
+            Dim outdoorValues = Function()
+                                    Dim texts As New List(Of String)
+                                    draw.ObjMove(BTIS.MetaDraw.ObjMove.First)
+                                    While draw.Current <> 0
+                                        texts.Add(draw.Text)
+                                        draw.ObjMove(BTIS.MetaDraw.ObjMove.Next)
+                                    End While
+                                    Return {"25.5", "42", "20.5", "30"}.Intersect(texts)
+                                End Function
+            Assert.Equal({"25.5", "42"}, outdoorValues())
+            ' The outdoor selector shows the second unit's own values in their place.
+            Find(Of RadioButton)(diagram, "Follower1RadioButton").PerformClick()
+            Assert.Equal({"20.5", "30"}, outdoorValues())
         End Sub
 
         <Fact>
