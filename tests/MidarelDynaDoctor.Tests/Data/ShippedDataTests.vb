@@ -289,6 +289,7 @@ Namespace ShippedData
         Public Sub Graph_range_retrieve_and_model_files_hold_what_the_graph_and_report_read()
             Assert.NotNull(New RangeManager().Read(LocalizedPath("Data/Range.xml")).GetPressureRangeEntity("GraphWindow", PressureUnits.MPa))
             Assert.NotEmpty(New RangeManager().Read(LocalizedPath("Data/Range.xml")).GetTemperatureCollection("GraphWindow", TemperatureUnits.Celsius))
+            Assert.NotEmpty(New RangeManager().Read(LocalizedPath("Data/Range.xml")).GetTemperatureCollection("GraphCompareWindow", TemperatureUnits.Celsius))
             Assert.NotEmpty(New RetrieveManager().Read(PlainPath("Data/Retrieve.xml")))
             Dim model = New ModelManager().Read(LocalizedPath("Data/Model.xml"))
             Assert.Equal(1, model.OutdoorModels.Single(Function(m) m.SystemType = 1).Groups.Single().No)

@@ -20,13 +20,20 @@ Namespace Jobs
         End Sub
         Private Shared Sub OutdoorGraph()
             Dim graph = OpenGraph("Outdoor")
-            ' TD rises 70.0, 71.0, ... with each cycle; Pd is 2.80 MPa; every point lies within the left axis.
-            Assert.Equal("TD=70..73 TS=10..10 Pd=2.8..2.8 Ps=0.9..0.9 Frequency=60..60", Ranges(graph))
+            ' TD rises 70.0, 71.0, ... with each cycle; Pd is 2.80 MPa; the temperatures (and the frequency) and the
+            ' pressures draw on two graphs; every point lies within its graph's left axis.
+            Assert.Equal("TD=70..73 TS=10..10 Frequency=60..60 Pd=2.8..2.8 Ps=0.9..0.9", Ranges(graph))
             Assert.True(WithinAxis(graph))
-            ' The range setting takes records 3 to 4: the first two records are no longer drawn.
+            ' The temperature scale beside the first graph sets its axis.
+            Dim charts = All(Of BaseChart)(graph).ToList()
+            Find(Of RadioButton)(graph, "Indoor").Checked = True
+            Assert.Equal("0..40", String.Format("{0}..{1}", charts(0).Axes.Left.Minimum, charts(0).Axes.Left.Maximum))
+            ' The range setting takes records 3 to 4 (the first two records are no longer drawn) and the pressure
+            ' graph's vertical range 0 to 3.
             Dim td = Drawn(graph).First()
             graph.GetType().GetMethod("GraphSettingToolStripMenuItem_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(graph, {Nothing, EventArgs.Empty})
             Assert.Equal("True,True,False", String.Join(",", td.IsNull(0), td.IsNull(1), td.IsNull(2)))
+            Assert.Equal("0..3", String.Format("{0}..{1}", charts(1).Axes.Left.Minimum, charts(1).Axes.Left.Maximum))
             Assert.Empty(Messages)
         End Sub
 
@@ -49,7 +56,16 @@ Namespace Jobs
             Dim graph = OpenGraph("Standard compare")
             Assert.Empty(Messages)
             Assert.Equal("GraphCompareWindow", graph.GetType().Name)
-            Assert.Equal("25.0|12.0|10.0|9.0", String.Join("|", All(Of BaseSheet)(graph).Select(Function(g) String.Join("|", Enumerable.Range(0, g.MaxRows).Select(Function(r) g(0, r).Text)))))
+            ' Row 0 heads the columns, with the axis over the bars; each row below is named by its item and shows its value and bar.
+            Dim grid = All(Of BaseSheet)(graph).Single()
+            Assert.Equal("Item|TA|TC1|TC2|TCJ", String.Join("|", Enumerable.Range(0, grid.MaxRows).Select(Function(r) grid.RowHeaders(0, r).Caption)))
+            Assert.Equal("Value|25.0|12.0|10.0|9.0", String.Join("|", Enumerable.Range(0, grid.MaxRows).Select(Function(r) grid(0, r).Text)))
+            Assert.Equal("25.0|12.0|10.0|9.0", String.Join("|", Enumerable.Range(1, 4).Select(Function(r) grid(1, r).Text)))
+            ' The temperature scale sets the range of the axis and of every bar.
+            Dim ranges = Function() String.Join(" ", {grid(1, 0).Editor}.Concat(Enumerable.Range(1, 4).Select(Function(r) grid(1, r).Editor)).Select(Function(e) If(TypeOf e Is AxisEditor, String.Format("axis {0}..{1}", DirectCast(e, AxisEditor).Minimum, DirectCast(e, AxisEditor).Maximum), String.Format("{0}..{1}", DirectCast(e, BarSeriesEditor).Minimum, DirectCast(e, BarSeriesEditor).Maximum))))
+            Assert.Equal("axis 0..40 0..40 0..40 0..40 0..40", ranges())
+            Find(Of RadioButton)(graph, "-20 - 100").Checked = True
+            Assert.Equal("axis -20..100 -20..100 -20..100 -20..100 -20..100", ranges())
         End Sub
 
         ''' <summary>
@@ -85,6 +101,8 @@ Namespace Jobs
                                                End Sub
             Answers("GraphSettingDialog") = Sub(f)
                                                 Find(Of NumericUpDown)(f, "HorizontalBeginRecordNoNumericUpDown").Value = 3
+                                                Find(Of TextBox)(f, "VerticalMaximumTextBox").Text = "3"
+                                                Find(Of Button)(f, "SetActionButton").PerformClick()
                                                 ok(f)
                                             End Sub
             Dim window = OpenMaster()
