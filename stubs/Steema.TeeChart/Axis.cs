@@ -93,9 +93,22 @@ namespace Steema.TeeChart
             Labels = new AxisLabels();
         }
 
+        private double minimum, maximum;
+
+        /// <summary>The chart whose axis this is (none for a custom axis), repainted when the range changes.</summary>
+        internal Chart Chart { get; set; }
+
         public bool Automatic { get; set; }
-        public double Minimum { get; set; }
-        public double Maximum { get; set; }
+        public double Minimum
+        {
+            get { return minimum; }
+            set { minimum = value; if (Chart != null) Chart.Invalidate(); }
+        }
+        public double Maximum
+        {
+            get { return maximum; }
+            set { maximum = value; if (Chart != null) Chart.Invalidate(); }
+        }
         /// <summary>Pixels left free below the minimum.</summary>
         public int MinimumOffset { get; set; }
         /// <summary>Pixels left free above the maximum.</summary>
@@ -148,12 +161,12 @@ namespace Steema.TeeChart
     /// <summary>The chart's four standard axes and its custom ones.</summary>
     public class Axes
     {
-        public Axes()
+        public Axes(Chart chart)
         {
-            Left = new Axis(false, false);
-            Right = new Axis(false, true);
-            Bottom = new Axis(true, false);
-            Top = new Axis(true, true);
+            Left = new Axis(false, false) { Chart = chart };
+            Right = new Axis(false, true) { Chart = chart };
+            Bottom = new Axis(true, false) { Chart = chart };
+            Top = new Axis(true, true) { Chart = chart };
             Custom = new CustomAxes();
         }
 

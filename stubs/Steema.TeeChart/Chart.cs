@@ -150,7 +150,7 @@ namespace Steema.TeeChart
         {
             this.owner = owner;
             Series = new SeriesCollection(this);
-            Axes = new Axes();
+            Axes = new Axes(this);
             Header = new TextShape();
             Panel = new Panel();
             Tools = new ToolsCollection(this);
