@@ -62,10 +62,10 @@ Namespace Jobs
             Assert.Equal("Value|25.0|12.0|10.0|9.0", String.Join("|", Enumerable.Range(0, grid.MaxRows).Select(Function(r) grid(0, r).Text)))
             Assert.Equal("25.0|12.0|10.0|9.0", String.Join("|", Enumerable.Range(1, 4).Select(Function(r) grid(1, r).Text)))
             ' The temperature scale sets the range of the axis and of every bar.
-            Dim ranges = Function() String.Join(" ", {grid(1, 0).Editor}.Concat(Enumerable.Range(1, 4).Select(Function(r) grid(1, r).Editor)).Select(Function(e) If(TypeOf e Is AxisEditor, String.Format("axis {0}..{1}", DirectCast(e, AxisEditor).Minimum, DirectCast(e, AxisEditor).Maximum), String.Format("{0}..{1}", DirectCast(e, BarSeriesEditor).Minimum, DirectCast(e, BarSeriesEditor).Maximum))))
-            Assert.Equal("axis 0..40 0..40 0..40 0..40 0..40", ranges())
+            Dim scales = Function() String.Join(" ", {grid(1, 0).Editor}.Concat(Enumerable.Range(1, 4).Select(Function(r) grid(1, r).Editor)).Select(Function(e) If(TypeOf e Is AxisEditor, String.Format("axis {0}..{1}", DirectCast(e, AxisEditor).Minimum, DirectCast(e, AxisEditor).Maximum), String.Format("{0}..{1}", DirectCast(e, BarSeriesEditor).Minimum, DirectCast(e, BarSeriesEditor).Maximum))))
+            Assert.Equal("axis 0..40 0..40 0..40 0..40 0..40", scales())
             Find(Of RadioButton)(graph, "-20 - 100").Checked = True
-            Assert.Equal("axis -20..100 -20..100 -20..100 -20..100 -20..100", ranges())
+            Assert.Equal("axis -20..100 -20..100 -20..100 -20..100 -20..100", scales())
         End Sub
 
         ''' <summary>
