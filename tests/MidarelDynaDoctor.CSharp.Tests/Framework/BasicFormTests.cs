@@ -3,6 +3,9 @@ using VALRIVIA.Framework.Globalization.Localizer;
 using VALRIVIA.Framework.UI.Forms.Control;
 using Xunit;
 
+// Mono's WinForms is not safe for forms made on several threads at once, so the test classes run one at a time.
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
 namespace MidarelDynaDoctor.CSharp.Tests.Framework
 {
     /// <summary>
