@@ -6,12 +6,11 @@ Public Enum DateTimeSteps
     Second
     ''' <summary>分</summary>
     Minute
-    ''' <summary>記録時刻そのまま</summary>
-    ExactTime
     ''' <summary>
-    ''' Names the program uses for the same steps.
+    ''' Names the program uses for the same steps. The report's graphs (ExactTime) are labelled in minutes ("%m").
     ''' </summary>
     OneSecond = Second
     Secound = Second
     OneMinute = Minute
+    ExactTime = Minute
 End Enum

@@ -127,6 +127,14 @@ Public NotInheritable Class ImportWindow
         MyBase.OnLoad(e)
     End Sub
 
+    ''' <summary>
+    ''' The import always shows the loaded record file, so the children run in replay (History).
+    ''' </summary>
+    Protected Overrides Sub Initialize()
+        MyBase.Initialize()
+        RecordSetting.OperatingMode = OperatingMode.History
+    End Sub
+
     Private Sub ImportWindow_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         Try
             Me.Start()

@@ -15,7 +15,7 @@ Namespace Report
     Public Class ReportImportTests
 
         <Fact>
-        Public Sub Graph_import_writes_the_record_pressures_into_the_outdoor_result_sheet()
+        Public Sub Graph_import_writes_the_pressures_of_the_chosen_record_into_the_outdoor_result_sheet()
             RunInProgram(AddressOf GraphImport)
         End Sub
 
@@ -54,6 +54,8 @@ Namespace Report
                                                      Dim child = f.MdiChildren(0)
                                                      Dim tab = child.GetType().GetProperty("SelectedTabPageIndex")
                                                      AppDomain.CurrentDomain.SetData("child", child.GetType().Name & If(tab Is Nothing, "", ":" & CStr(tab.GetValue(child))))
+                                                     ' The record chosen on the graph, as a click on its curve chooses it.
+                                                     If TypeOf child Is GraphWindow Then CType(child, GraphWindow).ScrollPosition = CInt(If(AppDomain.CurrentDomain.GetData("record"), 0))
                                                      Member(Of ToolStripItem)(f, "RetrieveToolStripMenuItem").PerformClick()
                                                  ElseIf TypeOf f Is IRefrigerantDialog AndAlso f.Visible AndAlso handled.Add(f) Then
                                                      Dim sheet = CType(f.Controls.Find(If(TypeOf f Is AdditionalCalculateDialog, "LiquidPipeLengthSheet", "PipeLengthSheet"), True)(0), GrapeCity.Win.ElTabelleSheet.Sheet)
@@ -90,9 +92,14 @@ Namespace Report
         Private Shared Sub GraphImport()
             InReport("Outdoor A", Sub(window)
                                       Member(Of RadioButton)(window, "PressureRadioButton").Checked = True
-                                      Invoke(window, "GraphButton_Click", window, EventArgs.Empty)
                                       Dim sheet = Member(Of GrapeCity.Win.ElTabelleSheet.Sheet)(window, "OutdoorResultSheet")
-                                      Assert.Equal("2.65|0.96", String.Join("|", sheet.GetValue(6, 2), sheet.GetValue(6, 3)))
+                                      Dim imported As New List(Of String)
+                                      For Each record In {0, 1}
+                                          AppDomain.CurrentDomain.SetData("record", record)
+                                          Invoke(window, "GraphButton_Click", window, EventArgs.Empty)
+                                          imported.Add(String.Join("|", sheet.GetValue(6, 2), sheet.GetValue(6, 3)))
+                                      Next
+                                      Assert.Equal("2.65|0.96 3|1", String.Join(" ", imported))
                                   End Sub)
         End Sub
 
