@@ -184,6 +184,24 @@ namespace GrapeCity.Win.ElTabelleSheet.Editors
         }
     }
 
+    /// <summary>A push button: a click (or Space) on the cell raises CellNotify with NotifyClick.</summary>
+    public class ButtonEditor : GridEditor
+    {
+        /// <summary>The caption on the button (from the layout).</summary>
+        internal string Text { get; set; }
+
+        internal override string FormatValue(object value) { return Text; }
+
+        public override void Draw(Graphics g, Rectangle rectangle, Color backColor, Color foreColor, Font font, TextEffect textEffect,
+                                  AlignHorizontal alignHorizontal, AlignVertical alignVertical, bool enabled, bool printBlackWhite, object value)
+        {
+            using (var back = new SolidBrush(backColor)) g.FillRectangle(back, rectangle);
+            var face = Rectangle.Inflate(rectangle, -1, -1);
+            ControlPaint.DrawButton(g, face, enabled ? ButtonState.Normal : ButtonState.Inactive);
+            DrawText(g, face, Text, enabled ? SystemColors.ControlText : SystemColors.GrayText, font, AlignHorizontal.Center, false);
+        }
+    }
+
     public class MaskFormat
     {
         public MaskFormat(string pattern, string prompt, string literal) { Pattern = pattern; Prompt = prompt; Literal = literal; }

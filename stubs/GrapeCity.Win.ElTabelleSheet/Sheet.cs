@@ -342,6 +342,7 @@ namespace GrapeCity.Win.ElTabelleSheet
                     return number;
                 case "CheckBox": return new CheckBoxEditor { Text = arg ?? string.Empty };
                 case "Label": return new LabelEditor { Text = arg ?? string.Empty };
+                case "Button": return new ButtonEditor { Text = arg ?? string.Empty };
                 case "Mask": return new MaskEditor { Format = new Editors.MaskFormat(arg ?? string.Empty, string.Empty, string.Empty) };
                 case "ProgressBar": return new ProgressBarEditor();
                 case "SuperiorCombo":
@@ -664,6 +665,11 @@ namespace GrapeCity.Win.ElTabelleSheet
             if (p.Row < 0 || !CanEdit(p)) return;
             var cell = this[p.Column, p.Row];
             var editor = cell.EffectiveEditor;
+            if (editor is ButtonEditor)
+            {
+                Notify(CellNotifyEvents.NotifyClick, p);
+                return;
+            }
             _editing = true;
             _editPosition = p;
             EditValue = cell.StoredValue;
@@ -757,7 +763,7 @@ namespace GrapeCity.Win.ElTabelleSheet
             var h = CellClick;
             if (h != null) RaiseAt(target, () => h(this, new ClickEventArgs(target.Column, target.Row)));
             var editor = this[target.Column, target.Row].EffectiveEditor;
-            if (editor is CheckBoxEditor || editor is RadioGroupEditor || (wasActive && e.Clicks == 1 && editor is SuperiorComboEditor))
+            if (editor is CheckBoxEditor || editor is RadioGroupEditor || editor is ButtonEditor || (wasActive && e.Clicks == 1 && editor is SuperiorComboEditor))
                 BeginEdit(null, e.X);
         }
 

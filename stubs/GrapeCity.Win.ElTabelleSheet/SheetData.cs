@@ -14,7 +14,7 @@
 //   editors=e0|e1|...   column editors; editors3=... gives the editors of the cells of row 3 (empty = none)
 //   values3=a|b|c       cell values of row 3 (a Number cell gets a number)
 // An editor is its class name without "Editor", optionally ":" and one argument:
-//   Number[:digit format, e.g. 0.0]  CheckBox[:caption]  Label[:text]  Mask[:pattern]  ProgressBar
+//   Number[:digit format, e.g. 0.0]  CheckBox[:caption]  Label[:text]  Button[:caption]  Mask[:pattern]  ProgressBar
 //   SuperiorCombo[:item,item,...]  RadioGroup[:item,item,...]   (an empty name is a plain text cell)
 //
 // In a form's .resx (the designer reads it with resources.GetObject("<sheet>.Data")) an entry looks like this:

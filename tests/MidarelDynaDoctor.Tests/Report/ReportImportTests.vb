@@ -20,7 +20,7 @@ Namespace Report
         End Sub
 
         <Fact>
-        Public Sub Every_display_row_opens_its_window_and_keeps_an_image()
+        Public Sub Each_display_row_imports_its_window_image_and_previews_it_by_click()
             RunInProgram(AddressOf DisplayImport)
         End Sub
 
@@ -105,21 +105,38 @@ Namespace Report
 
         Private Shared Sub DisplayImport()
             InReport("Outdoor A", Sub(window)
-                                      ' The outdoor graph rows take the graph items chosen beside them.
-                                      Member(Of GrapeCity.Win.ElTabelleSheet.Sheet)(window, "HeaderSheet").SetValue(0, 0, True)
                                       Dim display = Member(Of GrapeCity.Win.ElTabelleSheet.Sheet)(window, "DisplaySheet")
+                                      Dim editor = Member(Of Sheets.DisplayImportEditor)(window, "_displayImportEditor")
                                       Dim opened As New List(Of String)
                                       For row = 0 To display.MaxRows - 1
                                           If display.Rows(row).Hidden Then Continue For
-                                          Invoke(window, "CheckImport", row)
-                                          Invoke(window, "ImportDisplay", row)
+                                          Press(display, 0, row)
+                                          If row = DisplayTypes.OutdoorGraph Then
+                                              ' Without a graph item chosen the row's Import answers with the program's message.
+                                              Press(display, 2, row)
+                                              Assert.Equal("Choose at least one graph item.", Messages.Single())
+                                              Messages.Clear()
+                                              ' The outdoor graph rows take the graph items chosen beside them.
+                                              Member(Of GrapeCity.Win.ElTabelleSheet.Sheet)(window, "HeaderSheet").SetValue(0, 0, True)
+                                          End If
+                                          Press(display, 2, row)
+                                          Press(display, 3, row)
+                                          Dim cache = editor.GetCache(CType(row, DisplayTypes))
+                                          Assert.Same(cache.Image, Member(Of PictureBox)(window, "PreviewPictureBox").BackgroundImage)
+                                          Assert.NotNull(cache.Image)
                                           ' The image kept for preview and print is drawn again from the row's data position, unseen.
-                                          Member(Of Sheets.DisplayImportEditor)(window, "_displayImportEditor").GetCache(CType(row, DisplayTypes)).Image = Nothing
+                                          cache.Image = Nothing
                                           Assert.NotNull(Invoke(window, "GetImportImage", row))
                                           opened.Add(CStr(AppDomain.CurrentDomain.GetData("child")))
                                       Next
                                       Assert.Equal("DiagramWindow:2|GridWindow:0|GridWindow:1|GraphWindow|DiagramWindow:0|DiagramWindow:1", String.Join("|", opened))
                                   End Sub)
+        End Sub
+
+        ''' <summary>Space on a cell of the sheet, as a click there: it checks a check box and presses a button.</summary>
+        Private Shared Sub Press(sheet As GrapeCity.Win.ElTabelleSheet.Sheet, column As Integer, row As Integer)
+            sheet.ActivePosition = New GrapeCity.Win.ElTabelleSheet.Position(column, row)
+            Invoke(sheet, "OnKeyDown", New KeyEventArgs(Keys.Space))
         End Sub
 
         Private Shared Sub Calculation()
