@@ -15,12 +15,12 @@ Namespace Report
     Public Class ReportImportTests
 
         <Fact>
-        Public Sub Graph_import_writes_the_record_pressures_into_the_outdoor_result_sheet()
+        Public Sub Graph_import_writes_the_pressures_of_the_chosen_record_into_the_outdoor_result_sheet()
             RunInProgram(AddressOf GraphImport)
         End Sub
 
         <Fact>
-        Public Sub Every_display_row_opens_its_window_and_keeps_an_image()
+        Public Sub Each_display_row_imports_its_window_image_and_previews_it_by_click()
             RunInProgram(AddressOf DisplayImport)
         End Sub
 
@@ -54,6 +54,8 @@ Namespace Report
                                                      Dim child = f.MdiChildren(0)
                                                      Dim tab = child.GetType().GetProperty("SelectedTabPageIndex")
                                                      AppDomain.CurrentDomain.SetData("child", child.GetType().Name & If(tab Is Nothing, "", ":" & CStr(tab.GetValue(child))))
+                                                     ' The record chosen on the graph, as a click on its curve chooses it.
+                                                     If TypeOf child Is GraphWindow Then CType(child, GraphWindow).ScrollPosition = CInt(If(AppDomain.CurrentDomain.GetData("record"), 0))
                                                      Member(Of ToolStripItem)(f, "RetrieveToolStripMenuItem").PerformClick()
                                                  ElseIf TypeOf f Is IRefrigerantDialog AndAlso f.Visible AndAlso handled.Add(f) Then
                                                      Dim sheet = CType(f.Controls.Find(If(TypeOf f Is AdditionalCalculateDialog, "LiquidPipeLengthSheet", "PipeLengthSheet"), True)(0), GrapeCity.Win.ElTabelleSheet.Sheet)
@@ -90,29 +92,51 @@ Namespace Report
         Private Shared Sub GraphImport()
             InReport("Outdoor A", Sub(window)
                                       Member(Of RadioButton)(window, "PressureRadioButton").Checked = True
-                                      Invoke(window, "GraphButton_Click", window, EventArgs.Empty)
                                       Dim sheet = Member(Of GrapeCity.Win.ElTabelleSheet.Sheet)(window, "OutdoorResultSheet")
-                                      Assert.Equal("2.65|0.96", String.Join("|", sheet.GetValue(6, 2), sheet.GetValue(6, 3)))
+                                      Dim imported As New List(Of String)
+                                      For Each record In {0, 1}
+                                          AppDomain.CurrentDomain.SetData("record", record)
+                                          Invoke(window, "GraphButton_Click", window, EventArgs.Empty)
+                                          imported.Add(String.Join("|", sheet.GetValue(6, 2), sheet.GetValue(6, 3)))
+                                      Next
+                                      Assert.Equal("2.65|0.96 3|1", String.Join(" ", imported))
                                   End Sub)
         End Sub
 
         Private Shared Sub DisplayImport()
             InReport("Outdoor A", Sub(window)
-                                      ' The outdoor graph rows take the graph items chosen beside them.
-                                      Member(Of GrapeCity.Win.ElTabelleSheet.Sheet)(window, "HeaderSheet").SetValue(0, 0, True)
                                       Dim display = Member(Of GrapeCity.Win.ElTabelleSheet.Sheet)(window, "DisplaySheet")
+                                      Dim editor = Member(Of Sheets.DisplayImportEditor)(window, "_displayImportEditor")
                                       Dim opened As New List(Of String)
                                       For row = 0 To display.MaxRows - 1
                                           If display.Rows(row).Hidden Then Continue For
-                                          Invoke(window, "CheckImport", row)
-                                          Invoke(window, "ImportDisplay", row)
+                                          Press(display, 0, row)
+                                          If row = DisplayTypes.OutdoorGraph Then
+                                              ' Without a graph item chosen the row's Import answers with the program's message.
+                                              Press(display, 2, row)
+                                              Assert.Equal("Choose at least one graph item.", Messages.Single())
+                                              Messages.Clear()
+                                              ' The outdoor graph rows take the graph items chosen beside them.
+                                              Member(Of GrapeCity.Win.ElTabelleSheet.Sheet)(window, "HeaderSheet").SetValue(0, 0, True)
+                                          End If
+                                          Press(display, 2, row)
+                                          Press(display, 3, row)
+                                          Dim cache = editor.GetCache(CType(row, DisplayTypes))
+                                          Assert.Same(cache.Image, Member(Of PictureBox)(window, "PreviewPictureBox").BackgroundImage)
+                                          Assert.NotNull(cache.Image)
                                           ' The image kept for preview and print is drawn again from the row's data position, unseen.
-                                          Member(Of Sheets.DisplayImportEditor)(window, "_displayImportEditor").GetCache(CType(row, DisplayTypes)).Image = Nothing
+                                          cache.Image = Nothing
                                           Assert.NotNull(Invoke(window, "GetImportImage", row))
                                           opened.Add(CStr(AppDomain.CurrentDomain.GetData("child")))
                                       Next
                                       Assert.Equal("DiagramWindow:2|GridWindow:0|GridWindow:1|GraphWindow|DiagramWindow:0|DiagramWindow:1", String.Join("|", opened))
                                   End Sub)
+        End Sub
+
+        ''' <summary>Space on a cell of the sheet, as a click there: it checks a check box and presses a button.</summary>
+        Private Shared Sub Press(sheet As GrapeCity.Win.ElTabelleSheet.Sheet, column As Integer, row As Integer)
+            sheet.ActivePosition = New GrapeCity.Win.ElTabelleSheet.Position(column, row)
+            Invoke(sheet, "OnKeyDown", New KeyEventArgs(Keys.Space))
         End Sub
 
         Private Shared Sub Calculation()
