@@ -23,8 +23,8 @@ Namespace File
         Private _cache As Dictionary(Of Integer, Entity.Buffer.FrameBuffer)
 
         ''' <summary>
-        ''' This lock covers only the count. The indexer does not take it, so the cache and the
-        ''' shared stream are accessed without a lock.
+        ''' This lock covers the count and Force's read. The indexer does not take it, so the cache
+        ''' and the shared stream are accessed there without a lock.
         ''' </summary>
         Private _syncObject As Object
 
@@ -141,8 +141,11 @@ Namespace File
         Public Sub Force(compact As Boolean)
             Dim bufferPool As New BufferPool
             ' Force reads every row from the data start in one pass and replaces the whole cache.
-            Me._baseStream.Seek(0, SeekMode.DataStart)
-            Me._baseStream.Read(bufferPool)
+            ' The count is read from the same stream on another thread, so the read takes its lock.
+            SyncLock _syncObject
+                Me._baseStream.Seek(0, SeekMode.DataStart)
+                Me._baseStream.Read(bufferPool)
+            End SyncLock
             If compact Then
                 bufferPool.Compaction()
             End If

@@ -43,6 +43,40 @@ Namespace Core
         End Sub
 
         <Fact>
+        Public Sub Dd5RecordFile_IsReadWholeWhileItsCountIsRead()
+            ' File > Browse from live loads the file on a worker (Force) while the window reads its count.
+            Dim filePath = TempFile("browse.ddw")
+            Dim t As New DateTime(2026, 5, 6, 7, 0, 0)
+            Using stream = CType(New FileStreamFactory().GetFileStream(FileType.DD5, 0, CommunicationFormat.Serial, filePath, FileMode.Create, FileAccess.ReadWrite), DataFileStream)
+                stream.Write(New FileHeaderFactory().GetFileHeader(FileType.DD5, SystemType.Custom, CommunicationFormat.Serial))
+                For i = 0 To 499
+                    stream.Write(New FrameBuffer(t.AddSeconds(i), New Byte() {&H10, 0, 0, 0}))
+                Next
+            End Using
+            Using list As New LazyFrameList(CType(New FileStreamFactory().GetFileStream(FileType.DD5, 0, CommunicationFormat.Serial, filePath), DataFileStream))
+                Dim done As Boolean
+                Dim counts As New List(Of Integer)
+                Dim counter As New Threading.Thread(Sub()
+                                                        While Not done
+                                                            list.ResetCount()
+                                                            counts.Add(list.Count)
+                                                        End While
+                                                    End Sub) With {.IsBackground = True}
+                counter.Start()
+                Try
+                    For i = 1 To 10
+                        list.Force(False)
+                    Next
+                Finally
+                    done = True
+                End Try
+                Assert.True(counter.Join(5000))
+                Assert.Equal({500}, counts.Distinct())
+                Assert.Equal(t.AddSeconds(499), list(499).Time)
+            End Using
+        End Sub
+
+        <Fact>
         Public Sub Dd4RecordFile_IsRecognizedAndSplitIntoUnitFrames()
             ' One header block and one record of the new DD4 format (file version 2, 8638 bytes each).
             Dim bytes(2 * 8638 - 1) As Byte
