@@ -80,6 +80,20 @@ Namespace Jobs
         End Sub
 
         <Fact>
+        Public Sub RecordingOnAfterAPauseKeepsTheRecordsBeforeIt()
+            ' The EEPROM and product dialogs pause the recorder and start it again. A frame is saved
+            ' once the next one closes its cycle, so the fifth is not.
+            Dim entity As New RecordEntity With {.FileName = TempPath("pause.ddw"), .Interval = Interval.None}
+            Record(entity, 5, 100, Sub(recorder, frame)
+                                       If frame.Value(2) = 2 Then
+                                           recorder.Pause()
+                                           recorder.Start()
+                                       End If
+                                   End Sub)
+            Assert.Equal({1, 2, 3, 4}, Read(entity.FileName, FileType.DD5).Select(Function(f) CInt(f.Value(2))))
+        End Sub
+
+        <Fact>
         Public Sub EditingTheCommentKeepsEveryFrame()
             Dim t As New DateTime(2026, 1, 5, 9, 0, 0)
             Dim file = TempPath("edit.ddw")
