@@ -33,8 +33,8 @@ Public NotInheritable Class MenuWindow
 
             Dim window As New MasterWindow
             window.Parameter = Me.Parameter
-            window.Show(Me)
             Me.Hide()
+            window.Show(Me)
         Catch ex As Exception
             Me.ShowException(ex)
         End Try
@@ -65,8 +65,8 @@ Public NotInheritable Class MenuWindow
 
             Dim window As New ReportProjectDialog
             window.Parameter = Me.Parameter
-            window.Show(Me)
             Me.Hide()
+            window.Show(Me)
         Catch ex As Exception
             Me.ShowException(ex)
         End Try
