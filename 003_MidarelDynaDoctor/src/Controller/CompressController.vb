@@ -81,8 +81,8 @@ Namespace Controller
 
                 If _split AndAlso _partialSize > 0 Then Split()
 
-                OnCompressStateChange(New CompressStateChangedEventArgs(ProcessState.Done))
                 OnProcessStateChange(ProcessState.Completed)
+                OnCompressStateChange(New CompressStateChangedEventArgs(ProcessState.Done))
             Catch ex As Threading.ThreadAbortException
                 OnCompressStateChange(New CompressStateChangedEventArgs(ProcessState.Cancelled))
                 OnProcessStateChange(ProcessState.Canceled)
