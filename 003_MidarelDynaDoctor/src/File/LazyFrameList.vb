@@ -23,8 +23,8 @@ Namespace File
         Private _cache As Dictionary(Of Integer, Entity.Buffer.FrameBuffer)
 
         ''' <summary>
-        ''' This lock covers the count and Force's read. The indexer does not take it, so the cache
-        ''' and the shared stream are accessed there without a lock.
+        ''' This lock covers the count, the cache and the shared stream. The enumerator does not
+        ''' take it.
         ''' </summary>
         Private _syncObject As Object
 
@@ -65,11 +65,13 @@ Namespace File
                 Dim retval As Entity.Buffer.FrameBuffer = Nothing
                 '取得するレコードがキャッシュ上に
                 '存在しない場合はレコードを取得してキャッシュに追加する
-                If _cache.TryGetValue(index, retval) = False Then
-                    ' A cache miss reads from the stream and moves its position.
-                    retval = _baseStream.GetRecord(index)
-                    _cache.Add(index, retval)
-                End If
+                SyncLock _syncObject
+                    If _cache.TryGetValue(index, retval) = False Then
+                        ' A cache miss reads from the stream and moves its position.
+                        retval = _baseStream.GetRecord(index)
+                        _cache.Add(index, retval)
+                    End If
+                End SyncLock
                 Return retval
             End Get
         End Property
@@ -141,23 +143,23 @@ Namespace File
         Public Sub Force(compact As Boolean)
             Dim bufferPool As New BufferPool
             ' Force reads every row from the data start in one pass and replaces the whole cache.
-            ' The count is read from the same stream on another thread, so the read takes its lock.
+            ' The count and the frames are read on another thread meanwhile, so Force takes their lock.
             SyncLock _syncObject
                 Me._baseStream.Seek(0, SeekMode.DataStart)
                 Me._baseStream.Read(bufferPool)
+                If compact Then
+                    bufferPool.Compaction()
+                End If
+                ' After this, indexes follow time order, not file order. List.Sort is unstable, so
+                ' frames with equal times may swap. The count is not updated here, so if compaction
+                ' leaves fewer frames than Count, the higher indexes fall back to reading the file.
+                bufferPool.Frame.Sort(Function(x, y) x.Time.CompareTo(y.Time))
+                '内部バッファをクリアして、レコードをキャッシュ上に記録する。
+                Me._cache.Clear()
+                For idx As Integer = 0 To bufferPool.Frame.Count - 1
+                    Me._cache.Add(idx, bufferPool.Frame(idx))
+                Next
             End SyncLock
-            If compact Then
-                bufferPool.Compaction()
-            End If
-            ' After this, indexes follow time order, not file order. List.Sort is unstable, so
-            ' frames with equal times may swap. The count is not updated here, so if compaction
-            ' leaves fewer frames than Count, the higher indexes fall back to reading the file.
-            bufferPool.Frame.Sort(Function(x, y) x.Time.CompareTo(y.Time))
-            '内部バッファをクリアして、レコードをキャッシュ上に記録する。
-            Me._cache.Clear()
-            For idx As Integer = 0 To bufferPool.Frame.Count - 1
-                Me._cache.Add(idx, bufferPool.Frame(idx))
-            Next
         End Sub
 
 #End Region

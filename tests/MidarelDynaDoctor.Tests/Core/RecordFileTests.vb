@@ -43,8 +43,9 @@ Namespace Core
         End Sub
 
         <Fact>
-        Public Sub Dd5RecordFile_IsReadWholeWhileItsCountIsRead()
-            ' File > Browse from live loads the file on a worker (Force) while the window reads its count.
+        Public Sub Dd5RecordFile_IsReadWholeWhileItsCountAndLastFrameAreRead()
+            ' File > Browse from live loads the file on a worker (Force) while the window reads its
+            ' count and its followers the last frame.
             Dim filePath = TempFile("browse.ddw")
             Dim t As New DateTime(2026, 5, 6, 7, 0, 0)
             Using stream = CType(New FileStreamFactory().GetFileStream(FileType.DD5, 0, CommunicationFormat.Serial, filePath, FileMode.Create, FileAccess.ReadWrite), DataFileStream)
@@ -55,24 +56,27 @@ Namespace Core
             End Using
             Using list As New LazyFrameList(CType(New FileStreamFactory().GetFileStream(FileType.DD5, 0, CommunicationFormat.Serial, filePath), DataFileStream))
                 Dim done As Boolean
-                Dim counts As New List(Of Integer)
-                Dim counter As New Threading.Thread(Sub()
-                                                        While Not done
-                                                            list.ResetCount()
-                                                            counts.Add(list.Count)
-                                                        End While
-                                                    End Sub) With {.IsBackground = True}
-                counter.Start()
+                Dim seen As New List(Of String)
+                Dim reader As New Threading.Thread(Sub()
+                                                       While Not done
+                                                           list.ResetCount()
+                                                           Try
+                                                               seen.Add(list.Count & " " & list(list.Count - 1).Time.ToString("HH:mm:ss"))
+                                                           Catch ex As Exception
+                                                               seen.Add(ex.Message)
+                                                           End Try
+                                                       End While
+                                                   End Sub) With {.IsBackground = True}
+                reader.Start()
                 Try
-                    For i = 1 To 10
+                    For i = 1 To 30
                         list.Force(False)
                     Next
                 Finally
                     done = True
                 End Try
-                Assert.True(counter.Join(5000))
-                Assert.Equal({500}, counts.Distinct())
-                Assert.Equal(t.AddSeconds(499), list(499).Time)
+                Assert.True(reader.Join(5000))
+                Assert.Equal({"500 07:08:19"}, seen.Distinct())
             End Using
         End Sub
 
