@@ -381,8 +381,10 @@ Namespace Controller
 #End Region
 
     Public Overrides Sub Execute()
-      ' The header is written once per Start, before polling begins.
+      ' The header is written once per Start, before polling begins. Writing it leaves the position
+      ' behind the header, so it is moved back to the end, behind the rows written before a pause.
       _writeStream.Write(_header)
+      _writeStream.Seek(0, SeekMode.End)
       While True
         Try
           ' The loop polls every 10 ms and checks the stop flag after each sleep.

@@ -462,11 +462,10 @@ Namespace File
       buffers.Add(Convert.ToByte(HeaderEtx))
 
       ' The header always goes at offset 0. A header of a different length written after rows
-      ' either overwrites the start of the data or leaves stale bytes in front of it. Position is
-      ' moved to the end afterwards, so rows written next follow those already in the file.
+      ' either overwrites the start of the data or leaves stale bytes in front of it.
       MyBase.Seek(0, IO.SeekOrigin.Begin)
       MyBase.Write(buffers.ToArray)
-      MyBase.Seek(0, IO.SeekOrigin.End)
+      MyBase.Seek(0, IO.SeekOrigin.Current)
     End Sub
 
     ''' <summary>
