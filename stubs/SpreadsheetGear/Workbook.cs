@@ -5,6 +5,7 @@ using System.Collections.Generic;
 using System.Drawing;
 using System.Drawing.Imaging;
 using System.IO;
+using System.Linq;
 using NPOI.HSSF.UserModel;
 using NPOI.SS.UserModel;
 using NPOI.SS.Util;
@@ -386,7 +387,7 @@ namespace SpreadsheetGear.Shapes
         public bool Visible { get; set; }
     }
 
-    /// <summary>The pictures added to a sheet in this session.</summary>
+    /// <summary>The pictures of a sheet: those the loaded workbook holds, then those added in this session.</summary>
     internal class ShapeList : IShapes
     {
         private readonly Worksheet sheet;
@@ -396,6 +397,15 @@ namespace SpreadsheetGear.Shapes
         {
             this.sheet = sheet;
             Items = new List<Shape>();
+            drawing = sheet.Sheet.DrawingPatriarch;
+            if (drawing == null) return;
+            foreach (var picture in ((IEnumerable)drawing).OfType<IPicture>())
+            {
+                var a = picture.ClientAnchor;
+                double left = Shape.Points(sheet, a.Col1, a.Dx1, true), top = Shape.Points(sheet, a.Row1, a.Dy1, false);
+                Items.Add(new Shape(sheet, picture.PictureData.Data, a, left, top,
+                    Shape.Points(sheet, a.Col2, a.Dx2, true) - left, Shape.Points(sheet, a.Row2, a.Dy2, false) - top) { Line = { Visible = false } });
+            }
         }
 
         internal List<Shape> Items { get; private set; }
@@ -504,6 +514,14 @@ namespace SpreadsheetGear.Shapes
                 rest -= size;
                 index++;
             }
+        }
+
+        /// <summary>The position in points of an anchor's cell and offset (the reverse of Locate and Offset).</summary>
+        internal static double Points(Worksheet sheet, int index, int offset, bool column)
+        {
+            double start = column ? sheet.WindowInfo.ColumnToPoints(index) : sheet.WindowInfo.RowToPoints(index);
+            if (!(sheet.Owner.Book is HSSFWorkbook)) return start + offset / 12700.0;
+            return start + (column ? sheet.ColumnWidth(index) : sheet.RowHeight(index)) * offset / (column ? 1024.0 : 256.0);
         }
 
         /// <summary>An offset within a cell in the workbook's units: EMU for xlsx; 1/1024 column or 1/256 row for xls.</summary>

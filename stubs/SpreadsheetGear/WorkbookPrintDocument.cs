@@ -72,7 +72,7 @@ namespace SpreadsheetGear.Drawing.Printing
                 var row = s.GetRow(r);
                 if (row != null && row.LastCellNum > 0) lastColumn = Math.Max(lastColumn, row.LastCellNum - 1);
             }
-            // The used area takes in the pictures added to the sheet.
+            // The used area takes in the sheet's pictures.
             foreach (var shape in ((ShapeList)sheet.Shapes).Items)
             {
                 while (sheet.WindowInfo.RowToPoints(lastRow + 1) < shape.Top + shape.Height) lastRow++;
