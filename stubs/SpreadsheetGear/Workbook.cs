@@ -399,7 +399,8 @@ namespace SpreadsheetGear.Shapes
             Items = new List<Shape>();
             drawing = sheet.Sheet.DrawingPatriarch;
             if (drawing == null) return;
-            foreach (var picture in ((IEnumerable)drawing).OfType<IPicture>())
+            var shapes = drawing is XSSFDrawing ? (IEnumerable)((XSSFDrawing)drawing).GetShapes() : ((HSSFPatriarch)drawing).Children;
+            foreach (var picture in shapes.OfType<IPicture>())
             {
                 var a = picture.ClientAnchor;
                 double left = Shape.Points(sheet, a.Col1, a.Dx1, true), top = Shape.Points(sheet, a.Row1, a.Dy1, false);

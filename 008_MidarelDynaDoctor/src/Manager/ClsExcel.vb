@@ -147,9 +147,10 @@ Namespace Manager
             Dim x As Double = windowInfo.ColumnToPoints(columnIndex)
             Dim y As Double = windowInfo.RowToPoints(rowIndex)
             ' Pixels are converted to points. For example, 400 px at 96 dpi gives 400 * 72 / 96 =
-            ' 300 pt.
-            Dim width As Double = bitmap.Width * 72.0 / bitmap.HorizontalResolution
-            Dim height As Double = bitmap.Height * 72.0 / bitmap.VerticalResolution
+            ' 300 pt. Under Mono a bitmap made in memory reports 0 dpi; it is taken at the 96 dpi that
+            ' Windows gives it.
+            Dim width As Double = bitmap.Width * 72.0 / If(bitmap.HorizontalResolution > 0, bitmap.HorizontalResolution, 96.0F)
+            Dim height As Double = bitmap.Height * 72.0 / If(bitmap.VerticalResolution > 0, bitmap.VerticalResolution, 96.0F)
             Dim shape As SpreadsheetGear.Shapes.IShape = _worksheet.Shapes.AddPicture(bytes, x, y, width, height)
 
             ' Locking the aspect ratio before scaling keeps the height in proportion when only the

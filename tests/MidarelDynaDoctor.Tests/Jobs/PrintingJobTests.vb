@@ -40,22 +40,31 @@ Namespace Jobs
                 Dim report As New DataSet.ReportDataSet
                 report.ChangeReportNo(7)
                 report.Project.Name = "Harbour Tower"
+                report.Outdoor.Results.Add(New OutdoorResult With {.UnitNo = 1, .ItemNo = 2, .Result = "2.65"})
+                Dim data As New PrintData(report, New Client With {.Company = "Harbour Ltd"}, New Tester With {.Company = "Cool Service"})
+                Dim picture As New Bitmap(200, 150)
+                Using g = System.Drawing.Graphics.FromImage(picture)
+                    g.Clear(Color.Black)
+                End Using
+                data.AddImage(0, picture)
                 Dim generator As New SheetGenerator(New ReportFileManager(ExcelManagerFactory.Create()))
                 generator.CheckItemPath = ShippedData.LocalizedPath("Data/OutdoorA/CheckSheet.xml")
-                generator.Identifiers.Add("FrontCoverA")
-                generator.Generate(output, New PrintData(report, New Client With {.Company = "Harbour Ltd"}, New Tester With {.Company = "Cool Service"}))
+                generator.Identifiers.AddRange({"FrontCoverA", "OutdoorData", "Image1"})
+                generator.Generate(output, data)
 
-                ' The filled cover carries more ink than the template's labels alone.
-                Assert.True(Ink(PrintCover(output)) > Ink(PrintCover(template)), "the report's entries are not on the page")
+                ' Each filled page carries more ink than the template's labels alone: the entries, the values, the picture.
+                For Each sheet In {"Cover", "Outdoor", "Images"}
+                    Assert.True(Ink(PrintSheet(output, sheet)) > Ink(PrintSheet(template, sheet)), "the report's entries are not on the page " & sheet)
+                Next
             Finally
                 IO.File.Delete(output)
             End Try
         End Sub
 
-        Private Shared Function PrintCover(ByVal filePath As String) As Bitmap
+        Private Shared Function PrintSheet(ByVal filePath As String, ByVal sheet As String) As Bitmap
             Dim manager = ExcelManagerFactory.Create()
             manager.Load(filePath)
-            Return Print(manager.GetPrintDocument({"Cover"}))(0)
+            Return Print(manager.GetPrintDocument({sheet}))(0)
         End Function
 
         ''' <summary>
