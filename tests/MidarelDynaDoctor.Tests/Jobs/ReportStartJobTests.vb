@@ -21,11 +21,10 @@ Namespace Jobs
             Assert.False(Application.OpenForms.OfType(Of MenuWindow)().Single().Visible)
             Assert.Empty(Messages)
             ' The calculation adds the models of its combination (8 + 8 HP); saving keeps them in the model sheet's rows.
-            Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-            Dim dataset = CType(GetType(ReportProjectDialog).GetField("_dataSet", flags).GetValue(report), Table.DataSet.ReportDataSet)
+            Dim dataset = Member(Of Table.DataSet.ReportDataSet)(report, "_dataSet")
             dataset.Outdoor.Models.Add(New Table.OutdoorModel With {.Horsepower = 8})
             dataset.Outdoor.Models.Add(New Table.OutdoorModel With {.Horsepower = 8})
-            GetType(ReportProjectDialog).GetMethod("SaveReport", flags).Invoke(report, {dataset})
+            Invoke(report, "SaveReport", dataset)
             Assert.Equal({8.0, 8.0, 0.0, 0.0}, dataset.Outdoor.Models.Select(Function(m) m.Horsepower).ToArray())
         End Sub
 

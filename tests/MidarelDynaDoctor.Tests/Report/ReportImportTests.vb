@@ -79,16 +79,6 @@ Namespace Report
             RemoveHandler Application.Idle, answer
         End Sub
 
-        Private Shared Function Member(Of T)(target As Object, name As String) As T
-            Dim flags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
-            Dim p = target.GetType().GetProperty(name, flags)
-            Return CType(If(p IsNot Nothing, p.GetValue(target), target.GetType().GetField(name, flags).GetValue(target)), T)
-        End Function
-
-        Private Shared Function Invoke(target As Object, name As String, ParamArray args As Object()) As Object
-            Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, args.Select(Function(a) a.GetType()).ToArray(), Nothing).Invoke(target, args)
-        End Function
-
         Private Shared Sub GraphImport()
             InReport("Outdoor A", Sub(window)
                                       Member(Of RadioButton)(window, "PressureRadioButton").Checked = True
