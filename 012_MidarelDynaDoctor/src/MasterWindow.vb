@@ -242,6 +242,8 @@ Partial Public Class MasterWindow
             End If
 
             Me.Start()
+            ' Start builds a new Scrutineer; an open EEPROM window reads the unit through it.
+            If _eepromDialog IsNot Nothing Then _eepromDialog.Scrutineer = Me.Scrutineer
 
             'ファイル保存開始
             Me.SaveFile()

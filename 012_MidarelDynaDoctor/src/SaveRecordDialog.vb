@@ -108,6 +108,7 @@ Public NotInheritable Class SaveRecordDialog
         Parameter.RecordSetting.FileType = FileType.DynaDoctorData
         Parameter.RecordSetting.FileName = FileNameTextBox.Text
         Parameter.RecordSetting.Interval = CType(CInt(DataSamplingComboBox.SelectedValue), Interval)
+        Parameter.RecordSetting.Comment = CommentTextBox.Text
     End Sub
 #End Region
 

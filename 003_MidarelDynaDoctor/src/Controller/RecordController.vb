@@ -237,6 +237,8 @@ Namespace Controller
 
         ''只创建一次文件头
         _header = (New File.FileHeaderFactory).GetFileHeader(RecordEntity.FileType, RecordEntity.SystemType, SerialSetting.CommunicationFormat)
+        ' The comment typed in the Save dialog goes into the DD5 header, where Browse and Edit read it.
+        If TypeOf _header Is File.Dd5FileHeader Then DirectCast(_header, File.Dd5FileHeader).Comment = RecordEntity.Comment
 
       End If
 

@@ -81,6 +81,12 @@ Namespace Entity
         Public Property UpdateTime As Date = Date.MinValue
 
         ''' <summary>
+        ''' コメント(保存ダイアログで入力し、記録開始時にファイルヘッダーへ書き込む)
+        ''' </summary>
+        <XmlIgnore()>
+        Public Property Comment As String = String.Empty
+
+        ''' <summary>
         ''' 隠しモードを使用するかどうか
         ''' </summary>
         <XmlIgnore()>
