@@ -351,6 +351,7 @@ Partial Public NotInheritable Class ReportProjectDialog
                 ' FileName and FileType are stored in Parameter before OpenFile runs.
                 Parameter.RecordSetting.FileType = Midarel.DynaDoctor.File.FileTypeRecognizer.Recognize(FileNameTextBox.Text)
                 OpenFile()
+                ClearReportDisplay()
             End Using
         Catch ex As Exception
             ShowException(ex)

@@ -245,8 +245,10 @@ Partial Public NotInheritable Class ReportProjectDialog
         dataset.Project.System = ProjectSystemTextBox.Text
         dataset.Project.Customer = ProjectCustomerTextBox.Text
 
-        dataset.Project.TestStartDate = StartDateDateTimePicker.Value.ToBinary()
-        dataset.Project.TestFinalDate = FinalDateDateTimePicker.Value.ToBinary()
+        ' The Kind is dropped before ToBinary, so a picker left at its default (local) and a picked
+        ' date (unspecified) store numbers that compare with the search's.
+        dataset.Project.TestStartDate = Date.SpecifyKind(StartDateDateTimePicker.Value, DateTimeKind.Unspecified).ToBinary()
+        dataset.Project.TestFinalDate = Date.SpecifyKind(FinalDateDateTimePicker.Value, DateTimeKind.Unspecified).ToBinary()
 
         dataset.Project.FilePath = FileNameTextBox.Text
         ' A selection of index 0, or none (-1), is stored as the item count instead of the index.

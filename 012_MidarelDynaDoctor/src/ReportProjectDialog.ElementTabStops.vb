@@ -315,7 +315,6 @@ Partial Public NotInheritable Class ReportProjectDialog
         _recorder.Load()
         SetUnitCount()
         SetGraphItemValue()
-        ClearReportDisplay()
     End Sub
 
     ''' <summary>

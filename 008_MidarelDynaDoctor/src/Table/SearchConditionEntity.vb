@@ -165,9 +165,10 @@ Namespace Table
             ' written as 'a''b' inside the literal.
             builder = builder.Replace("@ProjectName", If(_Project.Name, String.Empty).Replace("'", "''"))
             ' Dates are written as DateTime.ToBinary numbers in text form, so the comparison is
-            ' against that encoding, not a formatted date.
-            builder = builder.Replace("@StartDate", _TestDate.StartDate.ToBinary.ToString)
-            builder = builder.Replace("@FinalDate", _TestDate.FinalDate.ToBinary.ToString)
+            ' against that encoding, not a formatted date. The Kind is dropped first, as the
+            ' report stores them, so a local and an unspecified date of one time give one number.
+            builder = builder.Replace("@StartDate", DateTime.SpecifyKind(_TestDate.StartDate, DateTimeKind.Unspecified).ToBinary.ToString)
+            builder = builder.Replace("@FinalDate", DateTime.SpecifyKind(_TestDate.FinalDate, DateTimeKind.Unspecified).ToBinary.ToString)
             builder = builder.Replace("@CustomerName", If(_Customer.Name, String.Empty).Replace("'", "''"))
 
             ' When no condition is in use the result is an empty string, which means no WHERE
