@@ -109,7 +109,9 @@ namespace Midarel.DynaDoctor.Activation
 
             var serializer = new XmlFileSerializer<UserInformation>();
 
-            var userInformation = serializer.Deserialize(path);
+            // The serializer gives null for a file it cannot read as this XML (text, empty); that is
+            // thrown as the InvalidOperationException the wizard reports as a parse failure.
+            var userInformation = serializer.Deserialize(path) ?? throw new InvalidOperationException();
 
             return userInformation;
         }

@@ -61,7 +61,13 @@ Namespace Jobs
         Public Sub CsvOutput_WritesTheRecordsValues()
             RunInProgram(AddressOf CsvOutput)
         End Sub
+
+        <Fact>
+        Public Sub CsvOutput_ToAFolderRemovedAfterItWasChosen_ShowsItsErrorAlone()
+            RunInProgram(AddressOf CsvOutput, "removed")
+        End Sub
         Private Shared Sub CsvOutput()
+            Dim removed = Input().Contains("removed")
             Dim window = OpenMaster()
             Dim record = WriteRecord()
             Browse(window, record)
@@ -75,16 +81,24 @@ Namespace Jobs
                                     End Sub
             Answers("CsvOutputDialog") = Sub(f)
                                              Find(Of Button)(f, "ReferenceButton").PerformClick()
+                                             If removed Then Directory.Delete(folder)
                                              Find(Of Button)(f, "OutputButton").PerformClick()
-                                             ' The dialog is closed once the output's end is reported.
+                                             ' The dialog is closed a second after the output's end is reported (any later message is seen).
                                              Dim timer As New Windows.Forms.Timer With {.Interval = 100, .Enabled = True}
+                                             Dim ticks = 0
                                              AddHandler timer.Tick, Sub()
-                                                                        If Messages.Count < 2 Then Return
+                                                                        If Messages.Count < 2 OrElse Interlocked.Increment(ticks) < 10 Then Return
                                                                         timer.Dispose()
                                                                         f.Close()
                                                                     End Sub
                                          End Sub
             Click(window, "FileCsvOutputToolStripMenuItem")
+            If removed Then
+                ' The question, then the first file's error alone: no other file is tried and nothing says "written".
+                Assert.Equal(2, Messages.Count)
+                Assert.Contains("run__OU1.csv", Messages(1))
+                Return
+            End If
 
             ' One file a unit the Csv file has a section for; the row after the names holds the record's first frame.
             Dim rows = Directory.GetFiles(folder).OrderBy(Function(f) f).Select(Function(f) Path.GetFileName(f) & ":" & IO.File.ReadLines(f).ElementAt(1).Split({","c}, 2)(1))
