@@ -197,6 +197,8 @@ Partial Public NotInheritable Class ReportProjectDialog
         ' before values are written.
         Dim arySheets = New TableGridSheets() {_headerSheets, _follower1Sheets, _follower2Sheets, _follower3Sheets}
         For Each baseSheets In arySheets
+            ' SetItem appends its rows, so the rows of an earlier fill are dropped first.
+            baseSheets.BaseSheets.MaxRows = 0
             baseSheets.SetItem(_indicationCollection)
             baseSheets.UpdateItemVisible()
             baseSheets.SetValue()
@@ -464,6 +466,7 @@ Partial Public NotInheritable Class ReportProjectDialog
                     baseSheets.BaseSheets.SetValue(CheckBoxColumn.IsGraph, row, False)
                 Next
 
+                baseSheets.BaseSheets.MaxRows = 0
                 baseSheets.SetItem(_indicationCollection)
                 baseSheets.UpdateItemVisible()
                 baseSheets.SetValue()
