@@ -222,6 +222,9 @@ Public NotInheritable Class ImportWindow
         win.SavePosition = False
         win.MaximizeBox = False
         win.MinimizeBox = False
+        ' Grid and diagram windows size themselves to their contents; maximized, Mono then resizes them back
+        ' and forth without end, so they never paint on screen. Here the child takes the window's size.
+        win.AutoSize = False
         win.WindowState = FormWindowState.Maximized
 
         ' Unseen create mode preloads synchronously without a progress dialog. Otherwise the wait

@@ -760,6 +760,8 @@ namespace GrapeCity.Win.ElTabelleSheet
             }
             bool wasActive = target == ActivePosition;
             ActivePosition = target;
+            // A click on the cell that is already active selects it too (the setter does nothing then).
+            SetSelection(new Range(target.Column, target.Row, target.Column, target.Row), target);
             var h = CellClick;
             if (h != null) RaiseAt(target, () => h(this, new ClickEventArgs(target.Column, target.Row)));
             var editor = this[target.Column, target.Row].EffectiveEditor;
