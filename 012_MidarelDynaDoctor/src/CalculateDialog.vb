@@ -48,6 +48,10 @@ Public NotInheritable Class CalculateDialog
         Try
             Using wnd As New CalculateFormulaDialog()
                 wnd.Parameter = Me.Parameter
+                wnd.Table1Name = Me.LiquidLabel.Text
+                wnd.Table2Name = Me.GasLabel.Text
+                wnd.Table3Name = Me.GasLabel.Text
+                wnd.Table4Name = If(Me.IndoorLabel.Visible, Me.IndoorLabel.Text, String.Empty)
                 wnd.ShowDialog(Me)
             End Using
 

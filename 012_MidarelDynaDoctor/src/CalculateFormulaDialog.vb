@@ -225,7 +225,7 @@ Public NotInheritable Class CalculateFormulaDialog
             '冷媒追加設置量の計算式　[D]
             AdditionalChargeAmountDPartLabel.Text = "[D].  " & Table4Name
 
-            AdditionalChargeAmountDPartLabel.Visible = Not String.IsNullOrEmpty(AdditionalChargeAmountDPartLabel.Text)
+            AdditionalChargeAmountDPartLabel.Visible = Not String.IsNullOrEmpty(Table4Name)
             If AdditionalChargeAmountDPartLabel.Visible Then
                 ChargeAmountRightSideLabel.Text &= " + [D]"
             Else

@@ -305,6 +305,7 @@ namespace GrapeCity.Win.ElTabelleSheet
                 Each(data.List(line == 0 ? "rowheaders" : "rowheaders" + line), MaxRows, (r, s) => RowHeaders[line, r].Caption = SheetData.Unescape(s));
             Each(data.List("headermerges"), int.MaxValue, (i, s) => { if (s.Length > 0) ColumnHeaders.Merge(new Range(s)); });
             Each(data.List("widths"), MaxColumns, (c, s) => { if (s.Length > 0) _columns[c].Width = int.Parse(s, CultureInfo.InvariantCulture); });
+            Each(data.List("rowheaderwidths"), RowHeaders.Lines.Count, (c, s) => { if (s.Length > 0) RowHeaders.Lines[c].Height = int.Parse(s, CultureInfo.InvariantCulture); });
             Each(data.List("editors"), MaxColumns, (c, s) => _columns[c].StoredEditor = MakeEditor(s));
             for (int r = 0; r < MaxRows; r++)
             {

@@ -11,6 +11,7 @@
 //   rowheaders=a|b|c    captions of row-header column 0, one per row; rowheaders1=... header column 1
 //   headermerges=0,0:1,0|2,0:2,1   merged column-header blocks "leftColumn,topRow:rightColumn,bottomRow"
 //   widths=80|60|60     column widths in pixels
+//   rowheaderwidths=120 widths of the row-header columns in pixels (default 40)
 //   editors=e0|e1|...   column editors; editors3=... gives the editors of the cells of row 3 (empty = none)
 //   values3=a|b|c       cell values of row 3 (a Number cell gets a number)
 // An editor is its class name without "Editor", optionally ":" and one argument:
