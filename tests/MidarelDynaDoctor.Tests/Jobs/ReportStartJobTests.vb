@@ -33,24 +33,25 @@ Namespace Jobs
             RunInProgram(AddressOf LoadRecord)
         End Sub
         Private Shared Sub LoadRecord()
+            Dim report = OpenReportWithRecord()
+            Assert.Equal({"2", "1"}, {CStr(Find(Of ComboBox)(report, "CombinationComboBox").SelectedValue), Find(Of TextBox)(report, "QuantityTextBox").Text})
+        End Sub
+
+        ''' <summary>The Outdoor A report with a record chosen by its file button, once the loader has put in the unit counts.</summary>
+        Private Shared Function OpenReportWithRecord() As ReportProjectDialog
             Dim report = OpenReport("Outdoor A")
             AnswerFileDialog(WriteRecord())
             Find(Of Button)(report, "SearchButton").PerformClick()
-
-            Dim quantity = Find(Of TextBox)(report, "QuantityTextBox")
-            WaitFor(Function() quantity.Text <> "")
-            Assert.Equal({"2", "1"}, {CStr(Find(Of ComboBox)(report, "CombinationComboBox").SelectedValue), quantity.Text})
-        End Sub
+            WaitFor(Function() Find(Of TextBox)(report, "QuantityTextBox").Text <> "")
+            Return report
+        End Function
 
         <Fact>
         Public Sub RetrievingAReport_KeepsItsDisplayRowsAndGraphChoice()
             RunInProgram(AddressOf Retrieve)
         End Sub
         Private Shared Sub Retrieve()
-            Dim report = OpenReport("Outdoor A")
-            AnswerFileDialog(WriteRecord())
-            Find(Of Button)(report, "SearchButton").PerformClick()
-            WaitFor(Function() Find(Of TextBox)(report, "QuantityTextBox").Text <> "")
+            Dim report = OpenReportWithRecord()
             ' Two display rows imported (as the row's Import keeps them) and one graph item chosen.
             Dim display = Find(Of GrapeCity.Win.ElTabelleSheet.Sheet)(report, "DisplaySheet")
             Dim editor = Member(Of Sheets.DisplayImportEditor)(report, "_displayImportEditor")
