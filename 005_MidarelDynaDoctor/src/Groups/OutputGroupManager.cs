@@ -49,7 +49,7 @@ namespace Midarel.DynaDoctor.Groups
 		private OutputGroupCollection ReadBinary(string path)
 		{
 			const string key = "<encryption-key>";
-			using (var reader = new FileStream(path, FileMode.Open))
+			using (var reader = new FileStream(path, FileMode.Open, FileAccess.Read))
 			using (var xmlStream = new MemoryStream())
 			{
 				var data = new byte[reader.Length];
