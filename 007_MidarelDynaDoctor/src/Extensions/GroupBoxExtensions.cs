@@ -29,9 +29,17 @@ namespace Midarel.DynaDoctor.Extensions
         /// </summary>
         public static void CheckAnyOne(this GroupBox self)
         {
-            (from c in self.Controls.OfType<RadioButton>()
+            if (self.AnyChecked())
+            {
+                return;
+            }
+            RadioButton first = (from c in self.Controls.OfType<RadioButton>()
              orderby (c.Visible ? 0 : 1), (c.Enabled ? 0 : 1), c.TabIndex
-             select c).First().Checked = true;
+             select c).FirstOrDefault();
+            if (first != null)
+            {
+                first.Checked = true;
+            }
         }
 
         /// <summary>
