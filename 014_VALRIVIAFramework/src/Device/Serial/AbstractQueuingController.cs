@@ -61,14 +61,19 @@ namespace VALRIVIA.Framework.Device.Serial
         {
             // Closing first lets Start be called again on a running instance, which reopens the
             // port with the current settings.
+            if (_thread != null && _thread.IsAlive)
+            {
+                _isStoped = true;
+                _thread.Join(Timeout.Infinite);
+            }
             if (IsOpen)
                 Close();
 
             Open();
 
             _isStoped = false;
-            // A new worker is made on each Start; an earlier worker that is still running is not
-            // stopped here.
+            // A new worker is made on each Start; an earlier worker that is still running is
+            // stopped above before the port is closed.
             _thread = new Thread(new ThreadStart(BackgroundWorkerMethod));
             // As a background thread it does not keep the process alive if Stop is never called.
             _thread.IsBackground = true;
