@@ -139,6 +139,10 @@ namespace VALRIVIA.Framework.Device.Serial
         /// </summary>
         public virtual void Start()
         {
+            _isStoped = true;
+            if (_thread != null)
+                _thread.Join();
+
             if (IsOpen)
                 Close();
 
