@@ -36,7 +36,7 @@ Namespace Manager
             If _path.EndsWith(".xml", StringComparison.InvariantCultureIgnoreCase) Then
                 LoadXml(_path)
             Else
-                Using fs As New FileStream(_path, FileMode.Open)
+                Using fs As New FileStream(_path, FileMode.Open, FileAccess.Read)
                     Using ms As New MemoryStream
                         ' The buffer is sized to the whole file and filled by a single Read.
                         Dim buffer As Byte() = New Byte(fs.Length() - 1) {}
@@ -56,7 +56,7 @@ Namespace Manager
         End Sub
 
         Protected Sub LoadXml(filePath As String)
-            Using fs As New FileStream(filePath, FileMode.Open)
+            Using fs As New FileStream(filePath, FileMode.Open, FileAccess.Read)
                 LoadXml(fs)
             End Using
         End Sub

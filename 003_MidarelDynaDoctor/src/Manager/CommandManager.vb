@@ -26,7 +26,7 @@ Namespace Manager
             If path.EndsWith(".xml", StringComparison.InvariantCultureIgnoreCase) Then
                 _collection = (New XmlFileSerializer(Of CommandCollection)).Deserialize(path)
             Else
-                Using fs As New FileStream(path, FileMode.Open)
+                Using fs As New FileStream(path, FileMode.Open, FileAccess.Read)
                     Using ms As New MemoryStream
                         Dim buffer As Byte() = New Byte(fs.Length() - 1) {}
                         fs.Read(buffer, 0, buffer.Length)

@@ -59,7 +59,7 @@ Namespace Manager
             ' A path ending in "_" marks an encrypted file; it is decrypted fully into memory
             ' before parsing.
             If filePath.EndsWith("_", StringComparison.InvariantCultureIgnoreCase) Then
-                Using stream = New FileStream(filePath, FileMode.Open)
+                Using stream = New FileStream(filePath, FileMode.Open, FileAccess.Read)
                     Using ms As New MemoryStream()
                         Dim bytes(CInt(stream.Length - 1)) As Byte
                         stream.Read(bytes, 0, bytes.Length)

@@ -18,7 +18,7 @@ Namespace Manager
             If path.EndsWith(".xml", StringComparison.InvariantCultureIgnoreCase) Then
                 collection = New XmlFileSerializer(Of IndicationCollection)().Deserialize(path)
             Else
-                Using reader As New FileStream(path, FileMode.Open)
+                Using reader As New FileStream(path, FileMode.Open, FileAccess.Read)
                     Using encryptedXmlStream As New MemoryStream()
                         ' The buffer is sized from the stream length so the whole file is
                         ' decrypted as one block.

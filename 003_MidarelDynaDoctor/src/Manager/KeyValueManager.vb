@@ -30,7 +30,7 @@ Namespace Manager
                 Dim serializer = New XmlFileSerializer(Of TranslateCollection)()
                 collection = serializer.Deserialize(path)
             Else
-                Using stream As New FileStream(path, FileMode.Open)
+                Using stream As New FileStream(path, FileMode.Open, FileAccess.Read)
                     Using memory As New MemoryStream()
 
                         Dim bytes(CInt(stream.Length - 1)) As Byte

@@ -27,7 +27,7 @@ Namespace Manager
             Dim result = New TableCollection()
             Dim myStream As AbstractFileStream = Nothing
             If Path.GetExtension(filePath).EndsWith("_") Then
-                Using stream = New FileStream(filePath, FileMode.Open)
+                Using stream = New FileStream(filePath, FileMode.Open, FileAccess.Read)
                     Dim decrypted As New MemoryStream()
 
                     Dim bytes(CInt(stream.Length - 1)) As Byte

@@ -18,7 +18,7 @@ Namespace Manager
                 ' XMLの場合
                 result = New XmlFileSerializer(Of CommissioningCommandCollection)().Deserialize(path)
             Else
-                Using stream As New FileStream(path, FileMode.Open)
+                Using stream As New FileStream(path, FileMode.Open, FileAccess.Read)
                     ' 復号化
                     Using decryptStream As New MemoryStream()
                         ' The whole file is loaded into memory before decryption.

@@ -21,7 +21,7 @@ Namespace Manager
                 ' XMLの場合
                 result = New XmlFileSerializer(Of DefaultsCollection)().Deserialize(filePath)
             Else
-                Using stream As New FileStream(filePath, FileMode.Open)
+                Using stream As New FileStream(filePath, FileMode.Open, FileAccess.Read)
                     ' 復号化
                     Using decryptStream As New MemoryStream()
                         ' The whole file is loaded into memory before decryption.
