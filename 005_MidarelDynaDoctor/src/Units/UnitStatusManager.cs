@@ -45,10 +45,10 @@ namespace Midarel.DynaDoctor.Units
 			{
 				Initialize();
 			}
-			var indoors = _unitStatus.GetConnectedOutdoors();
+			var outdoors = _unitStatus.GetConnectedOutdoors();
 			// These are positions 1 to n in the connected outdoor list, not numbers read from the
 			// entities.
-			return indoors.Select((x, i) => i + 1);
+			return outdoors.Select((x, i) => i + 1);
 		}
 
 		/// <summary>
