@@ -146,8 +146,7 @@ namespace Midarel.DynaDoctor.Entity
         {
             get
             {
-                EquipmentCollection equipmentCollection = EquipmentCollection;
-                return equipmentCollection.GetEquipment(
+                return EquipmentCollection.GetEquipment(
                     SystemUnitEntity.Type, SystemUnitEntity.No);
             }
         }
