@@ -25,8 +25,8 @@ namespace Midarel.DynaDoctor.Utils
             {
                 throw new InvalidOperationException($"文書ファイルが見つかりませんでした。Language: {Preference.Language}");
             }
-            var xmlDialog = new XmlFileSerializer<CultureEntity>();
-            return xmlDialog.Deserialize(path);
+            var serializer = new XmlFileSerializer<CultureEntity>();
+            return serializer.Deserialize(path);
         }
 
         internal static void SetTopFormIcon(this Form self)
