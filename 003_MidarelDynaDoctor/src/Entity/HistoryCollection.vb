@@ -23,7 +23,7 @@ Namespace Entity
             Dim _richItems As New HistoryCollection()
 
             For Each item As HistoryEntity In Me
-                _richItems.Add(CType(item.Clone(), HistoryEntity))
+                _richItems.Add(item.Clone())
             Next
 
             Return _richItems

@@ -186,7 +186,7 @@ Namespace Entity
         Private Function CloneableClone() As Object Implements ICloneable.Clone
             Dim ret As IndicationItem = DirectCast(Me.MemberwiseClone, IndicationItem)
             ret.Links = New List(Of String)(Me.Links)
-            ret.SeriesAppearance = DirectCast(Me.SeriesAppearance.Clone, SeriesAppearanceEntity)
+            ret.SeriesAppearance = Me.SeriesAppearance.Clone
             Return ret
         End Function
 

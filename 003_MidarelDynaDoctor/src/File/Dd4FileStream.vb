@@ -257,7 +257,7 @@ Namespace File
             Dim buffer(8637) As Byte
 
             '集約されたバッファーを代入
-            CType(entity.Value, Byte()).CopyTo(buffer, 0)
+            entity.Value.CopyTo(buffer, 0)
 
             '日付を代入
             Dim dateSerial As Byte() = Encoding.ASCII.GetBytes(entity.Time.ToString("yyyy/MM/dd"))
@@ -338,7 +338,7 @@ Namespace File
             Next
             Dim refrigerant As Byte() = Encoding.ASCII.GetBytes(header.Refrigerant.PadLeft(4, " "c))
             For i As Integer = 0 To refrigerant.Length - 1
-                buffer(112 + i) = CByte(refrigerant(i))
+                buffer(112 + i) = refrigerant(i)
             Next
             Dim reserve2 As Byte() = Encoding.ASCII.GetBytes(header.Reserve2.PadLeft(12, " "c))
             For i As Integer = 0 To reserve2.Length - 1
@@ -385,7 +385,7 @@ Namespace File
             If _header.RecordStart < _header.RecordEnd Then
                 result = _header.RecordMax
             Else
-                result = CShort(CShort(_header.RecordMax + _header.RecordEnd) - _header.RecordStart)
+                result = _header.RecordMax + _header.RecordEnd - _header.RecordStart
             End If
             Return result
         End Function

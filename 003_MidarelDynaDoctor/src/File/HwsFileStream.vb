@@ -375,11 +375,11 @@ Namespace File
 
             ' When start is below end the count is RecordMax; otherwise it is RecordMax +
             ' RecordEnd - RecordStart. Example: start 10, end 4, max 100 gives 94. The sum is
-            ' converted to Int16, so it must stay in that range.
+            ' an Int16, so it must stay in that range.
             If _header.RecordStart < _header.RecordEnd Then
                 result = _header.RecordMax
             Else
-                result = CType(_header.RecordMax + _header.RecordEnd, Int16) - _header.RecordStart
+                result = _header.RecordMax + _header.RecordEnd - _header.RecordStart
             End If
 
             Return result

@@ -97,7 +97,7 @@ Namespace Measurement
 			_thread.Start()
 		End Sub
 		Public Sub [Stop]()
-			If CBool((Me._thread IsNot Nothing) AndAlso (Me._thread.ThreadState And ThreadState.Running) = 0) Then
+			If (Me._thread IsNot Nothing) AndAlso (Me._thread.ThreadState And ThreadState.Running) = 0 Then
 				Me._isStoped = True
 				Me._thread.Join(Timeout.Infinite)
 			End If
@@ -329,7 +329,7 @@ SyncLock Me._bufferPool.Frame
 			End If
 		End Sub
 		Private Function NeedOccationData() As Boolean
-			Return CBool((Me.SerialSetting.CommunicationFormat = CommunicationFormat.Serial) AndAlso ((Me.RecordEntity.FileType = FileType.DD4) OrElse (Me.RecordEntity.FileType = FileType.Hws)))
+			Return (Me.SerialSetting.CommunicationFormat = CommunicationFormat.Serial) AndAlso ((Me.RecordEntity.FileType = FileType.DD4) OrElse (Me.RecordEntity.FileType = FileType.Hws))
 		End Function
 		Private Sub StoreMeasureOccasion(ByVal measure() As Byte)
 			Dim frameLength As Integer = 0

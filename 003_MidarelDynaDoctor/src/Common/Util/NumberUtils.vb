@@ -130,7 +130,7 @@ Namespace Common.Util
 
         Public Shared Function ToDoubleFromFixedPointNumber(value As Integer, decimalBits As Integer) As Double
             ' Example: value 384 with 8 fraction bits gives 1.5.
-            Return CDbl(value / Math.Pow(2, decimalBits))
+            Return value / Math.Pow(2, decimalBits)
         End Function
 
         Public Shared Function HexStringToIntegerWithValidString(value As String) As Integer
