@@ -195,12 +195,12 @@ Namespace File
       Next
 
       Dim start As Integer = -1
-      Dim sumArray As New List(Of Byte)
+      Dim rowBytes As New List(Of Byte)
       bufferPool.Frame.Clear()
-      Dim crcSum As Integer = 0
+      Dim digitCount As Integer = 0
       Dim values As New List(Of Byte)
 
-      ' Row layout in sumArray: index 0 is STX, 1-8 are the length digits, 9-24 are the time as
+      ' Row layout in rowBytes: index 0 is STX, 1-8 are the length digits, 9-24 are the time as
       ' yyyyMMddHHmmssff, then two hex digits per byte. The length digits are skipped by position
       ' and never checked.
       For i As Integer = 0 To Me.TemporaryBuffer.Count - 1
@@ -210,7 +210,7 @@ Namespace File
           '[DD   CRLF
           If Me.TemporaryBuffer(i) = Me.DataEtx Then
             'パース
-            Dim timeText As String = System.Text.Encoding.ASCII.GetString(sumArray.GetRange(8 + 1, 16).ToArray)
+            Dim timeText As String = System.Text.Encoding.ASCII.GetString(rowBytes.GetRange(8 + 1, 16).ToArray)
             ' The hundredths get a trailing "0" so they parse as milliseconds: "12" becomes
             ' ".120", which is 120 ms.
             Dim time As DateTime = DateTime.Parse( _
@@ -226,21 +226,21 @@ Namespace File
             '電文をFrameに追加します。
             bufferPool.Frame.Add(New FrameBuffer(time, values.ToArray))
 
-            sumArray.Clear()
+            rowBytes.Clear()
             start = -1
           Else
 
             '要素を追加
-            sumArray.Add(Me.TemporaryBuffer(i))
+            rowBytes.Add(Me.TemporaryBuffer(i))
 
-            ' True once sumArray holds 26 or more bytes, which is from the first character after
+            ' True once rowBytes holds 26 or more bytes, which is from the first character after
             ' the time field onward.
-            If 8 + 1 + 16 < sumArray.Count Then
+            If 8 + 1 + 16 < rowBytes.Count Then
               '解凍を行います。
               Dim value As Byte = Convert.ToByte(Convert.ToChar(Me.TemporaryBuffer(i)), 16)
 
               '上位桁を取得するか下位桁を取得するか決定します。
-              If (crcSum And 1) = 0 Then
+              If (digitCount And 1) = 0 Then
                 '上位桁なので、シフトした値を追加します。
                 values.Add(Convert.ToByte(value << 4))
               Else
@@ -251,7 +251,7 @@ Namespace File
               ' it, undoing Write. For example, 0x5A is stored as "A5", read as 0xA0 + 0x5 = 0xA5,
               ' and inverted back to 0x5A. The high nibble's low bits are zero, so the sum never
               ' exceeds 0xFF.
-              crcSum += 1
+              digitCount += 1
             End If
           End If
 
@@ -261,9 +261,9 @@ Namespace File
             '  02
             '[DD 
             start = i
-            crcSum = 0
+            digitCount = 0
             values.Clear()
-            sumArray.Add(Me.TemporaryBuffer(i))
+            rowBytes.Add(Me.TemporaryBuffer(i))
           End If
         End If
       Next
@@ -272,7 +272,7 @@ Namespace File
       Me.TemporaryBuffer.Clear()
 
       'STXが最後に来ているときは、STXだけ残します。
-      Me.TemporaryBuffer.AddRange(sumArray.ToArray)
+      Me.TemporaryBuffer.AddRange(rowBytes.ToArray)
 
       ' Returns the number of bytes read from the file, not frames. It can be 0 while an
       ' unfinished row is still held in TemporaryBuffer.
@@ -635,8 +635,8 @@ Namespace File
       ' Uses the same decoding as Read(BufferPool, ...), but over a fixed array. A row with no ETX
       ' before the end of the array is dropped.
       Dim start As Integer = -1
-      Dim sumArray As New List(Of Byte)
-      Dim crcSum As Integer = 0
+      Dim rowBytes As New List(Of Byte)
+      Dim digitCount As Integer = 0
       Dim values As New List(Of Byte)
 
       For i As Integer = 0 To frameBytes.Length - 1
@@ -646,7 +646,7 @@ Namespace File
           '[DD   CRLF
           If frameBytes(i) = Me.DataEtx Then
             'パース
-            Dim timeText As String = System.Text.Encoding.ASCII.GetString(sumArray.GetRange(8 + 1, 16).ToArray)
+            Dim timeText As String = System.Text.Encoding.ASCII.GetString(rowBytes.GetRange(8 + 1, 16).ToArray)
             Dim time As DateTime = DateTime.Parse( _
                           String.Format("{0}/{1}/{2} {3}:{4}:{5}.{6}0", _
                                         timeText.Substring(0, 4), _
@@ -659,26 +659,26 @@ Namespace File
 
             Yield New Entity.Buffer.FrameBuffer(time, values.ToArray)
 
-            sumArray.Clear()
+            rowBytes.Clear()
             start = -1
           Else
 
             '要素を追加
-            sumArray.Add(frameBytes(i))
+            rowBytes.Add(frameBytes(i))
 
-            If 8 + 1 + 16 < sumArray.Count Then
+            If 8 + 1 + 16 < rowBytes.Count Then
               '解凍を行います。
               Dim value As Byte = Convert.ToByte(Convert.ToChar(frameBytes(i)), 16)
 
               '上位桁を取得するか下位桁を取得するか決定します。
-              If (crcSum And 1) = 0 Then
+              If (digitCount And 1) = 0 Then
                 '上位桁なので、シフトした値を追加します。
                 values.Add(Convert.ToByte(value << 4))
               Else
                 '下位桁なので、すでに追加されている値に加算し、数値を反転します。
                 values(values.Count - 1) = Not (values(values.Count - 1) + value)
               End If
-              crcSum += 1
+              digitCount += 1
             End If
           End If
 
@@ -688,9 +688,9 @@ Namespace File
             '  02
             '[DD 
             start = i
-            crcSum = 0
+            digitCount = 0
             values.Clear()
-            sumArray.Add(frameBytes(i))
+            rowBytes.Add(frameBytes(i))
           End If
         End If
       Next
