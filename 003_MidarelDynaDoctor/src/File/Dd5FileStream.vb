@@ -559,17 +559,17 @@ Namespace File
       Next
 
       Dim startPosition As Long = 0
-      Dim reason As SeekMode = SeekMode.DataStart
+      Dim origin As SeekMode = SeekMode.DataStart
       If _recordIndexesCache.Count > 0 Then
         Dim lastRecordHead = _recordIndexesCache.Last
         ' Scanning resumes one byte past the last cached STX, at an absolute position, so that
         ' record is not found again.
         startPosition = lastRecordHead.Value.StxPosition + 1
-        reason = SeekMode.Begin
+        origin = SeekMode.Begin
       End If
 
       '読み込み開始位置まで移動します。
-      Me.Seek(startPosition, reason)
+      Me.Seek(startPosition, origin)
 
       Dim buffers As New List(Of Byte)
       Dim startPositionVirtical = Me.Position
