@@ -313,9 +313,9 @@ Namespace Controller
         ''' <returns></returns>
         ''' <remarks></remarks>
         Private Function Read(ByVal filePath As String, ByVal type As FileType, ByVal fileVersion As Integer, ByVal format As CommunicationFormat) As Entity.Buffer.FrameBuffer()
-            Dim inParameter As New File.FileStreamFactory
+            Dim factory As New File.FileStreamFactory
             Dim frames As Entity.Buffer.FrameBuffer()
-            Using fs As File.AbstractFileStream = inParameter.GetFileStream(type, fileVersion, format, filePath, IO.FileMode.Open)
+            Using fs As File.AbstractFileStream = factory.GetFileStream(type, fileVersion, format, filePath, IO.FileMode.Open)
                 ' If the factory returns a stream that is not a DataFileStream, this cast throws
                 ' and the run ends with Abort.
                 Dim dataStream As File.DataFileStream = CType(fs, File.DataFileStream)
