@@ -44,12 +44,12 @@ Namespace Manager
                 ' form. Under a decimal-comma culture, "1.5" becomes "1,5". Values valid in both
                 ' cultures are left alone.
                 Dim style As NumberStyles = Globalization.NumberStyles.Float
-                Dim current As CultureInfo = CultureInfo.InvariantCulture
-                Dim gp As CultureInfo = CultureInfo.CurrentCulture
+                Dim invariant As CultureInfo = CultureInfo.InvariantCulture
+                Dim currentCulture As CultureInfo = CultureInfo.CurrentCulture
                 For Each command As CommandEntity In _collection
                     For Each pattern As PatternEntity In command.Items
-                        If Double.TryParse(pattern.Value, style, current, Nothing) AndAlso Not Double.TryParse(pattern.Value, style, gp, Nothing) Then
-                            pattern.Value = Double.Parse(pattern.Value, style, current).ToString()
+                        If Double.TryParse(pattern.Value, style, invariant, Nothing) AndAlso Not Double.TryParse(pattern.Value, style, currentCulture, Nothing) Then
+                            pattern.Value = Double.Parse(pattern.Value, style, invariant).ToString()
                         End If
                     Next
                 Next
