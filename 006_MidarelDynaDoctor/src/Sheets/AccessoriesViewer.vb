@@ -89,9 +89,9 @@ Namespace Sheets
                     Dim equipmentEntity As PreparationEquipmentEntity = DirectCast(equipmentList(rowIndex), PreparationEquipmentEntity)
                     BaseSheets.SetText(Columns.Device, rowIndex, equipmentEntity.Name)
                     BaseSheets.Rows(rowIndex).Tag = equipmentEntity
-                    ' Column 0 is Columns.Use. The checkbox can be ticked only for Normal
+                    ' The checkbox can be ticked only for Normal
                     ' condition or when the Option condition is present.
-                    BaseSheets(0, rowIndex).Enabled = equipmentEntity.Condition = Conditions.Normal _
+                    BaseSheets(Columns.Use, rowIndex).Enabled = equipmentEntity.Condition = Conditions.Normal _
                         OrElse equipmentEntity.HasCondition(Conditions.Option)
                 Next
             Finally
