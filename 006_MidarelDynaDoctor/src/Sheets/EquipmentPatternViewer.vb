@@ -65,10 +65,10 @@ Namespace Sheets
                         BaseSheets.SetValue(j, i, equipment.Name)
                     Next
                     '追加本体
-                    Dim hydroUnitNo = pattern.Items.FirstOrDefault(Function(x) x.Type = EquipmentType.Tank)
+                    Dim tankUnit = pattern.Items.FirstOrDefault(Function(x) x.Type = EquipmentType.Tank)
 
                     '本体
-                    BaseSheets(Columns.Tank, i).Tag = If(hydroUnitNo Is Nothing, _equipmentCollection.GetEquipmentCollection(EquipmentType.Tank).First, _equipmentCollection.GetEquipmentCollection(EquipmentType.Tank).FirstOrDefault(Function(x) x.No = hydroUnitNo.No))
+                    BaseSheets(Columns.Tank, i).Tag = If(tankUnit Is Nothing, _equipmentCollection.GetEquipmentCollection(EquipmentType.Tank).First, _equipmentCollection.GetEquipmentCollection(EquipmentType.Tank).FirstOrDefault(Function(x) x.No = tankUnit.No))
                     ' The tag above falls back to the first tank when the pattern has no tank
                     ' item. First throws if no tanks exist. The cell is enabled from whatever Use
                     ' holds now, and Tank then starts unchecked.
