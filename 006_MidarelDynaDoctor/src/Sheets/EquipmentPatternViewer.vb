@@ -77,7 +77,7 @@ Namespace Sheets
 
                     BaseSheets.Rows(i).Tag = pattern
                 Next
-                BaseSheets.AutofitColumnWidth(1)
+                BaseSheets.AutofitColumnWidth(Columns.HydroUnit)
                 BaseSheets.AutofitColumnWidth(Columns.Tank)
             Finally
                 BaseSheets.EndUpdate()
