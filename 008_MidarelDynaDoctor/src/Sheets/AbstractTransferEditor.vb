@@ -23,7 +23,7 @@ Namespace Sheets
             AddHandler baseSheets.CellCheckedChanged, AddressOf BaseSheet_CellCheckedChanged
             AddHandler baseSheets.CellSelectedIndexChanged, AddressOf BaseSheet_CellSelectedIndexChanged
             AddHandler CType(baseSheets, Control).KeyDown, AddressOf BaseSheet_KeyDown
-            AddHandler CType(baseSheets, Sheet).ValueChanged, AddressOf BaseSheet_ValueChanged
+            AddHandler baseSheets.ValueChanged, AddressOf BaseSheet_ValueChanged
         End Sub
 
 #Region "事件"

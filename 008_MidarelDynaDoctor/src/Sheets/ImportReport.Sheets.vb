@@ -66,7 +66,7 @@ Namespace Sheets
                 Next
                 ' AddHistories and SaveFile both use this list, so SetItem must run first or they
                 ' find _bindingList as Nothing.
-                DirectCast(BaseSheets, Sheet).DataSource = _bindingList
+                BaseSheets.DataSource = _bindingList
             Finally
                 BaseSheets.EndUpdate()
             End Try

@@ -18,9 +18,9 @@ Namespace Sheets
             MyBase.New(baseSheets, parameter)
             AddHandler baseSheets.CellCheckedChanged, AddressOf BaseSheet_CellCheckedChanged
             AddHandler baseSheets.CellSelectedIndexChanged, AddressOf BaseSheet_CellSelectedIndexChanged
-            AddHandler CType(baseSheets, Sheet).FillingData, AddressOf BaseSheet_FillingData
-            AddHandler CType(baseSheets, Sheet).LeaveEdit, AddressOf BaseSheet_LeaveEdit
-            AddHandler CType(baseSheets, Sheet).ValueChanged, AddressOf BaseSheet_ValueChanged
+            AddHandler baseSheets.FillingData, AddressOf BaseSheet_FillingData
+            AddHandler baseSheets.LeaveEdit, AddressOf BaseSheet_LeaveEdit
+            AddHandler baseSheets.ValueChanged, AddressOf BaseSheet_ValueChanged
         End Sub
 
         Private Sub BaseSheet_CellCheckedChanged(ByVal sender As System.Object, ByVal e As GrapeCity.Win.ElTabelleSheet.CellNotifyEventArgs)
@@ -28,7 +28,7 @@ Namespace Sheets
                 BaseSheets.BeginUpdate()
                 ' A check change can affect any item in the row, so every item column in that row
                 ' is synchronized again.
-                For i As Integer = 1 To CType(BaseSheets, Sheet).MaxColumns - 1
+                For i As Integer = 1 To BaseSheets.MaxColumns - 1
                     SynchronizeValue(i, e.Position.Row)
                 Next
             Finally
@@ -50,7 +50,7 @@ Namespace Sheets
                 BaseSheets.BeginUpdate()
                 ' The whole target range is filled with the value of the top-left cell of the
                 ' source range.
-                CType(BaseSheets, Sheet).Fill(e.CurrentRange, BaseSheets.GetValue(e.OriginalRange.LeftColumn, e.OriginalRange.TopRow))
+                BaseSheets.Fill(e.CurrentRange, BaseSheets.GetValue(e.OriginalRange.LeftColumn, e.OriginalRange.TopRow))
                 SynchronizeValue(e.CurrentRange.Position)
             Finally
                 BaseSheets.EndUpdate()
@@ -60,10 +60,10 @@ Namespace Sheets
         Private Sub BaseSheet_LeaveEdit(ByVal sender As System.Object, ByVal e As GrapeCity.Win.ElTabelleSheet.LeaveEditEventArgs)
             Try
                 ' Only cells that use a number editor are processed when editing ends.
-                If TypeOf CType(BaseSheets, Sheet)(CType(BaseSheets, Sheet).ActivePosition.Column, CType(BaseSheets, Sheet).ActivePosition.Row).Editor Is Editors.NumberEditor Then
+                If TypeOf BaseSheets(BaseSheets.ActivePosition.Column, BaseSheets.ActivePosition.Row).Editor Is Editors.NumberEditor Then
                     BaseSheets.BeginUpdate()
-                    CType(BaseSheets, Sheet).KeyAction(KeyAction.ClearAll)
-                    SynchronizeValue(CType(BaseSheets, Sheet).ActivePosition)
+                    BaseSheets.KeyAction(KeyAction.ClearAll)
+                    SynchronizeValue(BaseSheets.ActivePosition)
                 End If
             Finally
                 BaseSheets.EndUpdate()
@@ -77,7 +77,7 @@ Namespace Sheets
         End Sub
 
         Private Sub RaiseTriggerAction()
-            For Each s In Enumerable.Range(0, CType(BaseSheets, Sheet).MaxColumns).SelectMany(Function(c) Enumerable.Range(0, CType(BaseSheets, Sheet).MaxRows),
+            For Each s In Enumerable.Range(0, BaseSheets.MaxColumns).SelectMany(Function(c) Enumerable.Range(0, BaseSheets.MaxRows),
                     Function(c, r) New Position(c, r))
                 RaiseTriggerAction(s)
             Next
@@ -88,12 +88,12 @@ Namespace Sheets
         ''' write to a check column cannot start another round of triggers.
         ''' </summary>
         Private Sub RaiseTriggerAction(position As Position)
-            If CType(BaseSheets, Sheet).Columns(position.Column).Tag IsNot Nothing Then
-                If TypeOf CType(BaseSheets, Sheet)(position.Column, position.Row).Editor Is Editors.CheckBoxEditor Then
+            If BaseSheets.Columns(position.Column).Tag IsNot Nothing Then
+                If TypeOf BaseSheets(position.Column, position.Row).Editor Is Editors.CheckBoxEditor Then
                     Return
                 End If
                 Dim setting = LoadInputSetting()
-                Dim trigger = setting.GetTrigger(CType(BaseSheets, Sheet).Columns(position.Column).Tag.ToString, BaseSheets.GetValue(position))
+                Dim trigger = setting.GetTrigger(BaseSheets.Columns(position.Column).Tag.ToString, BaseSheets.GetValue(position))
                 If trigger IsNot Nothing Then
                     ExecuteAction(trigger, position.Row, setting)
                 End If
@@ -110,17 +110,17 @@ Namespace Sheets
             ' Columns are scanned left to right, so this finds the first column of the target
             ' item's block, which is its check column. ChangeItem works on the first value column
             ' to its right; the other actions work on the check column.
-            Dim column = (From i As Integer In Enumerable.Range(1, CType(BaseSheets, Sheet).MaxColumns) Select CType(BaseSheets, Sheet).Columns(i)).First(Function(c) c.Tag.ToString = action.Target)
+            Dim column = (From i As Integer In Enumerable.Range(1, BaseSheets.MaxColumns) Select BaseSheets.Columns(i)).First(Function(c) c.Tag.ToString = action.Target)
             Select Case action.Type
                 Case TriggerActionType.ChangeItem
                     Dim item = inputSetting.Others.FirstOrDefault(Function(i) i.Key = action.Parameters(0))
                     Dim editor = CreateGridEditor(item.Editors.First)
-                    CType(BaseSheets, Sheet)(column.Index + 1, rowIndex).Editor = editor
+                    BaseSheets(column.Index + 1, rowIndex).Editor = editor
                     ' The old value is cleared because it may not suit the new editor.
                     BaseSheets.SetValue(column.Index + 1, rowIndex, Nothing)
                 Case TriggerActionType.ChangeEnabled
                     Dim enabled = Boolean.Parse(action.Parameters(0))
-                    CType(BaseSheets, Sheet)(column.Index, rowIndex).Enabled = enabled
+                    BaseSheets(column.Index, rowIndex).Enabled = enabled
                 Case TriggerActionType.ChangeChecked
                     Dim [checked] = Boolean.Parse(action.Parameters(0))
                     BaseSheets.SetValue(column.Index, rowIndex, [checked])
@@ -134,16 +134,16 @@ Namespace Sheets
             }
             Dim i As Integer = 1
 
-            While i  <= CType(BaseSheets, Sheet).MaxColumns - 1
+            While i  <= BaseSheets.MaxColumns - 1
                 ' Every column from 1 onward must start a header merge block reached by these
                 ' steps, or First throws. SetColumnItem merges every item, even a single-column
                 ' one, to keep this true.
-                Dim mergeRange = (From r As Range In CType(BaseSheets, Sheet).ColumnHeaders.GetMergeBlocks() Where r.LeftColumn = i).First()
+                Dim mergeRange = (From r As Range In BaseSheets.ColumnHeaders.GetMergeBlocks() Where r.LeftColumn = i).First()
                 ' Cells outside an editor's row range were made non-activatable by SetEmptyCell,
                 ' so that item is left out of this row.
-                If CType(BaseSheets, Sheet)(mergeRange.LeftColumn, rowIndex).CanActivate Then
+                If BaseSheets(mergeRange.LeftColumn, rowIndex).CanActivate Then
                     Dim item = New TransferUnitItem() With {
-                        .Key = CType(BaseSheets, Sheet).Columns(i).Tag.ToString(),
+                        .Key = BaseSheets.Columns(i).Tag.ToString(),
                         .UseManual = BaseSheets.GetValue(Of ThreeCheckedState)(i, rowIndex)
                     }
 
@@ -164,7 +164,7 @@ Namespace Sheets
         Public Iterator Function GetData() As IEnumerable(Of TransferUnit)
             ' Row 0 is not read, so units cover rows 1 to MaxRows - 1, and No equals the row
             ' index.
-            For i As Integer = 1 To CType(BaseSheets, Sheet).MaxRows - 1
+            For i As Integer = 1 To BaseSheets.MaxRows - 1
                 Yield GetRowData(i)
             Next
         End Function
@@ -175,7 +175,7 @@ Namespace Sheets
             For Each unit In units
                 For Each item In unit.Items
                     ' Items whose key matches no column are skipped.
-                    Dim column = (From j As Integer In Enumerable.Range(1, CType(BaseSheets, Sheet).MaxColumns - 1) Select CType(BaseSheets, Sheet).Columns(j)).FirstOrDefault(Function(c) Object.Equals(item.Key, c.Tag))
+                    Dim column = (From j As Integer In Enumerable.Range(1, BaseSheets.MaxColumns - 1) Select BaseSheets.Columns(j)).FirstOrDefault(Function(c) Object.Equals(item.Key, c.Tag))
                     If column Is Nothing Then
                         Continue For
                     End If
@@ -191,7 +191,7 @@ Namespace Sheets
                 Next
             Next
 
-            For i As Integer = 1 To CType(BaseSheets, Sheet).MaxColumns - 1
+            For i As Integer = 1 To BaseSheets.MaxColumns - 1
                 SynchronizeValue(i, StartItemRow)
             Next
 
@@ -207,7 +207,7 @@ Namespace Sheets
                 _initializing = True
                 BaseSheets.BeginUpdate()
                 ' Only column 0 is kept. The item blocks are rebuilt from column 1.
-                CType(BaseSheets, Sheet).MaxColumns = 1
+                BaseSheets.MaxColumns = 1
 
                 For Each item As TransferInputItem In inputSetting.Indoors
                     SetColumnItem(item)
@@ -223,14 +223,14 @@ Namespace Sheets
         Private Sub SetColumnItem(item As TransferInputItem)
             ' Each item is added after the current last column, and MaxColumns grows one column at
             ' a time.
-            Dim startColumnIndex = CType(BaseSheets, Sheet).MaxColumns
+            Dim startColumnIndex = BaseSheets.MaxColumns
             Dim endColumnIndex = startColumnIndex + item.Editors.Count - 1
             For i As Integer = 0 To item.Editors.Count - 1
                 Dim columnIndex = startColumnIndex + i
-                If CType(BaseSheets, Sheet).MaxColumns < columnIndex + 1 Then
-                    CType(BaseSheets, Sheet).MaxColumns = columnIndex + 1
+                If BaseSheets.MaxColumns < columnIndex + 1 Then
+                    BaseSheets.MaxColumns = columnIndex + 1
                 End If
-                Dim column = CType(BaseSheets, Sheet).Columns(columnIndex)
+                Dim column = BaseSheets.Columns(columnIndex)
                 Dim editorInfo = item.Editors(i)
 
                 ' A width of zero or less keeps the column's current width.
@@ -242,7 +242,7 @@ Namespace Sheets
                     ' are grayed out and cannot be activated.
                     SetEditorIndividually(columnIndex, editorInfo.TopRow.Value, editorInfo.BottomRow.Value, gridEditor)
                 Else
-                    SetEditorIndividually(columnIndex, 0, CType(BaseSheets, Sheet).MaxRows - 1, gridEditor)
+                    SetEditorIndividually(columnIndex, 0, BaseSheets.MaxRows - 1, gridEditor)
                 End If
 
                 Dim align = GetAlignHorizontal(editorInfo)
@@ -254,21 +254,21 @@ Namespace Sheets
             Next
             ' A header merge covering the whole block marks its bounds, which GetRowData uses when
             ' reading rows.
-            CType(BaseSheets, Sheet).ColumnHeaders.Merge(New Range(startColumnIndex, 0, endColumnIndex, 0))
-            CType(BaseSheets, Sheet).ColumnHeaders(startColumnIndex).Caption = item.Name
+            BaseSheets.ColumnHeaders.Merge(New Range(startColumnIndex, 0, endColumnIndex, 0))
+            BaseSheets.ColumnHeaders(startColumnIndex).Caption = item.Name
 
             For i As Integer = startColumnIndex To endColumnIndex
                 ' Every column of the block carries the item key, and SetData and triggers find
                 ' columns by this key.
-                CType(BaseSheets, Sheet).Columns(i).Tag = item.Key
+                BaseSheets.Columns(i).Tag = item.Key
             Next
         End Sub
 
         Private Sub SetEditorIndividually(columnIndex As Integer, topRow As Integer, bottomRow As Integer, gridEditor As Editors.GridEditor)
-            For j As Integer = 0 To CType(BaseSheets, Sheet).MaxRows - 1
+            For j As Integer = 0 To BaseSheets.MaxRows - 1
                 If topRow <= j AndAlso j <= bottomRow Then
                     ' All cells in the range share the same editor instance.
-                    CType(BaseSheets, Sheet)(columnIndex, j).Editor = gridEditor
+                    BaseSheets(columnIndex, j).Editor = gridEditor
                 Else
                     SetEmptyCell(columnIndex, j)
                 End If
@@ -276,9 +276,9 @@ Namespace Sheets
         End Sub
 
         Private Sub SetEmptyCell(columnIndex As Integer, rowIndex As Integer)
-            Dim cell = CType(BaseSheets, Sheet)(columnIndex, rowIndex)
+            Dim cell = BaseSheets(columnIndex, rowIndex)
             cell.CanActivate = False
-            cell.BackColor = CType(BaseSheets, Sheet).GrayAreaColor
+            cell.BackColor = BaseSheets.GrayAreaColor
         End Sub
     End Class
 
