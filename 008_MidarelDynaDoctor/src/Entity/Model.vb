@@ -170,7 +170,7 @@ Public Class OutdoorCapacity
     ''' </summary>
     Public Function HasKindRefrigerant(Optional ByVal kind As Integer = 0) As Boolean
         If Refrigerants.IsEmpty() Then Return kind = 0
-        Return Refrigerants.Any(Function(x) CBool(x.Kind = kind))
+        Return Refrigerants.Any(Function(x) x.Kind = kind)
     End Function
 
     ''' <summary>
@@ -179,7 +179,7 @@ Public Class OutdoorCapacity
     ''' </summary>
     Public Function GetRefrigerant(Optional ByVal kind As Integer = 0) As Double?
         If Refrigerants.IsEmpty() Then Return If(kind = 0, Me.Refrigerant, 0)
-        Return Refrigerants.FirstOrDefault(Function(x) CBool(x.Kind = kind)).GetOrElse(Of Double?)(Function(x) x.Value, Nothing)
+        Return Refrigerants.FirstOrDefault(Function(x) x.Kind = kind).GetOrElse(Of Double?)(Function(x) x.Value, Nothing)
     End Function
 End Class
 

@@ -106,7 +106,7 @@ Public Class FlexibleChartGraphics
 		' Produces count + 1 ticks starting at the minimum. A label whose text repeats an earlier
 		' one is skipped.
 		For i As Integer = 0 To count
-			Dim value As Integer = If(i = 0, setting.Range.Minimum, CInt(interval * i + setting.Range.Minimum))
+			Dim value As Integer = If(i = 0, setting.Range.Minimum, interval * i + setting.Range.Minimum)
 			Dim label As String = If(setting.Label.IsDateTime, Me._creator.Create(value, 0, setting.Label.DateTimeStep), value.ToString)
 			If Not labels.Contains(label) Then
 				labels.Add(label)
