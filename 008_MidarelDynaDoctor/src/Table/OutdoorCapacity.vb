@@ -153,8 +153,7 @@ Namespace Table
             End If
             ' Only ReportNo is compared, so capacities from the same report with different
             ' CapacityNo or Kind compare as 0.
-            Dim results As Integer = ReportNo.CompareTo(other.ReportNo)
-            Return results
+            Return ReportNo.CompareTo(other.ReportNo)
         End Function
 
 #End Region
