@@ -74,9 +74,9 @@ Public Class OutdoorTransferEditor
         BaseSheets.BeginUpdate()
 
         ' Only the first unit is restored. First throws on an empty sequence.
-        Dim unit_with_max_rows As Entity.TransferUnit = units.First()
+        Dim firstUnit As Entity.TransferUnit = units.First()
 
-        For Each unitItem In unit_with_max_rows.Items
+        For Each unitItem In firstUnit.Items
             ' Rows are matched by Tag against the item key. Keys with no row are skipped.
             Dim row = Enumerable.Range(0, BaseSheets.MaxRows).
                       Select(Function(i) BaseSheets.Rows(i)).
