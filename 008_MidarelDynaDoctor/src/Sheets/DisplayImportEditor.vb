@@ -139,7 +139,7 @@ Namespace Sheets
             '全体表示テーブルの行(index=4)のHidden切り替え
             Dim icUnit As ConnectableEquipmentEntity = DirectCast(_equipment.GetEquipment(EquipmentType.IcUnit, _systemUnit.No), ConnectableEquipmentEntity)
             ' Bit 64 of the attribute decides this. Attribute 72 has it set; attribute 8 does not.
-            Dim hasIceTank As Boolean = (CInt(icUnit.Attribute) And 64) = 64
+            Dim hasIceTank As Boolean = (icUnit.Attribute And EquipmentAttribute.Ice) = EquipmentAttribute.Ice
 
             BaseSheets.Rows(Rows.IceGraph).Hidden = Not hasIceTank
 
