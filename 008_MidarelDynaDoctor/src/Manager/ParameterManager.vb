@@ -25,7 +25,7 @@ Namespace Manager
                 result.Language = ReadInitialParameter().Language
             End If
             ' シリアル通信 ポート番号
-            result.CandidatePortNo = DirectCast(result.SerialSetting, VALRIVIA.Framework.Device.Serial.SerialSetting).PortNo
+            result.CandidatePortNo = result.SerialSetting.PortNo
             Return result
         End Function
 

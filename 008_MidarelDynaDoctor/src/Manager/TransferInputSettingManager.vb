@@ -35,8 +35,7 @@ Namespace Manager
                     End If
                 Next
             Next
-            ' The cast requires Languages to be a GenericCollection of KeyValueEntity.
-            DirectCast(setting.Languages, VALRIVIA.Framework.Collections.GenericCollection(Of KeyValueEntity)).AddRange(languageData.Languages)
+            setting.Languages.AddRange(languageData.Languages)
             Return setting
         End Function
 
