@@ -95,7 +95,7 @@ Public NotInheritable Class DiagramWindow
             Me.GraphicsTabControl.SelectedIndex = value
             ' Outside replay mode, the periodic redraw in BackgroundWorkerMethod picks up the
             ' change. Only replay mode needs an immediate redraw.
-            If Parameter IsNot Nothing AndAlso Parameter.RecordSetting.OperatingMode = OperatingMode.ReplayMode Then
+            If Parameter IsNot Nothing AndAlso Parameter.RecordSetting.OperatingMode = OperatingMode.History Then
                 DrawValue()
             End If
         End Set
@@ -124,7 +124,7 @@ Public NotInheritable Class DiagramWindow
     End Sub
     Private Sub DiagramWindow_SelectedUnitChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SelectedUnitChanged
         Try
-            If Parameter.RecordSetting.OperatingMode = OperatingMode.ReplayMode Then
+            If Parameter.RecordSetting.OperatingMode = OperatingMode.History Then
                 RefreshHistory()
             End If
         Catch ex As Exception
@@ -132,18 +132,18 @@ Public NotInheritable Class DiagramWindow
         End Try
     End Sub
     Private Sub DiagramWindow_SelectedModelChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SelectedModelChanged
-        If Parameter.RecordSetting.OperatingMode = OperatingMode.ReplayMode Then
+        If Parameter.RecordSetting.OperatingMode = OperatingMode.History Then
             RefreshHistory()
         End If
     End Sub
     Private Sub DiagramWindow_HiddenModeChanged(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.HiddenModeChanged
-        If Parameter.RecordSetting.OperatingMode = OperatingMode.ReplayMode Then
+        If Parameter.RecordSetting.OperatingMode = OperatingMode.History Then
             RefreshHistory()
         End If
     End Sub
     Private Sub DiagramWindow_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Try
-            If Parameter.RecordSetting.OperatingMode <> OperatingMode.ReplayMode Then
+            If Parameter.RecordSetting.OperatingMode <> OperatingMode.History Then
                 Exit Sub
             End If
 
@@ -224,7 +224,7 @@ Public NotInheritable Class DiagramWindow
     Private Sub ChangeViewButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ChangeViewButton.Click
         Try
             _dataView = Not _dataView
-            If Parameter.RecordSetting.OperatingMode <> OperatingMode.ReplayMode Then
+            If Parameter.RecordSetting.OperatingMode <> OperatingMode.History Then
                 Exit Sub
             End If
 
@@ -240,7 +240,7 @@ Public NotInheritable Class DiagramWindow
             ' is shown.
             _current.OldIndoorGroup = _current.NewIndoorGroup
             _current.NewIndoorGroup = Me.IndoorVScrollBar.Value
-            If Parameter.RecordSetting.OperatingMode <> OperatingMode.ReplayMode Then
+            If Parameter.RecordSetting.OperatingMode <> OperatingMode.History Then
                 Exit Sub
             End If
 
@@ -272,7 +272,7 @@ Public NotInheritable Class DiagramWindow
         Try
             _current.IndoorNo = Me.IndoorHScrollBar.Value
             ' Mono raises ValueChanged while the designer sets the scroll range, before Parameter is set.
-            If Parameter Is Nothing OrElse Parameter.RecordSetting.OperatingMode <> OperatingMode.ReplayMode Then
+            If Parameter Is Nothing OrElse Parameter.RecordSetting.OperatingMode <> OperatingMode.History Then
                 Exit Sub
             End If
 
@@ -308,7 +308,7 @@ Public NotInheritable Class DiagramWindow
                 Case Me.Follower3RadioButton.Checked : _current.OutdoorNo = 4
             End Select
 
-            If Parameter.RecordSetting.OperatingMode <> OperatingMode.ReplayMode Then
+            If Parameter.RecordSetting.OperatingMode <> OperatingMode.History Then
                 Exit Sub
             End If
 
@@ -386,12 +386,12 @@ Public NotInheritable Class DiagramWindow
     ''' <summary>コントロールの状態を設定します。</summary>
     Private Sub ChangeControlVisible()
         Select Case Parameter.RecordSetting.OperatingMode
-            Case OperatingMode.CollectMode
-                ' In collect mode, history is offered only when recording to a file and at
+            Case OperatingMode.Record
+                ' In record mode, history is offered only when recording to a file and at
                 ' least one record is buffered.
                 Me.HistoryPanel.Visible = Not String.IsNullOrEmpty(Parameter.RecordSetting.FileName) AndAlso Recorder.ViewBuffer.Count > 0
                 Me.MoveToLastButton.Visible = True
-            Case OperatingMode.ReplayMode
+            Case OperatingMode.History
                 Me.HistoryPanel.Visible = Recorder.ViewBuffer.Count > 0
                 Me.MoveToLastButton.Visible = False
         End Select
@@ -418,7 +418,7 @@ Public NotInheritable Class DiagramWindow
         ' "1.5".
         Me.ElapsedTimeTextBox.Text = GetPassageTime(ScrollPosition).TotalMinutes.ToString("f1")
         Me.DateandTimeTextBox.Text = GetHistoryTime(ScrollPosition).ToString("G")
-        If Parameter.RecordSetting.OperatingMode = OperatingMode.ReplayMode Then
+        If Parameter.RecordSetting.OperatingMode = OperatingMode.History Then
             DrawValue()
             SetControlStatus()
         End If
@@ -769,7 +769,7 @@ Public NotInheritable Class DiagramWindow
 
         Me.ChangeControlVisible()
 
-        If Parameter.RecordSetting.OperatingMode = 0 Then
+        If Parameter.RecordSetting.OperatingMode = OperatingMode.Record Then
             RecordState = Recorder.RecordState
             Me.Start()
         End If

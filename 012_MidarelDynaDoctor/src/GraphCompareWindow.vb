@@ -86,12 +86,12 @@ Public NotInheritable Class GraphCompareWindow
     ''' <remarks></remarks>
     Private Sub ChangeControlVisible()
         Select Case Parameter.RecordSetting.OperatingMode
-            Case OperatingMode.Recording
+            Case OperatingMode.Record
                 ' While recording, the history panel is shown only when a file name is set and the
                 ' buffer holds records.
                 HistoryPanel.Visible = (Not String.IsNullOrEmpty(Parameter.RecordSetting.FileName)) AndAlso Recorder.ViewBuffer.Count > 0
                 MoveToLastButton.Visible = True
-            Case OperatingMode.Playback
+            Case OperatingMode.History
                 HistoryPanel.Visible = Recorder.ViewBuffer.Count > 0
                 MoveToLastButton.Visible = False
         End Select
@@ -211,7 +211,7 @@ Public NotInheritable Class GraphCompareWindow
         RecordNoTextBox.Text = ScrollPosition.ToString
         ' In recording mode the background worker refreshes the grids every 200 ms, so only
         ' playback has to refill them here when the position changes.
-        If Parameter.RecordSetting.OperatingMode <> Dynadoctor.OperatingMode.Playback Then Return
+        If Parameter.RecordSetting.OperatingMode <> Dynadoctor.OperatingMode.History Then Return
         SetGridValue()
     End Sub
 
@@ -268,7 +268,7 @@ Public NotInheritable Class GraphCompareWindow
         Try
             ' Arrow keys step through history only in playback; KeyPreview lets the form see them
             ' before the focused control.
-            If Parameter.RecordSetting.OperatingMode <> Dynadoctor.OperatingMode.Playback Then Return
+            If Parameter.RecordSetting.OperatingMode <> Dynadoctor.OperatingMode.History Then Return
             If e.KeyCode = Keys.Left AndAlso
                             HistoryHScrollBar.Value > HistoryHScrollBar.Minimum Then
                 HistoryHScrollBar.Value -= 1
@@ -386,7 +386,7 @@ Public NotInheritable Class GraphCompareWindow
         [Stop]()
         'コントロールの要素を更新
         ChangeControlVisible()
-        If Parameter.RecordSetting.OperatingMode <> Dynadoctor.OperatingMode.Recording Then GoTo ComplateRoutine
+        If Parameter.RecordSetting.OperatingMode <> Dynadoctor.OperatingMode.Record Then GoTo ComplateRoutine
 
         'バックグラウンドウォーカー対象を更新
         RecordState = Recorder.RecordState

@@ -92,8 +92,8 @@ Partial Public NotInheritable Class GraphIndoorItemDialog
                         End If
                     Next
 
-                    ' Only real-time mode lets the time axis scale itself.
-                    s.BottomAxis.AutoMatic = Parameter.RecordSetting.OperatingMode = OperatingMode.RealTime
+                    ' Only record mode lets the time axis scale itself.
+                    s.BottomAxis.AutoMatic = Parameter.RecordSetting.OperatingMode = OperatingMode.Record
                     s.BottomAxis.Minimum = 0
                     ' The axis spans buffer indexes, not times. For example, 600 records give 0 to
                     ' 599.
@@ -102,7 +102,7 @@ Partial Public NotInheritable Class GraphIndoorItemDialog
                     s.BottomAxis.ValidMaximum = Recorder.ViewBuffer.Count - 1
                     ' "%m" is the custom minute specifier. Without the %, a lone "m" would be read
                     ' as the standard month/day pattern.
-                    s.BottomAxis.DateTimeFormat = If(Parameter.RecordSetting.OperatingMode = OperatingMode.RealTime, "HH:mm:ss.ff", "%m")
+                    s.BottomAxis.DateTimeFormat = If(Parameter.RecordSetting.OperatingMode = OperatingMode.Record, "HH:mm:ss.ff", "%m")
                     s.BottomAxis.DateTimeStep = DateTimeSteps.OneMinute
                     s.BottomAxis.DivideCount = 10
 

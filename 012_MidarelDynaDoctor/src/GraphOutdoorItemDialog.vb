@@ -81,13 +81,13 @@ Public NotInheritable Class GraphOutdoorItemDialog
                     Next
                     ' The bottom axis spans the view buffer's indices. For example, 600 records
                     ' give 0 to 599. It scales automatically and uses a time-of-day format only in
-                    ' chart mode.
-                    settingItem.BottomAxis.AutoMatic = Parameter.RecordSetting.OperatingMode = OperatingMode.Chart
+                    ' record mode.
+                    settingItem.BottomAxis.AutoMatic = Parameter.RecordSetting.OperatingMode = OperatingMode.Record
                     settingItem.BottomAxis.Minimum = 0
                     settingItem.BottomAxis.Maximum = Recorder.ViewBuffer.Count - 1
                     settingItem.BottomAxis.ValidMinimum = 0
                     settingItem.BottomAxis.ValidMaximum = Recorder.ViewBuffer.Count - 1
-                    settingItem.BottomAxis.DateTimeFormat = If(Parameter.RecordSetting.OperatingMode = OperatingMode.Chart, "HH:mm:ss.ff", "%m")
+                    settingItem.BottomAxis.DateTimeFormat = If(Parameter.RecordSetting.OperatingMode = OperatingMode.Record, "HH:mm:ss.ff", "%m")
                     settingItem.BottomAxis.DateTimeStep = DateTimeSteps.OneSecond
                     settingItem.BottomAxis.DivideCount = 10
                     result.Items.Add(settingItem)

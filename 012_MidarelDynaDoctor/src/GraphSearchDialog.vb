@@ -70,8 +70,8 @@ Public NotInheritable Class GraphSearchDialog
     Private Sub GraphSearchDialog_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) _
         Handles MyBase.KeyDown
         Try
-            ' Arrow-key stepping works only in offline mode.
-            If Parameter.RecordSetting.OperatingMode <> OperatingMode.OfflineOperating Then
+            ' Arrow-key stepping works only in history mode.
+            If Parameter.RecordSetting.OperatingMode <> OperatingMode.History Then
                 Return
             End If
 

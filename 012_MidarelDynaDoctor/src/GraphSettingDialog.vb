@@ -256,10 +256,10 @@ Public NotInheritable Class GraphSettingDialog
 
     Private Sub OkActionButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OkActionButton.Click
         Try
-            ' The horizontal axis is applied only in online mode. Vertical values are stored only
+            ' The horizontal axis is applied only in history mode. Vertical values are stored only
             ' by the Set button, so text left in the vertical boxes without pressing Set is not
             ' applied by OK.
-            If (Parameter.RecordSetting.OperatingMode = OperatingMode.Online) Then
+            If (Parameter.RecordSetting.OperatingMode = OperatingMode.History) Then
                 CheckHorizontalAxis()
                 SetHorizontalAxis()
             End If
@@ -319,7 +319,7 @@ Public NotInheritable Class GraphSettingDialog
         ' rescale the stored values.
         Me.HorizontalUnitComboBox.SelectedValue = Convert.ToInt32(CInt(axis.DateTimeStep))
 
-        If Parameter.RecordSetting.OperatingMode = OperatingMode.Online Then
+        If Parameter.RecordSetting.OperatingMode = OperatingMode.History Then
             ' Record numbers are shown 1-based, while axis positions are 0-based. SetValidRange
             ' must run first, because NumericUpDown throws ArgumentOutOfRangeException for a value
             ' outside Minimum..Maximum.
@@ -391,7 +391,7 @@ Public NotInheritable Class GraphSettingDialog
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub SetValidRange()
-        If (Parameter.RecordSetting.OperatingMode = OperatingMode.Online) Then
+        If (Parameter.RecordSetting.OperatingMode = OperatingMode.History) Then
             Me.HorizontalBeginRecordNoNumericUpDown.Minimum = 1
             ' The record range is limited to the frames held in the view buffer.
             Me.HorizontalBeginRecordNoNumericUpDown.Maximum = Me.ViewBuffer.Count
@@ -405,8 +405,8 @@ Public NotInheritable Class GraphSettingDialog
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub ChangeControlEnabled()
-        ' In offline mode the whole horizontal group is read-only.
-        Me.HorizontalAxisGroupBox.Enabled = (Parameter.RecordSetting.OperatingMode = OperatingMode.Online)
+        ' In record mode the whole horizontal group is read-only.
+        Me.HorizontalAxisGroupBox.Enabled = (Parameter.RecordSetting.OperatingMode = OperatingMode.History)
     End Sub
 
     ''' <summary>

@@ -116,9 +116,9 @@ Public NotInheritable Class GraphWindow : Inherits ChildWindow : Implements IRet
 			Next
 
 
-			' In send mode the plotted values are cleared. Otherwise the analyzer units are
+			' In record mode the plotted values are cleared. Otherwise the analyzer units are
 			' updated before the recording is redrawn in them.
-			If Parameter.RecordSetting.OperatingMode = OperatingMode.Send Then
+			If Parameter.RecordSetting.OperatingMode = OperatingMode.Record Then
 
 				_graphicsList.ForEach(Sub(x) x.ClearValue())
 
@@ -154,7 +154,7 @@ Public NotInheritable Class GraphWindow : Inherits ChildWindow : Implements IRet
 	Private Sub ChartContextMenuStrip_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles ChartContextMenuStrip.Opening
 		Try
 			' Data search is offered only for recorded data.
-			GraphDataToolStripMenuItem.Enabled = (Parameter.RecordSetting.OperatingMode = OperatingMode.Receive)
+			GraphDataToolStripMenuItem.Enabled = (Parameter.RecordSetting.OperatingMode = OperatingMode.History)
 
 		Catch ex As Exception
 			ShowException(ex)
@@ -301,11 +301,11 @@ Public NotInheritable Class GraphWindow : Inherits ChildWindow : Implements IRet
 		Dim systemUnit = Parameter.SystemUnit
 		Dim equipment = Parameter.GetConnectedEquipment()
 
-		If Parameter.RecordSetting.OperatingMode = OperatingMode.Receive Then
+		If Parameter.RecordSetting.OperatingMode = OperatingMode.History Then
 
 			_unitStatus = New UnitStatusEntity
 
-			' The analyzer and unit status are created only in receive mode. The later drawing and
+			' The analyzer and unit status are created only in history mode. The later drawing and
 			' status code uses them.
 			Analyzer = New EnhancedProtocolAnalyzer(systemUnit, _unitStatus) With {
 				.PressureUnit = Parameter.PressureUnit
@@ -491,7 +491,7 @@ Public NotInheritable Class GraphWindow : Inherits ChildWindow : Implements IRet
 		Next
 
 		' 軸設定
-		If Parameter.RecordSetting.OperatingMode = OperatingMode.Receive Then
+		If Parameter.RecordSetting.OperatingMode = OperatingMode.History Then
 			Dim setting1 As New ChartAxis.Setting
 
 			setting1.Location = AxisLocation.Bottom
@@ -1099,11 +1099,11 @@ Public NotInheritable Class GraphWindow : Inherits ChildWindow : Implements IRet
 	End Sub
 
 	Public Overrides Sub RefreshOperation()
-		' Always stops the worker and restarts it only in send mode, where values arrive live.
+		' Always stops the worker and restarts it only in record mode, where values arrive live.
 		' Recorded data is drawn in one pass instead.
 		[Stop]()
 
-		If Parameter.RecordSetting.OperatingMode = OperatingMode.Send Then
+		If Parameter.RecordSetting.OperatingMode = OperatingMode.Record Then
 			Me.RecordState = Recorder.RecordState
 			Start()
 		End If
@@ -1128,7 +1128,7 @@ Public NotInheritable Class GraphWindow : Inherits ChildWindow : Implements IRet
 
 		Next
 
-		If Parameter.RecordSetting.OperatingMode = OperatingMode.Receive Then
+		If Parameter.RecordSetting.OperatingMode = OperatingMode.History Then
 			DrawAllValue()
 		End If
 
@@ -1148,7 +1148,7 @@ Public NotInheritable Class GraphWindow : Inherits ChildWindow : Implements IRet
 			' グラフ設定（動的）
 			SetGraphSettings()
 			' すべてのデータをグラフに設定する。
-			If Parameter.RecordSetting.OperatingMode = OperatingMode.Receive Then
+			If Parameter.RecordSetting.OperatingMode = OperatingMode.History Then
 				DrawAllValue()
 			End If
 

@@ -147,8 +147,8 @@ Public NotInheritable Class GridWindow
 
     Private Sub GridOutdoorWindow_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         Try
-            ' Stops the background worker started in Real mode.
-            If Parameter.RecordSetting.OperatingMode = OperatingMode.Real Then [Stop]()
+            ' Stops the background worker started in Record mode.
+            If Parameter.RecordSetting.OperatingMode = OperatingMode.Record Then [Stop]()
         Catch ex As Exception
             ShowException(ex)
         End Try
@@ -232,8 +232,8 @@ Public NotInheritable Class GridWindow
 
     Private Sub ChangeControlVisible()
         Select Case Parameter.RecordSetting.OperatingMode
-            Case OperatingMode.Real
-                ' In Real mode the history bar appears only when recording to a file and at least
+            Case OperatingMode.Record
+                ' In Record mode the history bar appears only when recording to a file and at least
                 ' one record is buffered.
                 HistoryPanel.Visible = (Not String.IsNullOrEmpty(Parameter.RecordSetting.FileName)) AndAlso Recorder.ViewBuffer.Count > 0
                 MoveToLastButton.Visible = True
@@ -253,7 +253,7 @@ Public NotInheritable Class GridWindow
         ElapsedTimeTextBox.Text = GetPassageTime(ScrollPosition).TotalMinutes.ToString("f1")
         DateandTimeTextBox.Text = GetHistoryTime(ScrollPosition).ToString("G")
         RecordNoTextBox.Text = ScrollPosition.ToString()
-        ' In Real mode the background loop redraws the grids, so they are set here only in History
+        ' In Record mode the background loop redraws the grids, so they are set here only in History
         ' mode.
         If Parameter.RecordSetting.OperatingMode = OperatingMode.History Then SetGridValue()
     End Sub
@@ -479,12 +479,12 @@ Public NotInheritable Class GridWindow
 
 
     Public Overrides Sub RefreshOperation()
-        ' The worker is stopped before visibility is re-evaluated and restarted only in Real mode.
+        ' The worker is stopped before visibility is re-evaluated and restarted only in Record mode.
         ' In History mode it stays stopped.
         [Stop]()
         ChangeControlVisible()
 
-        If Parameter.RecordSetting.OperatingMode = OperatingMode.Real Then
+        If Parameter.RecordSetting.OperatingMode = OperatingMode.Record Then
             RecordState = Recorder.RecordState
             Start()
         End If

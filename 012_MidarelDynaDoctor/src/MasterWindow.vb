@@ -72,7 +72,7 @@ Partial Public Class MasterWindow
                     End Using
             End Select
             '初期動作モード：手動記録
-            Me.ChangeOperationMode(OperatingMode.Manual)
+            Me.ChangeOperationMode(OperatingMode.Record)
 
             ' Probes the port once for this check; the long-lived Controller is created later in
             ' Start.
@@ -83,15 +83,15 @@ Partial Public Class MasterWindow
                     _isConnectable = _uart.IsConnectable
                     If _isConnectable Then Exit Do
                     Select Case Me.GetNextAction()
-                        ' Replaying history needs no serial link, so Auto mode is selected and
+                        ' Replaying history needs no serial link, so History mode is selected and
                         ' start-up continues offline.
                         Case UserAction.History
                             '履歴表示の場合は、モードを切り替えて処理続行
-                            Me.ChangeOperationMode(OperatingMode.Auto)
+                            Me.ChangeOperationMode(OperatingMode.History)
                             Exit Do
                         Case UserAction.Return
                             '通信設定が行えないので終了
-                            Me.ChangeOperationMode(OperatingMode.Auto)
+                            Me.ChangeOperationMode(OperatingMode.History)
                             Me.Close()
                             Return
                         Case UserAction.Setting
@@ -105,7 +105,7 @@ Partial Public Class MasterWindow
             End Using
 
             ' Order matters here. ChangeMenuStrip and ChangeStatusStrip read _isConnectable and
-            ' the operating mode chosen above. Start opens the controller only in Manual mode.
+            ' the operating mode chosen above. Start opens the controller only in Record mode.
             ' ShowInitialWindow needs the data pipeline in place.
             Me.ChangeMenuStrip()
             Me.ChangeStatusStrip()
@@ -229,16 +229,16 @@ Partial Public Class MasterWindow
             End Using
 
             ' The pipeline is stopped before the mode changes so that Start below rebuilds it for
-            ' Manual mode.
+            ' Record mode.
             Me.Stop()
 
             ' Coming from a replayed file, children that cannot change mode are closed and live
-            ' status is cleared before switching to Manual.
-            If Me.Parameter.RecordSetting.OperatingMode <> OperatingMode.Manual Then
+            ' status is cleared before switching to Record.
+            If Me.Parameter.RecordSetting.OperatingMode <> OperatingMode.Record Then
                 '閉じる
                 Me.ClearStatus()
                 Me.CloseWindow()
-                Me.ChangeOperationMode(OperatingMode.Manual)
+                Me.ChangeOperationMode(OperatingMode.Record)
             End If
 
             Me.Start()
@@ -276,14 +276,14 @@ Partial Public Class MasterWindow
             '閉じる
             Me.CloseWindow()
             Me.Stop()
-            ' Auto is set once before loading and again after, so children refresh their history
+            ' History is set once before loading and again after, so children refresh their history
             ' after OpenFile has filled it.
-            Me.ChangeOperationMode(OperatingMode.Auto)
+            Me.ChangeOperationMode(OperatingMode.History)
 
             '読み込み
             Me.OpenFile()
             Me.ClearStatus()
-            Me.ChangeOperationMode(OperatingMode.Auto)
+            Me.ChangeOperationMode(OperatingMode.History)
 
             '画面設定
             Me.ScrollPosition = 0
@@ -328,14 +328,14 @@ Partial Public Class MasterWindow
                     _isConnectable = _uartController.IsConnectable
                     If Not _isConnectable Then
                         ' Any answer other than Yes to message 201 closes the main window;
-                        ' otherwise work continues offline in Auto mode.
+                        ' otherwise work continues offline in History mode.
                         If Me.MessageManager.Show(201, MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> Windows.Forms.DialogResult.Yes Then
                             Me.Close()
                         End If
                         'モード切り替え
-                        Me.ChangeOperationMode(OperatingMode.Auto)
-                    ElseIf Me.Parameter.RecordSetting.OperatingMode = OperatingMode.Auto AndAlso String.IsNullOrEmpty(Me.Parameter.RecordSetting.FileName) Then
-                        Me.ChangeOperationMode(OperatingMode.Manual)
+                        Me.ChangeOperationMode(OperatingMode.History)
+                    ElseIf Me.Parameter.RecordSetting.OperatingMode = OperatingMode.History AndAlso String.IsNullOrEmpty(Me.Parameter.RecordSetting.FileName) Then
+                        Me.ChangeOperationMode(OperatingMode.Record)
                         Me.Stop(False)
                         Me.Start()
                     End If
@@ -563,8 +563,8 @@ Partial Public Class MasterWindow
                     Return
                 End If
             End Using
-            ' Live Manual mode gets the setting dialog; replayed data gets the completion dialog.
-            If Parameter.RecordSetting.OperatingMode = OperatingMode.Manual Then
+            ' Live Record mode gets the setting dialog; replayed data gets the completion dialog.
+            If Parameter.RecordSetting.OperatingMode = OperatingMode.Record Then
                 _child = New RefrigerantSettingDialog()
             Else
                 _child = New RefrigerantCompleteDialog()
@@ -885,7 +885,7 @@ Partial Public Class MasterWindow
                 _testOperationWindow.IndicationCollection = Me.IndicationCollection
                 _testOperationWindow.Recorder = Me.Recorder
                 _testOperationWindow.UnitStatus = Me.UnitStatus
-                ' Uses Controller.SendDataQueue. The Action menu is enabled only outside Auto
+                ' Uses Controller.SendDataQueue. The Action menu is enabled only outside History
                 ' mode, where Start is the path that creates Controller.
                 _testOperationWindow.Queue = Me.Controller.SendDataQueue
                 _testOperationWindow.Show()
@@ -909,7 +909,7 @@ Partial Public Class MasterWindow
             _transferWindow.Activate()
             Return
         End If
-        ' The constructor takes the Controller, which exists only after a Manual-mode Start.
+        ' The constructor takes the Controller, which exists only after a Record-mode Start.
         _transferWindow = CType(Activator.CreateInstance(_type,
                                             Controller),
                    BaseWindow)
@@ -1158,7 +1158,7 @@ Partial Public Class MasterWindow
     End Function
     ''' <summary>
     ''' The mode is stored before children refresh so they read the new value. History is refreshed
-    ''' only when entering Auto.
+    ''' only when entering History.
     ''' </summary>
     Private Sub ChangeOperationMode(ByVal mode As OperatingMode)
         Me.Parameter.RecordSetting.OperatingMode = mode
@@ -1168,7 +1168,7 @@ Partial Public Class MasterWindow
             End If
         Next
 
-        If mode = OperatingMode.Auto Then
+        If mode = OperatingMode.History Then
             For Each _child As Form In Me.MdiChildren
                 If TypeOf _child Is ChildWindow Then
                     CType(_child, ChildWindow).RefreshHistory()
@@ -1258,12 +1258,12 @@ Partial Public Class MasterWindow
         Next
     End Sub
     ''' <summary>
-    ''' Save requires a usable port. Action is disabled and CSV output enabled only in Auto mode.
+    ''' Save requires a usable port. Action is disabled and CSV output enabled only in History mode.
     ''' </summary>
     Private Sub ChangeMenuStrip()
         Me.FileSaveToolStripMenuItem.Enabled = Me._isConnectable
-        Me.ActionToolStripMenuItem.Enabled = (Me.Parameter.RecordSetting.OperatingMode <> OperatingMode.Auto)
-        Me.FileCsvOutputToolStripMenuItem.Enabled = (Me.Parameter.RecordSetting.OperatingMode = OperatingMode.Auto)
+        Me.ActionToolStripMenuItem.Enabled = (Me.Parameter.RecordSetting.OperatingMode <> OperatingMode.History)
+        Me.FileCsvOutputToolStripMenuItem.Enabled = (Me.Parameter.RecordSetting.OperatingMode = OperatingMode.History)
     End Sub
     Private Sub ChangeStatusStrip()
         Dim equipment As ConnectableEquipmentEntity = Parameter.GetConnectedEquipment()
@@ -1310,7 +1310,7 @@ Partial Public Class MasterWindow
         Me.ChangeDriveComment()
     End Sub
     Private Sub ChangeFileStatus()
-        Dim _message As MessageID = If(Me.Parameter.RecordSetting.OperatingMode = OperatingMode.Auto, MessageID.M206, MessageID.M207)
+        Dim _message As MessageID = If(Me.Parameter.RecordSetting.OperatingMode = OperatingMode.History, MessageID.M206, MessageID.M207)
         Dim _messageText As String = Me.MessageManager.GetMessage(_message)
         ' The status text shows only the file name, while the tooltip shows the full path. An
         ' empty file name gives an empty tooltip.
@@ -1319,11 +1319,11 @@ Partial Public Class MasterWindow
     End Sub
 
     ''' <summary>
-    ''' Save times and count are shown only in Manual mode with a file name and after the first
+    ''' Save times and count are shown only in Record mode with a file name and after the first
     ''' save. In every other case all four labels are blanked.
     ''' </summary>
     Protected Overrides Sub ChangeSaveStatus()
-        If Me.Parameter.RecordSetting.OperatingMode = OperatingMode.Manual AndAlso Not String.IsNullOrEmpty(Me.Parameter.RecordSetting.FileName) Then
+        If Me.Parameter.RecordSetting.OperatingMode = OperatingMode.Record AndAlso Not String.IsNullOrEmpty(Me.Parameter.RecordSetting.FileName) Then
             If Me.Recorder.FirstSaveTime.HasValue Then
                 ' FirstSaveTime is nullable and is formatted by its value, for example "/
                 ' 14:05:09".
@@ -1464,13 +1464,13 @@ Partial Public Class MasterWindow
         End If
     End Sub
     ''' <summary>
-    ''' In Manual mode this builds the live pipeline: serial controller, then scrutineer reading its
-    ''' receive queue, then recorder buffers, then the draw thread. In Auto mode only an empty
+    ''' In Record mode this builds the live pipeline: serial controller, then scrutineer reading its
+    ''' receive queue, then recorder buffers, then the draw thread. In History mode only an empty
     ''' BufferPool is set for replay.
     ''' </summary>
     Protected Overrides Sub Start()
         MyBase.Start()
-        If Me.Parameter.RecordSetting.OperatingMode = OperatingMode.Manual Then
+        If Me.Parameter.RecordSetting.OperatingMode = OperatingMode.Record Then
             ' The controller and its QueuingBuffer are created once and reused across later
             ' Stop/Start cycles. The scrutineer, by contrast, is rebuilt on every Start.
             If Me.Controller Is Nothing Then

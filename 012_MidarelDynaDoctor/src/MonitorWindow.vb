@@ -68,9 +68,9 @@ Public NotInheritable Class MonitorWindow
 
     Private Sub MonitorWindow_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Try
-            ' Arrow keys step through records only in file mode. KeyPreview lets the form see keys
+            ' Arrow keys step through records only in history mode. KeyPreview lets the form see keys
             ' before child controls do.
-            If Parameter.RecordSetting.OperatingMode <> OperatingMode.File Then
+            If Parameter.RecordSetting.OperatingMode <> OperatingMode.History Then
                 Return
             End If
             If e.KeyCode = Keys.Left AndAlso Me.HistoryHScrollBar.Value > Me.HistoryHScrollBar.Minimum Then
@@ -92,8 +92,8 @@ Public NotInheritable Class MonitorWindow
         LoadTable(group)
         LoadDisplay(group)
         SetDisplaySettingItems()
-        If Parameter.RecordSetting.OperatingMode = OperatingMode.File Then
-            ' In file mode nothing polls, so the endian and the current record are refreshed here.
+        If Parameter.RecordSetting.OperatingMode = OperatingMode.History Then
+            ' In history mode nothing polls, so the endian and the current record are refreshed here.
             EndianChanged(sender, _analyzer.Endian)
             RefreshHistory()
         End If
@@ -101,7 +101,7 @@ Public NotInheritable Class MonitorWindow
 
     Private Sub GridOutdoorWindow_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         Try
-            If Parameter.RecordSetting.OperatingMode = OperatingMode.Device Then Me.Stop()
+            If Parameter.RecordSetting.OperatingMode = OperatingMode.Record Then Me.Stop()
             ' Unsubscribing stops the shared Analyzer from calling into a closed window.
             RemoveHandler Analyzer.EndianChanged, AddressOf EndianChanged
         Catch ex As Exception
@@ -144,7 +144,7 @@ Public NotInheritable Class MonitorWindow
         Try
             _selectedDisplayIndex = Me.DisplayComboBox.SelectedIndex
             _redraw = True
-            If Parameter.RecordSetting.OperatingMode = OperatingMode.File Then
+            If Parameter.RecordSetting.OperatingMode = OperatingMode.History Then
                 DrawValue()
             End If
         Catch ex As Exception
@@ -261,12 +261,12 @@ Public NotInheritable Class MonitorWindow
 
     Private Sub ChangeControlVisible()
         Select Case Parameter.RecordSetting.OperatingMode
-            Case OperatingMode.Device
-                ' In device mode, history is shown only when recording to a file and records
+            Case OperatingMode.Record
+                ' In record mode, history is shown only when recording to a file and records
                 ' exist.
                 Me.HistoryPanel.Visible = Not String.IsNullOrEmpty(Parameter.RecordSetting.FileName) AndAlso Recorder.ViewBuffer.Count > 0
                 MoveToLastButton.Visible = True
-            Case OperatingMode.File
+            Case OperatingMode.History
                 Me.HistoryPanel.Visible = Recorder.ViewBuffer.Count > 0
                 MoveToLastButton.Visible = False
         End Select
@@ -286,7 +286,7 @@ Public NotInheritable Class MonitorWindow
         Me.ElapsedTimeTextBox.Text = GetPassageTime(ScrollPosition).TotalMinutes.ToString("f1")
         Me.DateandTimeTextBox.Text = GetHistoryTime(ScrollPosition).ToString("G")
         Me.RecordNoTextBox.Text = ScrollPosition.ToString()
-        If Parameter.RecordSetting.OperatingMode = OperatingMode.File Then DrawValue()
+        If Parameter.RecordSetting.OperatingMode = OperatingMode.History Then DrawValue()
     End Sub
 
     Private Sub DrawValue()
@@ -338,7 +338,7 @@ Public NotInheritable Class MonitorWindow
     Public Overrides Sub RefreshOperation()
         Me.Stop()
         ChangeControlVisible()
-        If Parameter.RecordSetting.OperatingMode = OperatingMode.Device Then
+        If Parameter.RecordSetting.OperatingMode = OperatingMode.Record Then
             Me.RecordState = Recorder.RecordState
             Me.Start()
         End If

@@ -146,9 +146,9 @@ Public Class NavigateWindow
             Return _scrollPosition
         End Get
         Set(ByVal value As Integer)
-            ' The setter does its work only when the position changes, except in Test mode, where
+            ' The setter does its work only when the position changes, except in Record mode, where
             ' setting the same value again still reloads and redraws that frame.
-            If (_scrollPosition <> value OrElse RecordSetting.OperatingMode = OperatingMode.Test) Then
+            If (_scrollPosition <> value OrElse RecordSetting.OperatingMode = OperatingMode.Record) Then
                 ' A frame is pushed to the drawing buffer only for an index within 0 to Count - 1.
                 ' An out-of-range value such as -1 is still stored below. Recorder must be set
                 ' before this setter runs.

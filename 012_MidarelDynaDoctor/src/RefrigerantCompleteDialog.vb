@@ -85,7 +85,7 @@ Public NotInheritable Class RefrigerantCompleteDialog
         Try
             ' Arrow keys step through records only when replaying; KeyPreview lets the form see
             ' them before the focused control.
-            If Parameter.RecordSetting.OperatingMode <> OperatingMode.Reproduce Then
+            If Parameter.RecordSetting.OperatingMode <> OperatingMode.History Then
                 Return
             End If
             If e.KeyCode = Keys.Left AndAlso Me.HistoryHScrollBar.Value > Me.HistoryHScrollBar.Minimum Then
@@ -108,8 +108,8 @@ Public NotInheritable Class RefrigerantCompleteDialog
     ''' </summary>
     Private Sub RefrigerantCompleteDialog_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
         Try
-            ' Only Realtime mode calls Start in RefreshOperation, so only it needs Stop here.
-            If Parameter.RecordSetting.OperatingMode = OperatingMode.Realtime Then
+            ' Only Record mode calls Start in RefreshOperation, so only it needs Stop here.
+            If Parameter.RecordSetting.OperatingMode = OperatingMode.Record Then
                 Me.Stop()
             End If
         Catch ex As Exception
@@ -122,7 +122,7 @@ Public NotInheritable Class RefrigerantCompleteDialog
     ''' </summary>
     Private Sub RefrigerantCompleteDialog_SelectedUnitChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.SelectedUnitChanged
         Try
-            If Parameter.RecordSetting.OperatingMode = OperatingMode.Reproduce Then
+            If Parameter.RecordSetting.OperatingMode = OperatingMode.History Then
                 Me.RefreshHistory()
             End If
         Catch ex As Exception
@@ -309,7 +309,7 @@ Public NotInheritable Class RefrigerantCompleteDialog
                 Me.ConditionLabel.Text = Me.MessageManager.GetMessage(2202)
                 Me.OkActionButton.Enabled = True
             Case CheckCondition.ModeCompleted
-                If mode = OperatingMode.Realtime Then
+                If mode = OperatingMode.Record Then
                     Me.ConditionLabel.Text = Me.MessageManager.GetMessage(2203)
                 Else
                     Me.ConditionLabel.Text = Me.MessageManager.GetMessage(2204)
@@ -320,13 +320,13 @@ Public NotInheritable Class RefrigerantCompleteDialog
 
     Private Sub ChangeControlVisible()
         Select Case Parameter.RecordSetting.OperatingMode
-            Case OperatingMode.Realtime
+            Case OperatingMode.Record
                 ' In Realtime the history panel is shown only when recording to a file and at
                 ' least one record is buffered.
                 Me.HistoryPanel.Visible = If(Not String.IsNullOrEmpty(Parameter.RecordSetting.FileName) AndAlso Recorder.ViewBuffer.Count > 0, _
                                              True, False)
                 Me.MoveToLastButton.Visible = True
-            Case OperatingMode.Reproduce
+            Case OperatingMode.History
                 Me.HistoryPanel.Visible = If(Recorder.ViewBuffer.Count > 0, _
                                              True, False)
                 ' Jumping to the newest record is offered only in Realtime.
@@ -345,7 +345,7 @@ Public NotInheritable Class RefrigerantCompleteDialog
         Me.DateandTimeTextBox.Text = Me.GetHistoryTime(Me.ScrollPosition).ToString("G")
         Me.RecordNoTextBox.Text = Me.ScrollPosition.ToString()
         If Me.CheckCondition <> CheckCondition.ModeActive Then
-            If Parameter.RecordSetting.OperatingMode = OperatingMode.Reproduce Then
+            If Parameter.RecordSetting.OperatingMode = OperatingMode.History Then
                 Me.SetGridValue()
             End If
         End If
@@ -425,7 +425,7 @@ Public NotInheritable Class RefrigerantCompleteDialog
     Public Overrides Sub RefreshOperation()
         Me.Stop()
         Me.ChangeControlVisible()
-        If Parameter.RecordSetting.OperatingMode = OperatingMode.Realtime Then
+        If Parameter.RecordSetting.OperatingMode = OperatingMode.Record Then
             Me.CheckCondition = CheckCondition.Nothing
             Me.RecordState = Recorder.RecordState
             Me.Start()

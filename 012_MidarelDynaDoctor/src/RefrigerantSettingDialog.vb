@@ -29,8 +29,8 @@ Public NotInheritable Class RefrigerantSettingDialog
 
     Private Sub RefrigerantSettingDialog_Shown(sender As Object, e As System.EventArgs) Handles Me.Shown
         Try
-            ' The refresh loop only runs in Debug mode, and FormClosed stops it in the same mode.
-            If Parameter.RecordSetting.OperatingMode = OperatingMode.Debug Then
+            ' The refresh loop only runs in Record mode, and FormClosed stops it in the same mode.
+            If Parameter.RecordSetting.OperatingMode = OperatingMode.Record Then
                 Start()
             End If
         Catch ex As Exception
@@ -40,7 +40,7 @@ Public NotInheritable Class RefrigerantSettingDialog
 
     Private Sub RefrigerantSettingDialog_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Try
-            If Parameter.RecordSetting.OperatingMode = OperatingMode.Debug Then
+            If Parameter.RecordSetting.OperatingMode = OperatingMode.Record Then
                 [Stop]()
             End If
         Catch ex As Exception
@@ -198,7 +198,7 @@ Public NotInheritable Class RefrigerantSettingDialog
         dialog.ScrollPosition = Me.ScrollPosition
         dialog.UnitStatus = Me.UnitStatus
         dialog.Show()
-        ' Closing this dialog raises FormClosed, which stops the refresh loop in Debug mode.
+        ' Closing this dialog raises FormClosed, which stops the refresh loop in Record mode.
         Close()
     End Sub
 

@@ -68,9 +68,9 @@ Public NotInheritable Class SystemControlWindow
     ''' <param name="e">イベントデータを格納しているコレクション</param>
     Private Sub SystemControlWindow_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         Try
-            ' Arrow-key stepping works only in recall mode. KeyPreview lets the form see the keys
+            ' Arrow-key stepping works only in history mode. KeyPreview lets the form see the keys
             ' before the focused control does.
-            If Parameter.RecordSetting.OperatingMode <> OperatingMode.RecallMode Then
+            If Parameter.RecordSetting.OperatingMode <> OperatingMode.History Then
                 Return
             End If
 
@@ -102,7 +102,7 @@ Public NotInheritable Class SystemControlWindow
     Private Sub SystemControlWindow_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         Try
             ' Live updating is stopped when the window closes during recording.
-            If Parameter.RecordSetting.OperatingMode = OperatingMode.RecordMode Then
+            If Parameter.RecordSetting.OperatingMode = OperatingMode.Record Then
                 Me.Stop()
             End If
         Catch ex As Exception
@@ -117,7 +117,7 @@ Public NotInheritable Class SystemControlWindow
     ''' <param name="e">イベントデータを格納しているコレクション</param>
     Private Sub SystemControlWindow_SelectedUnitChanged(sender As Object, e As EventArgs) Handles Me.SelectedUnitChanged
         Try
-            If Parameter.RecordSetting.OperatingMode = OperatingMode.RecallMode Then
+            If Parameter.RecordSetting.OperatingMode = OperatingMode.History Then
                 RefreshHistory()
             End If
         Catch ex As Exception
@@ -222,12 +222,12 @@ Public NotInheritable Class SystemControlWindow
 
     Private Sub ChangeControlVisible()
         Select Case Parameter.RecordSetting.OperatingMode
-            Case OperatingMode.RecordMode
+            Case OperatingMode.Record
                 ' In record mode the history panel is shown only when a file name is set and
                 ' records exist.
                 HistoryPanel.Visible = Not String.IsNullOrEmpty(Parameter.RecordSetting.FileName) AndAlso Recorder.ViewBuffer.Count > 0
                 MoveToLastButton.Visible = True
-            Case OperatingMode.RecallMode
+            Case OperatingMode.History
                 HistoryPanel.Visible = Recorder.ViewBuffer.Count > 0
                 MoveToLastButton.Visible = False
         End Select
@@ -257,7 +257,7 @@ Public NotInheritable Class SystemControlWindow
         RecordNoTextBox.Text = ScrollPosition.ToString()
 
         ' In record mode the background loop fills the grids, so only recall redraws them here.
-        If Parameter.RecordSetting.OperatingMode = OperatingMode.RecallMode Then
+        If Parameter.RecordSetting.OperatingMode = OperatingMode.History Then
             SetGridValue()
         End If
     End Sub
@@ -356,7 +356,7 @@ Public NotInheritable Class SystemControlWindow
         ' live updates running.
         Me.Stop()
         ChangeControlVisible()
-        If Parameter.RecordSetting.OperatingMode = OperatingMode.RecordMode Then
+        If Parameter.RecordSetting.OperatingMode = OperatingMode.Record Then
             Me.RecordState = Recorder.RecordState
             Start()
         End If

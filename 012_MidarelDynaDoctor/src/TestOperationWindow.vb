@@ -63,7 +63,7 @@ Public NotInheritable Class TestOperationWindow '試運転ウィンドウ
     Private Sub TestOperationWindow_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
         Try
-            If Parameter.RecordSetting.OperatingMode = OperatingMode.Continuity Then
+            If Parameter.RecordSetting.OperatingMode = OperatingMode.Record Then
                 Me.Stop()   '運転停止
             End If
 
@@ -213,7 +213,7 @@ Public NotInheritable Class TestOperationWindow '試運転ウィンドウ
 
         ' In continuous mode this window starts the recorder itself and stops it again on
         ' FormClosed.
-        If Parameter.RecordSetting.OperatingMode = OperatingMode.Continuity Then
+        If Parameter.RecordSetting.OperatingMode = OperatingMode.Record Then
             Me.Start()
         End If
 
