@@ -9,7 +9,6 @@ Imports Midarel.DynaDoctor.UI.Forms
 Imports Midarel.DynaDoctor.UI.Forms.Control
 Imports Midarel.DynaDoctor.UI.Forms.Parts
 Imports System.Threading
-Imports CControl = Midarel.DynaDoctor.UI.Forms.Control.IPrintable
 Imports System.IO
 Imports VALRIVIA.Framework.Util
 Imports Midarel.DynaDoctor.Extensions
@@ -359,7 +358,7 @@ Partial Public Class MasterWindow
                 Return
             End If
 
-            Using _dialog As New PrintingImageDialog With {.Parameter = Me.Parameter, .Target = CType(Me.ActiveMdiChild, CControl)}
+            Using _dialog As New PrintingImageDialog With {.Parameter = Me.Parameter, .Target = CType(Me.ActiveMdiChild, IPrintable)}
                 _dialog.ShowDialog(Me)
             End Using
         Catch ex As Exception
