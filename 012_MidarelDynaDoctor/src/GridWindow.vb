@@ -145,7 +145,7 @@ Public NotInheritable Class GridWindow
         End Try
     End Sub
 
-    Private Sub GridOutdoorWindow_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub GridWindow_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         Try
             ' Stops the background worker started in Record mode.
             If Parameter.RecordSetting.OperatingMode = OperatingMode.Record Then [Stop]()

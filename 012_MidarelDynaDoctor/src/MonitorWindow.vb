@@ -99,7 +99,7 @@ Public NotInheritable Class MonitorWindow
         End If
     End Sub
 
-    Private Sub GridOutdoorWindow_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub MonitorWindow_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
         Try
             If Parameter.RecordSetting.OperatingMode = OperatingMode.Record Then Me.Stop()
             ' Unsubscribing stops the shared Analyzer from calling into a closed window.

@@ -143,11 +143,11 @@ Public NotInheritable Class WaitDialog
     End Sub
 
     ''' <summary>
-    ''' ProgressWindow_Shown
+    ''' WaitDialog_Shown
     ''' </summary>
     ''' <param name="sender">対象オブジェクト</param>
     ''' <param name="e">イベント引数</param>
-    Private Sub ProgressWindow_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
+    Private Sub WaitDialog_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
         ' 開かれたときにアクティベートする
         Me.Activate()
 
