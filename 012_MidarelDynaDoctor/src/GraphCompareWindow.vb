@@ -231,7 +231,7 @@ Public NotInheritable Class GraphCompareWindow
 
         For Each capComp In captureTargets
             '座標を変換
-            Dim pos = DirectCast(capComp.Parent.PointToScreen(capComp.Location), Point)
+            Dim pos = capComp.Parent.PointToScreen(capComp.Location)
             Dim topPoint = PointToClient(pos)
             '原点をキャプチャ元に合わせる
             topPoint.Offset(Windows.Forms.SystemInformation.HorizontalResizeBorderThickness,

@@ -36,7 +36,7 @@ Partial Public NotInheritable Class SerialSettingDialog
         ' DisplayMember and ValueMember are set before DataSource so the binding uses them.
         ' SelectedValue can only match once the items exist.
         PortComboBox.DataSource = SerialUtils.GetPorts
-        PortComboBox.SelectedValue = CType(Parameter.SerialSetting, SerialSetting).PortNo
+        PortComboBox.SelectedValue = Parameter.SerialSetting.PortNo
         ' The cycles are the Cycle values that carry a ValueAttribute, shown by its text; None (0h) is left
         ' out, as RecordController would start a new file on every pass with it.
         CycleComboBox.DisplayMember = "Value"
@@ -50,10 +50,10 @@ Partial Public NotInheritable Class SerialSettingDialog
 
     Private Sub SetValues()
         ' With no port selected, SelectedValue is Nothing and Convert.ToInt32 gives 0.
-        CType(Parameter.SerialSetting, SerialSetting).PortNo = Convert.ToInt32(PortComboBox.SelectedValue)
+        Parameter.SerialSetting.PortNo = Convert.ToInt32(PortComboBox.SelectedValue)
         ' The chosen port is copied to CandidatePortNo only in ExplicitMode.
         If ExplicitMode Then
-            Parameter.CandidatePortNo = CType(Parameter.SerialSetting, SerialSetting).PortNo
+            Parameter.CandidatePortNo = Parameter.SerialSetting.PortNo
         End If
         Parameter.RecordSetting.Cycle = CType(CycleComboBox.SelectedValue, Cycle)
     End Sub
