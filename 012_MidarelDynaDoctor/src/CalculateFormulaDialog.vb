@@ -404,8 +404,7 @@ Public NotInheritable Class CalculateFormulaDialog
         Dim infoList As List(Of CalculateFormulaTextEntity) = setting.CalculateFormulaTexts
 
         ' Only the first entry of each type is used, and further duplicates are ignored.
-        Dim info As CalculateFormulaTextEntity = infoList.FirstOrDefault(Function(x) x.Type = type)
-        Return info
+        Return infoList.FirstOrDefault(Function(x) x.Type = type)
     End Function
 
     Private Function GetTextHeaderSpace() As String

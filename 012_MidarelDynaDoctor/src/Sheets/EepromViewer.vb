@@ -487,11 +487,10 @@ Namespace Sheets
 				temp.Items.AddRange(targets)
 
 				' 表示.
-				Dim collection = New IndicationCollection From
+				value = New IndicationCollection From
 					{
 						temp
 					}
-				value = collection
 				_cache.Add(DisplayRound, value)
 			End If
 			MyBase.SetItem(value)
