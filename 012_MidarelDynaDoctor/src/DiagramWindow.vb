@@ -576,8 +576,8 @@ Public NotInheritable Class DiagramWindow
 
 
         Try
-            ' DD07-17-00 : 冷凍サイクルの情報取得処理を、取得してから表示するように変更する。
-            ' 例外が発生しても información は表示する。   // Start
+            ' 冷凍サイクルの情報取得処理を、取得してから表示するように変更する。
+            ' 例外が発生しても información は表示する。
             Dim hideInformation As Boolean = (index = TabPageIndex.Cycle) AndAlso Not _dataView
             Try
                 If index = TabPageIndex.Cycle AndAlso Not _dataView Then
