@@ -134,7 +134,7 @@ Partial Public Class EepromInformationDialog
 
                 Dim readQueueLimit = Parameter.SerialSetting.ReadQueueLimit
                 ' The read queue limit is set to 0 for the duration of the collection. The
-                ' previous value is restored at 893.
+                ' previous value is restored after the progress dialog closes.
                 Parameter.SerialSetting.ReadQueueLimit = 0
 
                 Using progressDialog As New EepromProgressDialog With {
@@ -559,7 +559,7 @@ Partial Public Class EepromInformationDialog
 
         '異常履歴単票
         Dim errorSingleSheetName As String = indication.GetEntityBySection($"{sectionPrefix}OutdoorErrorMulti").Name
-        ' Each single-view half gets its own sheet, suffixed -1 and -2. The list view at 1252 uses
+        ' Each single-view half gets its own sheet, suffixed -1 and -2. The list view below uses
         ' the bare section name.
         _errorSingle1Viewer.AppendData(targetPath, errorSingleSheetName & "-1", True)
         _errorSingle2Viewer.AppendData(targetPath, errorSingleSheetName & "-2", True)
