@@ -313,11 +313,11 @@ Public NotInheritable Class GraphSettingDialog
         Dim axis As AxisEntity = Me.Setting.Items(0).BottomAxis
 
         '設定値を表示
-        Me.HorizontalIntervalValueComboBox.SelectedValue = Convert.ToInt32(CInt(Parameter.RecordSetting.Interval))
+        Me.HorizontalIntervalValueComboBox.SelectedValue = CInt(Parameter.RecordSetting.Interval)
         ' The unit is set before the min/max text boxes are filled, so the first unit change sees
         ' empty boxes and converts nothing. Moving the text assignments above this line would
         ' rescale the stored values.
-        Me.HorizontalUnitComboBox.SelectedValue = Convert.ToInt32(CInt(axis.DateTimeStep))
+        Me.HorizontalUnitComboBox.SelectedValue = CInt(axis.DateTimeStep)
 
         If Parameter.RecordSetting.OperatingMode = OperatingMode.History Then
             ' Record numbers are shown 1-based, while axis positions are 0-based. SetValidRange
