@@ -200,9 +200,9 @@ Public Class CompressDialog
 
             ' Index 0 marks a drive node, which keeps its drive icon. Only folders switch between
             ' the closed and opened images.
-            If node.ImageIndex <> 0 Then
-                node.ImageIndex = 1
-                node.SelectedImageIndex = 1
+            If node.ImageIndex <> ImageIndex.Drive Then
+                node.ImageIndex = ImageIndex.ClosedFolder
+                node.SelectedImageIndex = ImageIndex.ClosedFolder
             End If
         Catch ex As Exception
             ShowException(ex)
@@ -221,9 +221,9 @@ Public Class CompressDialog
             node.Nodes.Clear()
             node.Nodes.AddRange(GetDirectories(itemTag))
 
-            If node.ImageIndex <> 0 Then
-                node.ImageIndex = 2
-                node.SelectedImageIndex = 2
+            If node.ImageIndex <> ImageIndex.Drive Then
+                node.ImageIndex = ImageIndex.OpenedFolder
+                node.SelectedImageIndex = ImageIndex.OpenedFolder
             End If
         Catch ex As Exception
             ShowException(ex)
@@ -664,7 +664,7 @@ Public Class CompressDialog
 #Region "Nested Types"
     ''' <summary>
     ''' The order must match the keys set on DirectoryImageList (Drive 0, ClosedFolder 1,
-    ''' OpenedFolder 2). The collapse and expand handlers also use these numbers directly.
+    ''' OpenedFolder 2).
     ''' </summary>
     Private Enum ImageIndex As Integer
         Drive
