@@ -159,9 +159,7 @@ Public Class FileConverterDialog
 	''' </summary>
 	Private Sub ConvertStateChanged(ByVal sender As Object, ByVal e As Controller.ConvertStateChangedEventArgs)
 		Try
-			Dim state As VALRIVIA.Framework.UI.Forms.Control.ProcessState = e.State
-
-			Select Case state
+			Select Case e.State
 				Case VALRIVIA.Framework.UI.Forms.Control.ProcessState.BeginConvert
 					Dim message As String = Me.MessageManager.GetMessage(1007)
 					' Each log line starts with the time, for example "14:05:09 ".
