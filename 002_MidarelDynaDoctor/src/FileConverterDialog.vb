@@ -318,32 +318,32 @@ Public Class FileConverterDialog
 	''' ファイルの変換を実行します。
 	''' </summary>
 	Private Sub Execute()
-		Dim eb As New Entity.ConvertEntity()
-		eb.CommunicationFormat = CommunicationFormat.Serial
-		eb.FileType = FileType.Binary
-		Dim ea As New Entity.ConvertEntity()
-		ea.CommunicationFormat = CommunicationFormat.Serial
-		ea.FileType = FileType.SWRT
+		Dim sourceEntity As New Entity.ConvertEntity()
+		sourceEntity.CommunicationFormat = CommunicationFormat.Serial
+		sourceEntity.FileType = FileType.Binary
+		Dim destinationEntity As New Entity.ConvertEntity()
+		destinationEntity.CommunicationFormat = CommunicationFormat.Serial
+		destinationEntity.FileType = FileType.SWRT
 
 		If FolderRadioButton.Checked Then
 			For Each item As ListViewItem In Me.FileListView.Items
 				Dim filePath As String = CType(item.Tag, String)
 
-				eb.FilePathCollection.Add(filePath)
+				sourceEntity.FilePathCollection.Add(filePath)
 				' Output paths are paired with source paths by index, so both lists must be filled
 				' in the same order. For example, C:\data\a.ddw with an output folder of D:\out
 				' gives D:\out\a.dat.
-				ea.FilePathCollection.Add(String.Format("{0}\{1}.dat", Me.FolderTextBox.Text, Path.GetFileNameWithoutExtension(filePath)))
+				destinationEntity.FilePathCollection.Add(String.Format("{0}\{1}.dat", Me.FolderTextBox.Text, Path.GetFileNameWithoutExtension(filePath)))
 			Next
 		Else
 			For Each item As ListViewItem In Me.FileListView.SelectedItems
-				eb.FilePathCollection.Add(CType(item.Tag, String))
+				sourceEntity.FilePathCollection.Add(CType(item.Tag, String))
 			Next
-			ea.FilePathCollection.AddRange(FileUtils.ToMultiFileArray(Me.OutputTextBox.Text))
+			destinationEntity.FilePathCollection.AddRange(FileUtils.ToMultiFileArray(Me.OutputTextBox.Text))
 		End If
 		Dim convertController As New Controller.ConvertController()
-		convertController.SourceEntity = eb
-		convertController.DestinationEntity = ea
+		convertController.SourceEntity = sourceEntity
+		convertController.DestinationEntity = destinationEntity
 		convertController.SynchronizingObject = Me
 		Using progressWindow As New Midarel.DynaDoctor.UI.Forms.Control.ProgressWindow(New MethodInvoker(AddressOf convertController.BeginExecute))
 			' Handlers are attached before ShowDialog so no state change raised while the window
