@@ -1012,7 +1012,7 @@ Public Class DeviceWindow
                 _graphics.RemoveUnit(layout.Images)
                 _graphics.RemoveDesign(layout.Designs)
             Next
-            EquipmentSheet.SetValue(3, rowIndex, CType(False, Boolean))
+            EquipmentSheet.SetValue(3, rowIndex, False)
         End If
     End Sub
 
