@@ -894,8 +894,7 @@ Public Class DiagramWindow
             .Where(Function(x) x.result IsNot Nothing)
         ' The query is lazy. AddRange enumerates it once, so the project settings are read at that
         ' moment.
-        Dim nn = indications.Select(Function(x) x.result)
-        Me._indicationItems.AddRange(nn)
+        Me._indicationItems.AddRange(indications.Select(Function(x) x.result))
 
 
     End Sub
