@@ -331,7 +331,7 @@ Public Class DiagramWindow
 
             If diagram.Visible Then
                 Dim item As ToolStripMenuItem = New ToolStripMenuItem()
-                item.Text = CType(diagram, Form).Text
+                item.Text = diagram.Text
                 AddHandler item.Click, AddressOf DiagramDisplayToolStripMenuItem_Click
 
                 Me.WindowToolStripMenuItem.DropDownItems.Add(item)
@@ -342,7 +342,7 @@ Public Class DiagramWindow
 
             If grid.Visible Then
                 Dim item As ToolStripMenuItem = New ToolStripMenuItem()
-                item.Text = CType(grid, Form).Text
+                item.Text = grid.Text
                 AddHandler item.Click, AddressOf DiagramGridToolStripMenuItem_Click
 
                 Me.WindowToolStripMenuItem.DropDownItems.Add(item)
