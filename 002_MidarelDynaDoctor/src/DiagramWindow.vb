@@ -1015,17 +1015,17 @@ Public Class DiagramWindow
     End Sub
 
     ''' <summary>
-    ''' The local named recording is True when the recorder is not recording. Start also needs a
-    ''' file name, and Mark also needs Recorder.BufferPool.UsingReady. And evaluates both operands.
+    ''' Start also needs a file name, and Mark also needs Recorder.BufferPool.UsingReady. And
+    ''' evaluates both operands.
     ''' </summary>
     Protected Overrides Sub ChangeRecordEnabled()
         ' 記録物制御を開始します。
-        Dim recording As Boolean = (Recorder.RecordState <> RecordState.Recording)
+        Dim notRecording As Boolean = (Recorder.RecordState <> RecordState.Recording)
 
-        Me.ToolStartToolStripMenuItem.Enabled = recording And String.IsNullOrEmpty(Parameter.RecordSetting.FileName) = False
-        Me.ToolPauseToolStripMenuItem.Enabled = Not (recording)
-        Me.ToolStopToolStripMenuItem.Enabled = Not (recording)
-        Me.ToolMarkToolStripMenuItem.Enabled = Not (recording) And Recorder.BufferPool.UsingReady
+        Me.ToolStartToolStripMenuItem.Enabled = notRecording And String.IsNullOrEmpty(Parameter.RecordSetting.FileName) = False
+        Me.ToolPauseToolStripMenuItem.Enabled = Not (notRecording)
+        Me.ToolStopToolStripMenuItem.Enabled = Not (notRecording)
+        Me.ToolMarkToolStripMenuItem.Enabled = Not (notRecording) And Recorder.BufferPool.UsingReady
 
     End Sub
 
