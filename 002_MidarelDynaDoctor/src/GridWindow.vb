@@ -27,7 +27,7 @@ Partial Public Class GridWindow
             MyBase.ScrollPosition = value
             ' While the window is hidden only the stored position changes. Initialize later copies
             ' ScrollPosition onto the scroll bar when the window is set up again.
-            If Not DirectCast(Me, Control).Visible Then
+            If Not Me.Visible Then
                 Return
             End If
             ' Setting an HScrollBar value outside Minimum..Maximum throws, so the caller must keep
@@ -151,12 +151,12 @@ Partial Public Class GridWindow
             Dim g As Midarel.DynaDoctor.GraphSettingDialog = Midarel.DynaDoctor.GraphSettingDialog.Instance
             ' The settings dialog is shared; it is reparented to this MDI parent only when it is
             ' opened fresh.
-            If DirectCast(g, Control).Visible Then
-                DirectCast(g, Form).Activate()
+            If g.Visible Then
+                g.Activate()
             Else
                 g.Parameter = Parameter
-                DirectCast(g, Form).MdiParent = Me.MdiParent
-                DirectCast(g, Control).Show()
+                g.MdiParent = Me.MdiParent
+                g.Show()
             End If
         Catch ex As Exception
             ShowException(ex)
@@ -226,16 +226,16 @@ Partial Public Class GridWindow
             ' The list is rebuilt on every opening so it shows only the windows visible right now.
             WindowToolStripMenuItem.DropDownItems.Clear()
             Dim d As DiagramWindow = DiagramWindow.Instance
-            If DirectCast(d, Control).Visible Then
+            If d.Visible Then
                 Dim di As New ToolStripMenuItem
-                di.Text = DirectCast(d, Form).Text
+                di.Text = d.Text
                 AddHandler di.Click, AddressOf DiagramDisplayToolStripMenuItem_Click
                 WindowToolStripMenuItem.DropDownItems.Add(di)
             End If
             Dim g As GridWindow = GridWindow.Instance
-            If DirectCast(g, Control).Visible Then
+            If g.Visible Then
                 Dim gi As New ToolStripMenuItem
-                gi.Text = DirectCast(g, Form).Text
+                gi.Text = g.Text
                 AddHandler gi.Click, AddressOf DiagramGridToolStripMenuItem_Click
                 WindowToolStripMenuItem.DropDownItems.Add(gi)
             End If
@@ -255,7 +255,7 @@ Partial Public Class GridWindow
         Try
             ' A form shown with ShowDialog is not disposed when closed, so Using disposes it.
             Using w As SplashWindow = New SplashWindow
-                DirectCast(w, Form).ShowDialog(Me)
+                w.ShowDialog(Me)
             End Using
         Catch ex As Exception
             ShowException(ex)
@@ -304,7 +304,7 @@ Partial Public Class GridWindow
             ' State is pushed only to windows that are visible and out of step.
             RecordState = RecordState.Record
             Dim d As DiagramWindow = DiagramWindow.Instance
-            If DirectCast(d, Control).Visible AndAlso d.RecordState <> RecordState Then
+            If d.Visible AndAlso d.RecordState <> RecordState Then
                 d.RecordState = RecordState
             End If
             Dim g As GraphController = GraphController.Instance
@@ -327,7 +327,7 @@ Partial Public Class GridWindow
             Recorder.Pause()
             RecordState = RecordState.Pause
             Dim d As DiagramWindow = DiagramWindow.Instance
-            If DirectCast(d, Control).Visible AndAlso d.RecordState <> RecordState Then
+            If d.Visible AndAlso d.RecordState <> RecordState Then
                 d.RecordState = RecordState
             End If
             Dim g As GraphController = GraphController.Instance
@@ -351,7 +351,7 @@ Partial Public Class GridWindow
             Recorder.Stop()
             RecordState = RecordState.Stop
             Dim d As DiagramWindow = DiagramWindow.Instance
-            If DirectCast(d, Control).Visible AndAlso d.RecordState <> RecordState Then
+            If d.Visible AndAlso d.RecordState <> RecordState Then
                 d.RecordState = RecordState
             End If
             Dim g As GraphController = GraphController.Instance
@@ -397,7 +397,7 @@ Partial Public Class GridWindow
     End Sub
 
     Private Sub CloseToolStripButton_Click(sender As Object, e As EventArgs) Handles CloseToolStripButton.Click
-        DirectCast(Me, Form).Close()
+        Me.Close()
     End Sub
 
     Private Sub HistoryHScrollBar_ValueChanged(sender As Object, e As EventArgs) Handles HistoryHScrollBar.ValueChanged
@@ -425,7 +425,7 @@ Partial Public Class GridWindow
         ' the final position.
         If Not IsAutoScroll Then
             Dim d As DiagramWindow = DiagramWindow.Instance
-            If DirectCast(d, Control).Visible Then
+            If d.Visible Then
                 d.IsAutoScroll = False
             End If
             Dim g As GraphController = GraphController.Instance
