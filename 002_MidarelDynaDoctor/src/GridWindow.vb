@@ -110,8 +110,7 @@ Partial Public Class GridWindow
             If Parameter.RecordSetting.OperatingMode <> OperatingMode.Record Then
                 Return
             End If
-            Dim t As Measurement.GlobalTimer = Measurement.GlobalTimer.Instance
-            t.RemoveSynchronizeSetting(Me)
+            Measurement.GlobalTimer.Instance.RemoveSynchronizeSetting(Me)
         Catch ex As Exception
             ShowException(ex)
         End Try
@@ -264,8 +263,7 @@ Partial Public Class GridWindow
 
     Private Sub PreviousToolStripButton_Click(sender As Object, e As EventArgs) Handles PreviousToolStripButton.Click
         Try
-            Dim i As Integer = Parameter.ProjectSetting.MarkCollection.SearchMark(HistoryHScrollBar.Value, False)
-            HistoryHScrollBar.Value = i
+            HistoryHScrollBar.Value = Parameter.ProjectSetting.MarkCollection.SearchMark(HistoryHScrollBar.Value, False)
         Catch ex As Exception
             ShowException(ex)
         End Try
@@ -273,8 +271,7 @@ Partial Public Class GridWindow
 
     Private Sub NextToolStripButton_Click(sender As Object, e As EventArgs) Handles NextToolStripButton.Click
         Try
-            Dim i As Integer = Parameter.ProjectSetting.MarkCollection.SearchMark(HistoryHScrollBar.Value, True)
-            HistoryHScrollBar.Value = i
+            HistoryHScrollBar.Value = Parameter.ProjectSetting.MarkCollection.SearchMark(HistoryHScrollBar.Value, True)
         Catch ex As Exception
             ShowException(ex)
         End Try
