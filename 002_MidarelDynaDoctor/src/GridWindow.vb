@@ -513,9 +513,9 @@ Partial Public Class GridWindow
                 End If
 
                 ' Mark is enabled only while recording; this is re-evaluated on every poll.
-                Dim e As Boolean = (Recorder.RecordState = DynaDoctor.RecordState.Record)
-                SetToolStripItemEnabled(ToolMarkToolStripMenuItem, e)
-                SetToolStripItemEnabled(MarkToolStripButton, e)
+                Dim recording As Boolean = (Recorder.RecordState = DynaDoctor.RecordState.Record)
+                SetToolStripItemEnabled(ToolMarkToolStripMenuItem, recording)
+                SetToolStripItemEnabled(MarkToolStripButton, recording)
 
                 Call DrawValue()
             Loop While Not ThreadStopWaiting
