@@ -145,7 +145,7 @@ Partial Public Class GridWindow
         Call GraphToolStripButton_Click(sender, e)
     End Sub
 
-    Private Sub GraphSeriesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles GraphSettingToolStripMenuItem.Click
+    Private Sub GraphSettingToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles GraphSettingToolStripMenuItem.Click
         Try
             Dim g As Midarel.DynaDoctor.GraphSettingDialog = Midarel.DynaDoctor.GraphSettingDialog.Instance
             ' The settings dialog is shared; it is reparented to this MDI parent only when it is
