@@ -140,7 +140,7 @@ Public Class GraphSettingDialog
         End If
     End Sub
 
-    Private Sub MinNumericUpDown_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles MinNumericUpDown.ValueChanged
+    Private Sub MinNumericUpDown_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles MinNumericUpDown.ValueChanged
         If TypeOf (GraphComboBox.SelectedItem) Is GraphSettingItem Then
             DirectCast(GraphComboBox.SelectedItem, GraphSettingItem).LeftAxis.Minimum = Decimal.ToInt32(MinNumericUpDown.Value)
             Me.IsEdited = True
