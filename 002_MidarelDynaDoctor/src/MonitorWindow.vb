@@ -96,7 +96,7 @@ Public Class MonitorWindow
 
 #Region "イベント"
     ' キーを押したとき
-    Private Sub DisplayWindow_KeyDown(sender As Object, _
+    Private Sub MonitorWindow_KeyDown(sender As Object, _
                                       e As KeyEventArgs) _
                                       Handles MyBase.KeyDown
         Try
