@@ -206,8 +206,8 @@ Public Class MonitorWindow
             tableFileName = String.Format("{0}\{1}", VALRIVIA.Framework.Util.AppUtils.GetAppPath(), VALRIVIA.Framework.Util.AppUtils.GetAppSetting("Table"))
         End If
 
-        Dim tableBuffer As Manager.TableSourceManager = New Manager.TableSourceManager()
-        _analyzer.TableSource = tableBuffer.Read(tableFileName)
+        Dim tableManager As Manager.TableSourceManager = New Manager.TableSourceManager()
+        _analyzer.TableSource = tableManager.Read(tableFileName)
 
         ' Kept as a Control so the worker thread can check InvokeRequired.
         _canvas = CanvasPictureBox
@@ -216,8 +216,8 @@ Public Class MonitorWindow
 
         ' 実時間表示設定情報を読み込む
         Dim displayFileName As String = IIf((equipment IsNot Nothing), equipment.Display, VALRIVIA.Framework.Util.AppUtils.GetAppSetting("Display")).ToString()
-        Dim displayBuffer As New Manager.DisplayManager()
-        _settings.AddRange(displayBuffer.Read(String.Format("{0}\{1}", VALRIVIA.Framework.Util.AppUtils.GetAppPath(), displayFileName)))
+        Dim displayManager As New Manager.DisplayManager()
+        _settings.AddRange(displayManager.Read(String.Format("{0}\{1}", VALRIVIA.Framework.Util.AppUtils.GetAppPath(), displayFileName)))
 
         ' 画面サイズで描画領域を作成する
         _monitor = New Graphics.MonitorGraphics(New Size(Screen.GetBounds(Me).Width, Screen.GetBounds(Me).Height), _drawFont)
