@@ -540,9 +540,9 @@ Public Class MasterWindow
         ' _lastRefreshPositionTime starts at the default DateTimeOffset, so the first analyzed
         ' event always passes this check. After that, bursts of events refresh the children at
         ' most once per RefreshPositionInterval.
-        Dim date1 As DateTimeOffset = DateTimeOffset.Now
+        Dim currentTime As DateTimeOffset = DateTimeOffset.Now
         ' 前回の再計算から RefreshPositionInterval 以上経過している場合
-        If date1 - _lastRefreshPositionTime > TimeSpan.FromMilliseconds(RefreshPositionInterval) Then
+        If currentTime - _lastRefreshPositionTime > TimeSpan.FromMilliseconds(RefreshPositionInterval) Then
             Dim children As ChildWindow() = Me.MdiChildren.OfType(Of ChildWindow).ToArray()
 
             ' If even one child is auto-following, FollowRecentlyRecord is called on every
@@ -568,7 +568,7 @@ Public Class MasterWindow
 
             ' The time taken when the event arrived is stored, not the time after the refresh,
             ' so the interval is counted from event to event.
-            _lastRefreshPositionTime = date1
+            _lastRefreshPositionTime = currentTime
         End If
     End Sub
 
