@@ -119,10 +119,10 @@ Public Class CustomerDialog
 
             unit = Me.CustomerSheet.GetValue(3, Me.CustomerSheet.ActivePosition.Row)
             If unit IsNot Nothing Then
-                Dim caprevity As String = unit.ToString
+                Dim capacity As String = unit.ToString
                 ' TryParse writes 0 into HeaterCapacity when the text does not parse, so an
                 ' unreadable cell clears the capacity.
-                Double.TryParse(caprevity, Parameter.ProjectSetting.HeaterCapacity)
+                Double.TryParse(capacity, Parameter.ProjectSetting.HeaterCapacity)
             End If
 
             unit = Me.CustomerSheet.GetValue(4, Me.CustomerSheet.ActivePosition.Row)
