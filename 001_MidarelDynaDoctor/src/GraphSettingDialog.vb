@@ -38,7 +38,7 @@ Public Class GraphSettingDialog
 #End Region
 
 #Region "Privateメソッド"
-  Private Sub GraphScaleDialog_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+  Private Sub GraphSettingDialog_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
     Try
       If Not _isEdited Then
         Exit Sub
