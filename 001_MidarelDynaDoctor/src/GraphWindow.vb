@@ -92,7 +92,7 @@ Public Class GraphWindow
         PrintPreviewToolStripButton.PerformClick()
     End Sub
 
-    Private Sub ToolLegendToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles GraphLegendToolStripMenuItem.Click
+    Private Sub GraphLegendToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles GraphLegendToolStripMenuItem.Click
         LegendToolStripButton.PerformClick()
     End Sub
 
