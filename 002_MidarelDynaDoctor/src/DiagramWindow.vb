@@ -331,7 +331,7 @@ Public Class DiagramWindow
 
             If diagram.Visible Then
                 Dim item As ToolStripMenuItem = New ToolStripMenuItem()
-                item.Text = CType(diagram, Form).Text
+                item.Text = diagram.Text
                 AddHandler item.Click, AddressOf DiagramDisplayToolStripMenuItem_Click
 
                 Me.WindowToolStripMenuItem.DropDownItems.Add(item)
@@ -342,7 +342,7 @@ Public Class DiagramWindow
 
             If grid.Visible Then
                 Dim item As ToolStripMenuItem = New ToolStripMenuItem()
-                item.Text = CType(grid, Form).Text
+                item.Text = grid.Text
                 AddHandler item.Click, AddressOf DiagramGridToolStripMenuItem_Click
 
                 Me.WindowToolStripMenuItem.DropDownItems.Add(item)
@@ -894,8 +894,7 @@ Public Class DiagramWindow
             .Where(Function(x) x.result IsNot Nothing)
         ' The query is lazy. AddRange enumerates it once, so the project settings are read at that
         ' moment.
-        Dim nn = indications.Select(Function(x) x.result)
-        Me._indicationItems.AddRange(nn)
+        Me._indicationItems.AddRange(indications.Select(Function(x) x.result))
 
 
     End Sub
@@ -1016,17 +1015,17 @@ Public Class DiagramWindow
     End Sub
 
     ''' <summary>
-    ''' The local named recording is True when the recorder is not recording. Start also needs a
-    ''' file name, and Mark also needs Recorder.BufferPool.UsingReady. And evaluates both operands.
+    ''' Start also needs a file name, and Mark also needs Recorder.BufferPool.UsingReady. And
+    ''' evaluates both operands.
     ''' </summary>
     Protected Overrides Sub ChangeRecordEnabled()
         ' 記録物制御を開始します。
-        Dim recording As Boolean = (Recorder.RecordState <> RecordState.Recording)
+        Dim notRecording As Boolean = (Recorder.RecordState <> RecordState.Recording)
 
-        Me.ToolStartToolStripMenuItem.Enabled = recording And String.IsNullOrEmpty(Parameter.RecordSetting.FileName) = False
-        Me.ToolPauseToolStripMenuItem.Enabled = Not (recording)
-        Me.ToolStopToolStripMenuItem.Enabled = Not (recording)
-        Me.ToolMarkToolStripMenuItem.Enabled = Not (recording) And Recorder.BufferPool.UsingReady
+        Me.ToolStartToolStripMenuItem.Enabled = notRecording And String.IsNullOrEmpty(Parameter.RecordSetting.FileName) = False
+        Me.ToolPauseToolStripMenuItem.Enabled = Not (notRecording)
+        Me.ToolStopToolStripMenuItem.Enabled = Not (notRecording)
+        Me.ToolMarkToolStripMenuItem.Enabled = Not (notRecording) And Recorder.BufferPool.UsingReady
 
     End Sub
 

@@ -27,7 +27,7 @@ Partial Public Class GridWindow
             MyBase.ScrollPosition = value
             ' While the window is hidden only the stored position changes. Initialize later copies
             ' ScrollPosition onto the scroll bar when the window is set up again.
-            If Not DirectCast(Me, Control).Visible Then
+            If Not Me.Visible Then
                 Return
             End If
             ' Setting an HScrollBar value outside Minimum..Maximum throws, so the caller must keep
@@ -110,8 +110,7 @@ Partial Public Class GridWindow
             If Parameter.RecordSetting.OperatingMode <> OperatingMode.Record Then
                 Return
             End If
-            Dim t As Measurement.GlobalTimer = Measurement.GlobalTimer.Instance
-            t.RemoveSynchronizeSetting(Me)
+            Measurement.GlobalTimer.Instance.RemoveSynchronizeSetting(Me)
         Catch ex As Exception
             ShowException(ex)
         End Try
@@ -146,17 +145,17 @@ Partial Public Class GridWindow
         Call GraphToolStripButton_Click(sender, e)
     End Sub
 
-    Private Sub GraphSeriesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles GraphSettingToolStripMenuItem.Click
+    Private Sub GraphSettingToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles GraphSettingToolStripMenuItem.Click
         Try
             Dim g As Midarel.DynaDoctor.GraphSettingDialog = Midarel.DynaDoctor.GraphSettingDialog.Instance
             ' The settings dialog is shared; it is reparented to this MDI parent only when it is
             ' opened fresh.
-            If DirectCast(g, Control).Visible Then
-                DirectCast(g, Form).Activate()
+            If g.Visible Then
+                g.Activate()
             Else
                 g.Parameter = Parameter
-                DirectCast(g, Form).MdiParent = Me.MdiParent
-                DirectCast(g, Control).Show()
+                g.MdiParent = Me.MdiParent
+                g.Show()
             End If
         Catch ex As Exception
             ShowException(ex)
@@ -226,16 +225,16 @@ Partial Public Class GridWindow
             ' The list is rebuilt on every opening so it shows only the windows visible right now.
             WindowToolStripMenuItem.DropDownItems.Clear()
             Dim d As DiagramWindow = DiagramWindow.Instance
-            If DirectCast(d, Control).Visible Then
+            If d.Visible Then
                 Dim di As New ToolStripMenuItem
-                di.Text = DirectCast(d, Form).Text
+                di.Text = d.Text
                 AddHandler di.Click, AddressOf DiagramDisplayToolStripMenuItem_Click
                 WindowToolStripMenuItem.DropDownItems.Add(di)
             End If
             Dim g As GridWindow = GridWindow.Instance
-            If DirectCast(g, Control).Visible Then
+            If g.Visible Then
                 Dim gi As New ToolStripMenuItem
-                gi.Text = DirectCast(g, Form).Text
+                gi.Text = g.Text
                 AddHandler gi.Click, AddressOf DiagramGridToolStripMenuItem_Click
                 WindowToolStripMenuItem.DropDownItems.Add(gi)
             End If
@@ -255,7 +254,7 @@ Partial Public Class GridWindow
         Try
             ' A form shown with ShowDialog is not disposed when closed, so Using disposes it.
             Using w As SplashWindow = New SplashWindow
-                DirectCast(w, Form).ShowDialog(Me)
+                w.ShowDialog(Me)
             End Using
         Catch ex As Exception
             ShowException(ex)
@@ -264,8 +263,7 @@ Partial Public Class GridWindow
 
     Private Sub PreviousToolStripButton_Click(sender As Object, e As EventArgs) Handles PreviousToolStripButton.Click
         Try
-            Dim i As Integer = Parameter.ProjectSetting.MarkCollection.SearchMark(HistoryHScrollBar.Value, False)
-            HistoryHScrollBar.Value = i
+            HistoryHScrollBar.Value = Parameter.ProjectSetting.MarkCollection.SearchMark(HistoryHScrollBar.Value, False)
         Catch ex As Exception
             ShowException(ex)
         End Try
@@ -273,8 +271,7 @@ Partial Public Class GridWindow
 
     Private Sub NextToolStripButton_Click(sender As Object, e As EventArgs) Handles NextToolStripButton.Click
         Try
-            Dim i As Integer = Parameter.ProjectSetting.MarkCollection.SearchMark(HistoryHScrollBar.Value, True)
-            HistoryHScrollBar.Value = i
+            HistoryHScrollBar.Value = Parameter.ProjectSetting.MarkCollection.SearchMark(HistoryHScrollBar.Value, True)
         Catch ex As Exception
             ShowException(ex)
         End Try
@@ -304,7 +301,7 @@ Partial Public Class GridWindow
             ' State is pushed only to windows that are visible and out of step.
             RecordState = RecordState.Record
             Dim d As DiagramWindow = DiagramWindow.Instance
-            If DirectCast(d, Control).Visible AndAlso d.RecordState <> RecordState Then
+            If d.Visible AndAlso d.RecordState <> RecordState Then
                 d.RecordState = RecordState
             End If
             Dim g As GraphController = GraphController.Instance
@@ -327,7 +324,7 @@ Partial Public Class GridWindow
             Recorder.Pause()
             RecordState = RecordState.Pause
             Dim d As DiagramWindow = DiagramWindow.Instance
-            If DirectCast(d, Control).Visible AndAlso d.RecordState <> RecordState Then
+            If d.Visible AndAlso d.RecordState <> RecordState Then
                 d.RecordState = RecordState
             End If
             Dim g As GraphController = GraphController.Instance
@@ -351,7 +348,7 @@ Partial Public Class GridWindow
             Recorder.Stop()
             RecordState = RecordState.Stop
             Dim d As DiagramWindow = DiagramWindow.Instance
-            If DirectCast(d, Control).Visible AndAlso d.RecordState <> RecordState Then
+            If d.Visible AndAlso d.RecordState <> RecordState Then
                 d.RecordState = RecordState
             End If
             Dim g As GraphController = GraphController.Instance
@@ -397,7 +394,7 @@ Partial Public Class GridWindow
     End Sub
 
     Private Sub CloseToolStripButton_Click(sender As Object, e As EventArgs) Handles CloseToolStripButton.Click
-        DirectCast(Me, Form).Close()
+        Me.Close()
     End Sub
 
     Private Sub HistoryHScrollBar_ValueChanged(sender As Object, e As EventArgs) Handles HistoryHScrollBar.ValueChanged
@@ -425,7 +422,7 @@ Partial Public Class GridWindow
         ' the final position.
         If Not IsAutoScroll Then
             Dim d As DiagramWindow = DiagramWindow.Instance
-            If DirectCast(d, Control).Visible Then
+            If d.Visible Then
                 d.IsAutoScroll = False
             End If
             Dim g As GraphController = GraphController.Instance
@@ -516,9 +513,9 @@ Partial Public Class GridWindow
                 End If
 
                 ' Mark is enabled only while recording; this is re-evaluated on every poll.
-                Dim e As Boolean = (Recorder.RecordState = DynaDoctor.RecordState.Record)
-                SetToolStripItemEnabled(ToolMarkToolStripMenuItem, e)
-                SetToolStripItemEnabled(MarkToolStripButton, e)
+                Dim recording As Boolean = (Recorder.RecordState = DynaDoctor.RecordState.Record)
+                SetToolStripItemEnabled(ToolMarkToolStripMenuItem, recording)
+                SetToolStripItemEnabled(MarkToolStripButton, recording)
 
                 Call DrawValue()
             Loop While Not ThreadStopWaiting

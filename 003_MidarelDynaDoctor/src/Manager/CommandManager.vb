@@ -26,7 +26,7 @@ Namespace Manager
             If path.EndsWith(".xml", StringComparison.InvariantCultureIgnoreCase) Then
                 _collection = (New XmlFileSerializer(Of CommandCollection)).Deserialize(path)
             Else
-                Using fs As New FileStream(path, FileMode.Open)
+                Using fs As New FileStream(path, FileMode.Open, FileAccess.Read)
                     Using ms As New MemoryStream
                         Dim buffer As Byte() = New Byte(fs.Length() - 1) {}
                         fs.Read(buffer, 0, buffer.Length)
@@ -44,12 +44,12 @@ Namespace Manager
                 ' form. Under a decimal-comma culture, "1.5" becomes "1,5". Values valid in both
                 ' cultures are left alone.
                 Dim style As NumberStyles = Globalization.NumberStyles.Float
-                Dim current As CultureInfo = CultureInfo.InvariantCulture
-                Dim gp As CultureInfo = CultureInfo.CurrentCulture
+                Dim invariant As CultureInfo = CultureInfo.InvariantCulture
+                Dim currentCulture As CultureInfo = CultureInfo.CurrentCulture
                 For Each command As CommandEntity In _collection
                     For Each pattern As PatternEntity In command.Items
-                        If Double.TryParse(pattern.Value, style, current, Nothing) AndAlso Not Double.TryParse(pattern.Value, style, gp, Nothing) Then
-                            pattern.Value = Double.Parse(pattern.Value, style, current).ToString()
+                        If Double.TryParse(pattern.Value, style, invariant, Nothing) AndAlso Not Double.TryParse(pattern.Value, style, currentCulture, Nothing) Then
+                            pattern.Value = Double.Parse(pattern.Value, style, invariant).ToString()
                         End If
                     Next
                 Next
