@@ -179,34 +179,19 @@ Public Enum OperatingMode
     Record
     History
     ''' <summary>
-    ''' Live data: the names the windows use for Record.
+    ''' Live data: other names for Record that ViewBuffer, the other versions' windows and settings
+    ''' files use.
     ''' </summary>
     Monitoring = Record
     Manual = Record
-    Device = Record
-    Real = Record
     RealTime = Record
-    Send = Record
-    CollectMode = Record
-    RecordMode = Record
-    Recording = Record
-    Chart = Record
-    Debug = Record
-    Continuity = Record
-    Test = Record
     ''' <summary>
-    ''' Replay of a record file: the names the windows use for History.
+    ''' Replay of a record file: other names for History that the other versions' windows and
+    ''' settings files use.
     ''' </summary>
     Auto = History
-    File = History
-    ReplayMode = History
-    Receive = History
-    ' GraphSettingDialog sets the record range of the horizontal axis in this mode, which GraphWindow applies to a replay.
     Online = History
-    RecallMode = History
-    Reproduce = History
     Playback = History
-    OfflineOperating = History
 End Enum
 
 Public Enum ControlMode
