@@ -122,7 +122,7 @@ Public Class ChildWindow
             '- (2010.03.08) MODI END > 
             If (equipment IsNot Nothing) Then
                 '- (2010.03.08) MODI BEGIN - 
-                Me.Text = String.Format(String.Format("{0} [{1}]", Me.Text, equipment.Name))
+                Me.Text = String.Format("{0} [{1}]", Me.Text, equipment.Name)
                 '- (2010.03.08) MODI END > 
 
             End If
@@ -159,8 +159,8 @@ Public Class ChildWindow
 
     Protected Function GetPassageTime(ByVal position As Integer) As String
         Dim passage As TimeSpan = Recorder.ViewBuffer.GetPassageTimeSpan(position)
-        ' Only the hour component is shown, so 25 hours is displayed as "01:00:00".
-        Return String.Format("{0:D2}:{1:D2}:{2:D2}", passage.Hours, passage.Minutes, passage.Seconds)
+        ' Total hours are shown, so 25 hours is displayed as "25:00:00".
+        Return String.Format("{0:D2}:{1:D2}:{2:D2}", CInt(Math.Floor(passage.TotalHours)), passage.Minutes, passage.Seconds)
     End Function
 
     Protected Function GetHistoryTime(ByVal position As Integer) As String
