@@ -140,7 +140,11 @@ Public Class DiagramWindow
                 ' The stop flag is checked after the draw, so stopping can take one sleep plus
                 ' one redraw.
                 If Recorder.ViewBuffer.MostRecently IsNot Nothing Then
-                    DrawValue()
+                    Try
+                        Me.Invoke(New System.Windows.Forms.MethodInvoker(AddressOf DrawValue))
+                    Catch ex As Exception When Not TypeOf ex Is Threading.ThreadAbortException
+                        Common.Tracer.Write(ex)
+                    End Try
                 End If
             Loop While Not Me.ThreadStopWaiting
         Catch exThreadStop As Threading.ThreadAbortException
