@@ -44,7 +44,9 @@ Public Class GraphScaleDialog
          '保存
          If result = Windows.Forms.DialogResult.Yes Then
             '入力チェック
+            e.Cancel = True
             Check()
+            e.Cancel = False
             '確定処理
             Execute()
          End If
