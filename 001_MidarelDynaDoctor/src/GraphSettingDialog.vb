@@ -147,9 +147,9 @@ Public Class GraphSettingDialog
       Dim v As Object = SeriesSheet.GetValue(0, i)
       If TypeOf v Is String Then
         Dim s As String = CStr(v)
-        ' Splits a "name%%%No%%%section" value back into parts. Empty parts are dropped, so a
-        ' value with an empty name or section adds no series.
-        Dim args() As String = s.Split(New String() {"%%%"}, StringSplitOptions.RemoveEmptyEntries)
+        ' Splits a "name%%%No%%%section" value back into parts. Empty parts are kept, so a
+        ' value with an empty name or section still adds its series.
+        Dim args() As String = s.Split(New String() {"%%%"}, StringSplitOptions.None)
         If args.Length = 3 Then
           item.Series.Add(New SeriesSetting(args(0), Convert.ToInt32(args(1)), args(2)))
         End If
