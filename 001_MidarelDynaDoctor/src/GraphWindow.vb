@@ -329,8 +329,11 @@ Public Class GraphWindow
                 ' on every pass regardless.
                 If lastDateTime <> Recorder.ViewBuffer.MostRecently.Time Then
                     lastDateTime = Recorder.ViewBuffer.MostRecently.Time
-                    DrawValue(lastDateTime)
-                    DrawTimeRange()
+                    Dim frameTime As DateTime = lastDateTime
+                    Me.Invoke(New MethodInvoker(Sub()
+                                                    DrawValue(frameTime)
+                                                    DrawTimeRange()
+                                                End Sub))
                 End If
                 ' The worker runs off the UI thread, so Refresh is marshalled through Invoke.
                 If Me.InvokeRequired Then
@@ -634,13 +637,14 @@ Public Class GraphWindow
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub ReplaceHiddenItem()
-        ' _seriesList(index) and Series(index) are treated as the same series.
-        For index As Integer = 0 To _seriesList.Count - 1
-            Dim item As Entity.IndicationItem = _seriesList(index)
-            If Not SubstituteRequired(item) Then
+        ' Each series setting is paired with the item it resolves to.
+        For Each seriesSetting As Entity.SeriesSetting In _graphSettingItem.Series
+            Dim item As Entity.IndicationItem = IndicationCollection.GetItem(
+                IndicationGroup.Graph, seriesSetting.Section, seriesSetting.No)
+            If item Is Nothing OrElse Not SubstituteRequired(item) Then
                 Continue For
             End If
-            ApplySubstituteItem(_graphSettingItem.Series(index), item)
+            ApplySubstituteItem(seriesSetting, item)
         Next
     End Sub
 
