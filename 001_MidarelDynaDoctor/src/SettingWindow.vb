@@ -46,9 +46,9 @@ Public Class SettingWindow
     Private Sub SettingWindow_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
 
         Try
-            ' Selections are written back to Parameter on every close, so they are kept for next
-            ' time; on the Start path this repeats the earlier SetParameter.
-            Me.SetParameter()
+            ' Selections are written back to Parameter on every close with a model selected, so they
+            ' are kept for next time; on the Start path this repeats the earlier SetParameter.
+            If Me.ModelComboBox.SelectedItem IsNot Nothing Then Me.SetParameter()
         Catch ex As Exception
             Me.ShowException(ex)
         Finally
