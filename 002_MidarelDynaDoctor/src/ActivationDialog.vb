@@ -235,6 +235,8 @@ Partial Public Class ActivationDialog : Inherits BaseWindow
             Close()
         Catch ex As ApplicationException
             ShowApplicationException(ex)
+        Catch ex As Exception
+            ShowException(ex)
         End Try
     End Sub
 #End Region
