@@ -123,7 +123,8 @@ Public Class ChildWindow
             [Stop]()
             _threadStopWaiting = True
             ' Captured so the retry can close the MDI parent when the parent was the one closing.
-            Dim reason As CloseReason = e.CloseReason
+            _closeReason = e.CloseReason
+            If _closeWaiter IsNot Nothing Then Return
 
             ' SynchronizingObject raises Elapsed on the UI thread, which Close requires; AutoReset
             ' is False, so the handler restarts the timer for each one-second retry.
@@ -132,7 +133,9 @@ Public Class ChildWindow
                                                 .Interval = 1000.0}
             AddHandler waiter.Elapsed, Sub(ByVal s1 As Object, ByVal e1 As Timers.ElapsedEventArgs)
                                            If _threadDraw Is Nothing OrElse _threadDraw.IsAlive = False OrElse _threadDraw.Join(0) Then
-                                               If reason = CloseReason.MdiFormClosing Then
+                                               _closeWaiter = Nothing
+                                               waiter.Dispose()
+                                               If _closeReason = CloseReason.MdiFormClosing Then
                                                    ' MDIの終了ならば、Mdiフォームを閉じます。
                                                    MyBase.MdiParent.Close()
                                                Else
@@ -143,6 +146,7 @@ Public Class ChildWindow
                                            End If
                                        End Sub
 
+            _closeWaiter = waiter
             waiter.Start()
         End If
     End Sub
@@ -231,6 +235,8 @@ Public Class ChildWindow
     End Sub
 
     Private _threadStopWaiting As Boolean
+    Private _closeWaiter As Timers.Timer
+    Private _closeReason As CloseReason
 
     Private Sub MergeToopStrip()
 
