@@ -702,6 +702,7 @@ Public Class CombineDialog
                 ElseIf (item - index <> 1) Then
                     isContiguous = False
                 End If
+                index = item
             Next
             Me.UpToolStripButton.Enabled = isContiguous And Not Me.CombineListView.SelectedItems.Contains(Me.CombineListView.Items(0))
             Me.DownToolStripButton.Enabled = isContiguous And Not Me.CombineListView.SelectedItems.Contains(Me.CombineListView.Items(Me.CombineListView.Items.Count - 1))
