@@ -262,7 +262,7 @@ Public Class CompressDialog
         Try
             ' Only drags carrying a SelectedListViewItemCollection are acted on, so drops from
             ' other programs are ignored.
-            If e.Data.GetDataPresent(GetType(ListView.SelectedListViewItemCollection)) Then
+            If e.Data.GetDataPresent(GetType(ListView.SelectedListViewItemCollection)) AndAlso e.Data.GetData(GetType(ListView.SelectedListViewItemCollection)) IsNot FileListView.SelectedItems Then
                 RemoveFile()
             End If
         Catch ex As Exception
@@ -358,7 +358,8 @@ Public Class CompressDialog
 
             Dim dragBox As Rectangle = New Rectangle(x, y, SystemInformation.DragSize.Width, SystemInformation.DragSize.Height)
             If Not dragBox.Contains(e.X, e.Y) Then
-                CompressListView.DoDragDrop(FileListView.SelectedItems, DragDropEffects.Move)
+                CompressListView.DoDragDrop(CompressListView.SelectedItems, DragDropEffects.Move)
+                _mouseDownPoint = Point.Empty
             End If
         Catch ex As Exception
             ShowException(ex)
