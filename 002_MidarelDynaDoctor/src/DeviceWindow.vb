@@ -620,11 +620,11 @@ Public Class DeviceWindow
     Private Sub FileChanged(ByVal sender As Object, ByVal e As FileChangedEventArgs)
         Try
             ' FileChanged comes from the recorder and may arrive off the UI thread, so Invoke
-            ' re-enters this method on the UI thread. Only the name part of the path is shown.
+            ' re-enters this method on the UI thread. The full path is shown.
             If Me.InvokeRequired Then
                 Me.Invoke(New FileChangedEventHandler(AddressOf FileChanged), sender, e)
             Else
-                FileNameTextBox.Text = Path.GetFileName(e.FileName)
+                FileNameTextBox.Text = e.FileName
             End If
         Catch ex As Exception
             ShowException(ex)
