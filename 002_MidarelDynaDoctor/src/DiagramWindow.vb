@@ -885,6 +885,7 @@ Public Class DiagramWindow
         Dim indications = Parameter.ProjectSetting.SystemUnitCollection _
             .Where(Function(systemUnit) systemUnit.Use) _
             .Select(Function(systemUnit) New With {.systemUnit = systemUnit, .equipment = Parameter.EquipmentCollection.GetEquipment(systemUnit.Type, systemUnit.No)}) _
+            .Where(Function(x) x.equipment IsNot Nothing) _
             .Select(Function(x) New With {x, .layout = layoutManager.GetLayout(x.equipment.Layout, Nothing)}) _
             .SelectMany(Function(x) x.layout.Designs, Function(x, design) New With {x, design}) _
             .SelectMany(Function(x) Me.IndicationCollection, _
@@ -911,11 +912,10 @@ Public Class DiagramWindow
 
                 ' 記録中の場合は使用可能に、停止中の場合は使用不可に設定します。
                 Dim recording As Boolean = (Recorder.RecordState = RecordState.Recording)
-                ' Mark is set here on every pass from the record state alone. The
-                ' BufferPool.UsingReady condition applied in ChangeRecordEnabled therefore holds
-                ' only until the next pass.
-                SetToolStripItemEnabled(Me.ToolMarkToolStripMenuItem, recording)
-                SetToolStripItemEnabled(Me.MarkToolStripButton, recording)
+                ' Mark is set here on every pass from the record state and
+                ' BufferPool.UsingReady, the same condition applied in ChangeRecordEnabled.
+                SetToolStripItemEnabled(Me.ToolMarkToolStripMenuItem, recording AndAlso Recorder.BufferPool.UsingReady)
+                SetToolStripItemEnabled(Me.MarkToolStripButton, recording AndAlso Recorder.BufferPool.UsingReady)
 
                 DrawValue()
             Loop Until Me.ThreadStopWaiting = True
