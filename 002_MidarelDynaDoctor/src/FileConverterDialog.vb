@@ -47,6 +47,7 @@ Public Class FileConverterDialog
 		Using dialog As New OpenFileDialog
 			dialog.Filter = "SWRT Files(*.dat)|*.dat"
 			dialog.Multiselect = False
+			dialog.CheckFileExists = False
 			dialog.FileName = OutputTextBox.Text
 
 			If dialog.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
