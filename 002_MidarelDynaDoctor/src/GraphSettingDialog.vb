@@ -65,8 +65,12 @@ Public Class GraphSettingDialog
                 ' Cancel keeps the dialog open with its edits.
                 If ret = System.Windows.Forms.DialogResult.Cancel Then
                     e.Cancel = True
-                ElseIf ret = System.Windows.Forms.DialogResult.OK Then
+                ElseIf ret = System.Windows.Forms.DialogResult.Yes Then
+                    ' A failed Check keeps the dialog open with its edits.
+                    e.Cancel = True
                     Check()
+                    e.Cancel = False
+                    Execute()
                     DialogResult = System.Windows.Forms.DialogResult.OK
                 End If
             End If
@@ -273,11 +277,33 @@ Public Class GraphSettingDialog
     End Sub
 
     Private Sub lstSeries_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles SeriesListBox.DragDrop
-        If e.Data.GetDataPresent(GetType(List(Of IndicationItem))) Then
-            Dim obj As Object
-            obj = e.Data.GetData(GetType(List(Of IndicationItem)))
-            AppendSeries(DirectCast(obj, List(Of IndicationItem)))
-        End If
+        Try
+            If GraphComboBox.SelectedIndex < 0 Then
+                Return
+            End If
+            If e.Data.GetDataPresent(GetType(List(Of IndicationItem))) Then
+                Dim obj As Object
+                obj = e.Data.GetData(GetType(List(Of IndicationItem)))
+                Dim collection As New List(Of IndicationItem)
+                For Each indication As IndicationItem In DirectCast(obj, List(Of IndicationItem))
+                    If Not SeriesListBox.Items.Contains(indication) Then
+                        collection.Add(indication)
+                    End If
+                Next
+                If collection.Count = 0 Then
+                    Return
+                End If
+                If Not CanAppendCustomAxis() Then
+                    ShowCustomAxisLimit()
+                    Return
+                End If
+                AppendSeries(collection)
+            End If
+
+        Catch ex As Exception
+            ShowException(ex)
+
+        End Try
     End Sub
 
     Private Sub OKButton_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OKActionButton.Click
@@ -549,15 +575,15 @@ Public Class GraphSettingDialog
         For Each indication As IndicationItem In collection
             Dim col As Integer = 0
             Dim sectionName As String = Nothing
+            Dim indicationSection As String = FindSection(indication)
             For i As Integer = 0 To item.Series.Count - 1
                 ' Indexing with i - col offsets for entries already removed in this pass, so the
                 ' loop runs to the original count without skipping. Example: with Series [A, B, C]
                 ' and B matching, i=1 removes B and col becomes 1; i=2 then reads index 1, which
                 ' is now C.
                 Dim s As SeriesSetting = item.Series(i - col)
-                ' Matching is by No alone, so every setting with this No is removed, whatever its
-                ' Section.
-                If s.No = indication.No Then
+                ' Matching is by No and by the Section of the page that holds the indication.
+                If s.No = indication.No AndAlso s.Section = indicationSection Then
                     item.Series.Remove(s)
                     ' The indication goes back only to the tab page whose Section equals the last
                     ' removed setting's Section; it leaves SeriesListBox only when such a page
@@ -579,6 +605,18 @@ Public Class GraphSettingDialog
         Me.IsEdited = True
     End Sub
 
+
+    Private Function FindSection(ByVal indication As IndicationItem) As String
+        For Each p In SeriesTabControl.TabPages
+            Dim sp As UI.Forms.Control.SeriesPage = DirectCast(p, UI.Forms.Control.SeriesPage)
+            For Each candidate As IndicationItem In sp.IndicationEntity.Items
+                If candidate Is indication Then
+                    Return sp.IndicationEntity.Section
+                End If
+            Next
+        Next
+        Return Nothing
+    End Function
 
     Private Sub Check()
         For Each item In GraphSettingCollection.CurrentSetting.Items
