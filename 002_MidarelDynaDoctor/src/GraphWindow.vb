@@ -161,7 +161,7 @@ Public Class GraphWindow
                 _legendWindow.Dispose()
             End If
 
-            If Parameter.RecordSetting.OperatingMode <> OperatingMode.Record Then
+            If Parameter.RecordSetting.OperatingMode = OperatingMode.Analyze OrElse Me.RangeMode Then
                 Return
             End If
 
@@ -874,6 +874,7 @@ Public Class GraphWindow
             End If
 
             Dim document As New Printing.PrintDocument
+            document.PrinterSettings = dialog.PrinterSettings
 
             AddHandler document.PrintPage, AddressOf Me.PrintPage
             document.Print()
