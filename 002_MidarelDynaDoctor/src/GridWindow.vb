@@ -610,7 +610,7 @@ Partial Public Class GridWindow
     End Sub
 
     Private Sub DrawValue()
-        Static targetSheets As Sheets.GridSheets() = {_hydro1Sheets, _hydro2Sheets, _outdoorSheets, _tankSheets}
+        Dim targetSheets As Sheets.GridSheets() = {_hydro1Sheets, _hydro2Sheets, _outdoorSheets, _tankSheets}
         For Each Sheet As Sheets.GridSheets In targetSheets
             Call Sheet.SetValue()
         Next
