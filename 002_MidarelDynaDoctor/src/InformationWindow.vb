@@ -34,7 +34,7 @@ Public Class InformationWindow
     Private Sub CloseToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseToolStripButton.Click
         Me.Close()
     End Sub
-    Public Function Instance() As InformationWindow
+    Public Shared Function Instance() As InformationWindow
 
         ' A closed window is disposed, so a new one is created.
         If _instance Is Nothing OrElse _instance.IsDisposed Then
