@@ -614,7 +614,7 @@ Public Class MasterWindow
                                               Where unit.Use AndAlso unit.Type = EquipmentType.OutdoorUnit
                                               Select Parameter.EquipmentCollection.GetEquipment(unit.Type, unit.No)).FirstOrDefault()
         ' 表示メニューの文字列を設定
-        Me.ViewInformationToolStripMenuItem.Text = Me.MessageManager.GetMessage(If(equipment.Refrigerant = RefrigerantType.R410a, 602, 601))
+        Me.ViewInformationToolStripMenuItem.Text = Me.MessageManager.GetMessage(If(equipment IsNot Nothing AndAlso equipment.Refrigerant = RefrigerantType.R410a, 602, 601))
     End Sub
 
     ''' <summary>
