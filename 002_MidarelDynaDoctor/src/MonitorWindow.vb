@@ -23,8 +23,8 @@ Public Class MonitorWindow
     Private _drawingBuffer As Entity.Buffer.DrawingBuffer
 
     ''' <summary>
-    ''' Index into _settings. Written on the UI thread and read by the background worker on each
-    ''' tick.
+    ''' Index into _settings. Written and read on the UI thread: the background worker runs each
+    ''' tick's drawing there.
     ''' </summary>
     Private _selectedDisplayIndex As Integer = 0
     Private _canvas As Control
@@ -199,7 +199,7 @@ Public Class MonitorWindow
         Dim equipment As Entity.ConnectableEquipmentEntity = Parameter.EquipmentCollection.GetEquipment(EquipmentType.Gfk, systemUnitCollection.Item(0).No)
 
         ' 地知を読み込む
-        Dim tableFileName As String = String.Format("{0}\{1}", VALRIVIA.Framework.Util.AppUtils.GetAppPath(), equipment.Table)
+        Dim tableFileName As String = String.Format("{0}\{1}", VALRIVIA.Framework.Util.AppUtils.GetAppPath(), If(equipment IsNot Nothing, equipment.Table, String.Empty))
         If Not System.IO.File.Exists(tableFileName) Then
             ' Falls back to the application's "Table" setting when the unit's own table file is
             ' missing.
@@ -209,13 +209,13 @@ Public Class MonitorWindow
         Dim tableManager As Manager.TableSourceManager = New Manager.TableSourceManager()
         _analyzer.TableSource = tableManager.Read(tableFileName)
 
-        ' Kept as a Control so the worker thread can check InvokeRequired.
+        ' Kept as a Control so the worker thread can hand its drawing to the UI thread through it.
         _canvas = CanvasPictureBox
 
         _drawFont = New Drawing.Font("ＭＳ ゴシック", 9)
 
         ' 実時間表示設定情報を読み込む
-        Dim displayFileName As String = IIf((equipment IsNot Nothing), equipment.Display, VALRIVIA.Framework.Util.AppUtils.GetAppSetting("Display")).ToString()
+        Dim displayFileName As String = If((equipment IsNot Nothing), equipment.Display, VALRIVIA.Framework.Util.AppUtils.GetAppSetting("Display")).ToString()
         Dim displayManager As New Manager.DisplayManager()
         _settings.AddRange(displayManager.Read(String.Format("{0}\{1}", VALRIVIA.Framework.Util.AppUtils.GetAppPath(), displayFileName)))
 
@@ -266,6 +266,8 @@ Public Class MonitorWindow
                 ' Draws only when the buffer pool has data ready. Otherwise it just waits for the
                 ' next tick.
                 If Recorder.BufferPool.UsingReady Then
+                    ' Drawing runs on the UI thread, so it never overlaps a repaint or a layout change.
+                    Me._canvas.Invoke(New MethodInvoker(Sub()
 
                     ' Re-read every tick, so a layout change takes effect within one interval.
                     Dim setting As Entity.DisplaySetting = _settings.Item(_selectedDisplayIndex)
@@ -320,6 +322,7 @@ Public Class MonitorWindow
                     Else
                         Me._canvas.Refresh()
                     End If
+                    End Sub))
 
                 End If
             Loop Until ThreadStopWaiting
@@ -370,7 +373,7 @@ Public Class MonitorWindow
     Private Sub DrawHistoryData()
         ' 歴史データ表示中のみ処理
         If Not Recorder.ViewBuffer.Count = 0 Then
-            ' Same drawing as the worker, but run synchronously on the UI thread.
+            ' Same drawing as the worker, run synchronously on the UI thread.
             Dim setting As Entity.DisplaySetting = _settings.Item(_selectedDisplayIndex)
             ' 画面再現が必要なら表示の整理
             If _redraw Then
