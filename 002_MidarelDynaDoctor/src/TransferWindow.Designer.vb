@@ -135,7 +135,7 @@ Partial Class TransferWindow
         Me.SendButton.Name = "SendButton"
         Me.SendButton.Size = New System.Drawing.Size(80, 23)
         Me.SendButton.TabIndex = 6
-        Me.SendButton.Text = "送信(&C)"
+        Me.SendButton.Text = "送信(&S)"
         Me.SendButton.UseVisualStyleBackColor = True
         '
         'CancelActionButton
