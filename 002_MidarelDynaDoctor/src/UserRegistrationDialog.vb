@@ -52,10 +52,11 @@ Public NotInheritable Class UserRegistrationDialog : Inherits BaseWindow
 
         ' サイズ調整
         Dim beforeHeight As Integer = Me.Height
-        ' Must run after the font and height changes, which move the bottom box's Bottom.
-        Me.Height = Me.MessageBottomRichTextBox.Bottom + Me.Margin.Vertical
+        ' Must run after the font and height changes, which move the bottom box's Bottom. With
+        ' the bottom box hidden, the button panel below the top box is the last one shown.
+        Me.Height = If(Me.MessageBottomRichTextBox.TextLength <> 0, Me.MessageBottomRichTextBox.Bottom, Me.ButtonPanel.Bottom) + Me.Margin.Vertical
         ' Shifts Top by half the height change, e.g. 442 to 342 gives Top += 50.
-        Me.Top += Convert.ToInt32(Math.Abs(Me.Height - beforeHeight) / 2)
+        Me.Top += Convert.ToInt32((beforeHeight - Me.Height) / 2)
 
     End Sub
 End Class
