@@ -74,12 +74,12 @@ Namespace Common
         ''' </summary>
         ''' <param name="ex">例外オブジェクト。</param>
         Public Sub TraceAggregateException(ex As AggregateException)
-            If ex.InnerException IsNot Nothing Then
-                TraceWrite(ex.InnerException)
-            ElseIf ex.InnerExceptions IsNot Nothing Then
+            If ex.InnerExceptions IsNot Nothing AndAlso ex.InnerExceptions.Count > 0 Then
                 For Each sub_ex In ex.InnerExceptions
                     TraceWrite(sub_ex)
                 Next
+            ElseIf ex.InnerException IsNot Nothing Then
+                TraceWrite(ex.InnerException)
             End If
         End Sub
     End Module
