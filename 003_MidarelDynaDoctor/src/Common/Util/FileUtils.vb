@@ -81,7 +81,7 @@ Namespace Common.Util
                     If Not clauseOpen AndAlso Not String.IsNullOrEmpty(file) Then
                         buff.Add(file)
                         file = String.Empty
-                    Else
+                    ElseIf clauseOpen Then
                         ' Inside quotes a space is kept as part of the path.
                         file += s
                     End If
