@@ -71,12 +71,12 @@ Namespace Common.Util
             ' Counts bits in parallel: first in pairs, then nibbles, then bytes, and finally sums
             ' the four byte counts into the low byte. Each shift is masked, so negative input
             ' works. For example, &HFF gives 8 and -1 gives 32.
-            Dim count As Integer = value - ((value >> 1) And &H55555555)
+            Dim count As Long = (value And &HFFFFFFFFL) - (((value And &HFFFFFFFFL) >> 1) And &H55555555L)
             count = ((count >> 2) And &H33333333) + (count And &H33333333)
             count = ((count >> 4) + count) And &HF0F0F0F
             count += (count >> 8)
             count = ((count >> 16) + count) And &HFF
-            Return count
+            Return CInt(count)
         End Function
 
         ''' <summary>
