@@ -52,6 +52,7 @@ Namespace Controller
     Private _viewBuffer As ViewBuffer
     Private _writeStream As DataFileStream
     Private _projectFileManager As ProjectFileManager
+    Private ReadOnly _markLock As New Object
 
     ''' <summary>
     ''' Serialized as a "History" element holding HistoryEntity items. ProjectEntity below is
@@ -304,7 +305,7 @@ Namespace Controller
       End If
 
       _isStoped = True
-      WorkerThread.Join(-1)
+      If Threading.Thread.CurrentThread IsNot WorkerThread Then WorkerThread.Join(-1)
       _writeStream.Close()
 
       ' Conversion runs through ConvertController.BeginExecute, so Stop returns before the
@@ -326,12 +327,14 @@ Namespace Controller
       If Me.RecordCount = 0 OrElse Not Date.Equals(_lastMarkTime, BufferPool.MostRecently.Time) Then
         _lastMarkTime = BufferPool.MostRecently.Time
 
-        ProjectEntity.MarkCollection.Add(New MarkEntity(Me.RecordCount, _lastMarkTime))
+        SyncLock _markLock
+          ProjectEntity.MarkCollection.Add(New MarkEntity(Me.RecordCount, _lastMarkTime))
 
-        Dim _cfgPath As String = RecordEntity.FileName
-        ' "D:\rec\a.ddw" gives "D:\rec\a.ddw.cfg". The full file name is kept, extension included.
-        _cfgPath = String.Format("{0}\{1}.cfg", Path.GetDirectoryName(_cfgPath), Path.GetFileName(_cfgPath))
-        _projectFileManager.Write(_cfgPath, ProjectEntity)
+          Dim _cfgPath As String = RecordEntity.FileName
+          ' "D:\rec\a.ddw" gives "D:\rec\a.ddw.cfg". The full file name is kept, extension included.
+          _cfgPath = String.Format("{0}\{1}.cfg", Path.GetDirectoryName(_cfgPath), Path.GetFileName(_cfgPath))
+          _projectFileManager.Write(_cfgPath, ProjectEntity)
+        End SyncLock
       End If
     End Sub
     '转换为SWRT
@@ -515,21 +518,23 @@ Namespace Controller
 
       '如果某些Mark不在history中,则从列表中清除
       Dim _removedCount As Integer = 0
-      ' _removedCount shifts the index back by one for each entry already removed, so no mark is
-      ' skipped. A mark kept after this loop points at its position in the carried history.
-      For i = 0 To ProjectEntity.MarkCollection.Count - 1
-        Dim _mark As MarkEntity = ProjectEntity.MarkCollection(i - _removedCount)
-        Dim _index As Integer = _history.FindHistory(_mark.ReceivedTime)
-        If _index < 0 Then
-          ProjectEntity.MarkCollection.Remove(_mark)
-          _removedCount += 1
-        Else
-          _mark.No = _index
-        End If
-      Next
+      SyncLock _markLock
+        ' _removedCount shifts the index back by one for each entry already removed, so no mark is
+        ' skipped. A mark kept after this loop points at its position in the carried history.
+        For i = 0 To ProjectEntity.MarkCollection.Count - 1
+          Dim _mark As MarkEntity = ProjectEntity.MarkCollection(i - _removedCount)
+          Dim _index As Integer = _history.FindHistory(_mark.ReceivedTime)
+          If _index < 0 Then
+            ProjectEntity.MarkCollection.Remove(_mark)
+            _removedCount += 1
+          Else
+            _mark.No = _index
+          End If
+        Next
 
-      ' Marks are renumbered before the cfg is written, so the file matches the new data file.
-      UpdateProjectFile()
+        ' Marks are renumbered before the cfg is written, so the file matches the new data file.
+        UpdateProjectFile()
+      End SyncLock
 
       _lastUpdateTime = DateTime.Now
       _firstSaveTime = Nothing
