@@ -249,11 +249,11 @@ Namespace Entity.Buffer
                 passageTimeSpan = Me.GetPassageTimeSpan(position)
             End If
 
-            ' This places the elapsed hours, minutes, seconds and milliseconds on the first
-            ' frame's date. The example above gives that date at 00:01:30.250. Math.Abs makes the
-            ' parts of a negative span positive.
-            Return New DateTime(startTime.Year, startTime.Month, startTime.Day,
-                                Math.Abs(passageTimeSpan.Hours), Math.Abs(passageTimeSpan.Minutes), Math.Abs(passageTimeSpan.Seconds), Math.Abs(passageTimeSpan.Milliseconds))
+            ' This adds the elapsed time, days included, to the first frame's date. The example
+            ' above gives that date at 00:01:30.250. Math.Abs makes the parts of a negative span
+            ' positive.
+            Return New DateTime(startTime.Year, startTime.Month, startTime.Day).Add(
+                                New TimeSpan(Math.Abs(passageTimeSpan.Days), Math.Abs(passageTimeSpan.Hours), Math.Abs(passageTimeSpan.Minutes), Math.Abs(passageTimeSpan.Seconds), Math.Abs(passageTimeSpan.Milliseconds)))
 
         End Function
 
