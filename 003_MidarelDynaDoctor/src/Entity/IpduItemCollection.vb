@@ -16,12 +16,21 @@ Namespace Entity
         End Function
 
         ''' <summary>
-        ''' Two collections count as equal when their XOR hash codes match, so item order is
-        ''' ignored.
+        ''' Two collections count as equal when they hold equal items the same number of times, so
+        ''' item order is ignored.
         ''' </summary>
         Public Overloads Function Equals(other As IpduItemCollection) As Boolean Implements IEquatable(Of IpduItemCollection).Equals
             If other Is Nothing Then Return False
-            Return GetHashCode().Equals(other.GetHashCode())
+            Dim remaining As New List(Of IpduItem)
+            For Each otherItem As IpduItem In other
+                remaining.Add(otherItem)
+            Next
+            For Each item As IpduItem In Me
+                Dim index As Integer = remaining.IndexOf(item)
+                If index < 0 Then Return False
+                remaining.RemoveAt(index)
+            Next
+            Return remaining.Count = 0
         End Function
 
         ''' <summary>
