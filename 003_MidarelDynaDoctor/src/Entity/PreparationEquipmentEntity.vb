@@ -49,7 +49,8 @@ Namespace Entity
                 .Attribute = Me.Attribute,
                 .Layout = Me.Layout,
                 .ExpansionAttribute = Me.ExpansionAttribute,
-                .Condition = Me.Condition
+                .Condition = Me.Condition,
+                .ConnectableConditionLayouts = Me.ConnectableConditionLayouts?.ToList()
             }
         End Function
     End Class
