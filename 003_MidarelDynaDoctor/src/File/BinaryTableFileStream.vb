@@ -110,7 +110,6 @@ Namespace File
             ' 清除原有表
             collection.Clear()
 
-            Dim result As Integer
             Dim readCount As Integer = 0
             Dim count As Integer = 0
 
@@ -180,7 +179,7 @@ Namespace File
                 element.Data.AddRange(lastData)
             Next
 
-            Return result
+            Return readCount
         End Function
 
 #End Region
