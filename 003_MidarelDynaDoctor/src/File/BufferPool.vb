@@ -34,7 +34,7 @@ Namespace File
         ''' </summary>
         Public ReadOnly Property MostOld As FrameBuffer
             Get
-                Static result As FrameBuffer = Nothing
+                Dim result As FrameBuffer = Nothing
                 SyncLock Frame
                     If 0 < Frame.Count Then
                         result = Frame(0)
@@ -162,9 +162,11 @@ Namespace File
         ''' 周期毎にサンプリング間隔が異なるため、断続の時間を整列した値を作る
         ''' </summary>
         Public Sub Compaction()
-            Dim newCommand = CompactFrames(_frame)
-            _frame.Clear()
-            _frame.AddRange(newCommand)
+            SyncLock _frame
+                Dim newCommand = CompactFrames(_frame)
+                _frame.Clear()
+                _frame.AddRange(newCommand)
+            End SyncLock
         End Sub
 
         ''' <summary>
