@@ -27,9 +27,9 @@ Public Class Dd4FileHeader
         Dim byteRecordEnd() As Byte = System.BitConverter.GetBytes(Me._recordEnd)
         Dim byteRecordMax() As Byte = System.BitConverter.GetBytes(Me._recordMax)
         Dim byteInterval() As Byte = System.BitConverter.GetBytes(Me._interval)
-        ' PadLeft right-aligns and never truncates, so the comment stays within bytes 8 to 107
-        ' only when it has at most 100 characters. ASCII turns non-ASCII characters into "?".
-        Dim byteComment() As Byte = System.Text.Encoding.ASCII.GetBytes(Me._comment.PadLeft(100, " "c))
+        ' PadLeft right-aligns and Substring keeps the first 100 characters, so the comment stays
+        ' within bytes 8 to 107. ASCII turns non-ASCII characters into "?".
+        Dim byteComment() As Byte = System.Text.Encoding.ASCII.GetBytes(Me._comment.PadLeft(100, " "c).Substring(0, 100))
         Dim byteFileVersion() As Byte = System.BitConverter.GetBytes(Me._fileVersion)
         Dim byteReserve1() As Byte = System.BitConverter.GetBytes(Me._reserve1)
         ' Right-aligned in 4 bytes, so "R22" is written as " R22".
