@@ -394,6 +394,7 @@ Namespace File
             ' Skips the header block and index whole records, reads one record and merges its
             ' frames.
             Me.Seek(CLng(index * 8638), SeekMode.DataStart)
+            Me.TemporaryBuffer.Clear()
 
             Dim loadData As New BufferPool
             Me.Read(loadData, 0, 8638)
@@ -431,7 +432,7 @@ Namespace File
                         If bufferIndex >= (f.LowerCommand + 1) * 128 Then
                             Continue For
                         End If
-                        Do Until usingBuffer.Count > bufferIndex + 1
+                        Do Until usingBuffer.Count > bufferIndex
                             usingBuffer.Add(&H0)
                         Loop
                         usingBuffer(bufferIndex) = f.Value(j)
