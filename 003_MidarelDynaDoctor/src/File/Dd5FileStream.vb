@@ -449,8 +449,8 @@ Namespace File
       version = version.PadLeft(4, "0")
 
       'V1.31Aなら01 31になる
-      buffers.Add(Convert.ToByte((Integer.Parse(version.Substring(0, 2)) \ 220 + Integer.Parse(version.Substring(0, 2)) Mod (220 \ 22))))
-      buffers.Add(Convert.ToByte((Integer.Parse(version.Substring(2, 2)) \ 220 + Integer.Parse(version.Substring(2, 2)) Mod (220 \ 22))))
+      buffers.Add(Convert.ToByte(((Integer.Parse(version.Substring(0, 2)) \ 10) * 22 + Integer.Parse(version.Substring(0, 2)) Mod (220 \ 22))))
+      buffers.Add(Convert.ToByte(((Integer.Parse(version.Substring(2, 2)) \ 10) * 22 + Integer.Parse(version.Substring(2, 2)) Mod (220 \ 22))))
 
       '機種コード
       buffers.Add(Convert.ToByte(header.SystemType))
