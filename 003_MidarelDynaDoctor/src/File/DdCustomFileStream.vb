@@ -136,6 +136,7 @@ Namespace File
             '既に同じ秒のデータを読み込んでいたら
             'その秒数を返却する。
             Dim syncTime As DateTime = Nothing
+            Dim syncRawTime As DateTime = Nothing
             ' syncTime above starts as DateTime.MinValue on every call, so the 10 ms separation
             ' below compares rows within one call only: two consecutive rows at 10:00:00.20 become
             ' .20 and .21.
@@ -152,13 +153,15 @@ Namespace File
             'バッファプールから1行256byteのデータを読み込む
             While TemporaryBuffer.Count >= 256
                 '日付情報を解析する。
-                Dim serialTime As DateTime = ParseDateParallel()
+                Dim rawTime As DateTime = ParseDateParallel()
+                Dim serialTime As DateTime = rawTime
                 'もし同じ時刻だったら
-                If DateTime.Equals(serialTime, syncTime) Then
+                If DateTime.Equals(rawTime, syncRawTime) Then
                     '秒数を10ms進める
-                    serialTime = serialTime.AddMilliseconds(10.0)
+                    serialTime = syncTime.AddMilliseconds(10.0)
                 End If
                 '直前のデータの時刻を更新する。
+                syncRawTime = rawTime
                 syncTime = serialTime
                 'データを取得する。
                 Dim value As List(Of Byte)
@@ -335,9 +338,9 @@ Namespace File
         ''' <returns>ストリームに含まれるレコード数</returns>
         ''' <remarks></remarks>
         Public Overrides Function GetRecordCount() As Integer
-            ' Length / 256 is a floating division and Convert.ToInt32 rounds to nearest even, so a
-            ' trailing partial row can count: 640 bytes give 2 and 700 bytes give 3.
-            Return Convert.ToInt32(Me.Length / 256)
+            ' Length \ 256 is an integer division, so a trailing partial row is not counted:
+            ' 640 bytes give 2 and 700 bytes give 2.
+            Return Convert.ToInt32(Me.Length \ 256)
         End Function
 
         ''' <summary>
