@@ -369,8 +369,8 @@ Namespace File
             Dim result As Integer = 0
 
             If _header Is Nothing Then
-                Seek(0L, SeekMode.DataStart)
-                Read(_header)
+                Seek(0L, SeekMode.Begin)
+                Read(New Dd4FileHeader())
             End If
 
             ' When start is below end the count is RecordMax; otherwise it is RecordMax +
