@@ -123,10 +123,10 @@ Namespace File
 
           ' Splitting on raw bytes works for Shift-JIS, whose second bytes are never CR or LF. A
           ' CR LF pair yields an empty line, which is skipped below. A last line with no line
-          ' break is never processed.
+          ' break is processed at its final byte.
           If Not (Chr(buffers(i)) = ControlChars.Cr) And Not (Chr(buffers(i)) = ControlChars.Lf) Then
             lineBuffer.Add(buffers(i))
-            Continue For
+            If i < readingLength - 1 OrElse Me.Length > Me.Position Then Continue For
           End If
 
           Dim line = RemoveComment(Encoding.GetString(lineBuffer.ToArray))
