@@ -94,7 +94,7 @@ Namespace File
       bufferPool.Frame.Clear()
       Dim lastTime As DateTime = Nothing
       Dim buffer As Byte() = New Byte(count - 1) {}
-      Dim readLen As Integer = MyBase.Read(buffer, offset, count)
+      Dim readLen As Integer = MyBase.Read(buffer, 0, count)
       For index As Integer = 0 To readLen - 1
         TemporaryBuffer.Add(buffer(index))
       Next
