@@ -191,6 +191,13 @@ Namespace File
                 End If
             Loop
 
+            If lineBuffer.Count > 0 Then
+                Dim lastLine As String = Encoding.GetString(lineBuffer.ToArray()).TrimEnd(ControlChars.Cr)
+                If Not Regex.IsMatch(lastLine, pattern) Then
+                    dataLine.AppendLine(lastLine)
+                End If
+            End If
+
             ' 处理最后一个表格数据
             If Not String.IsNullOrEmpty(dataLine.ToString()) Then
                 Dim collect = New List(Of String)
@@ -208,6 +215,7 @@ Namespace File
                     resolution(3) = Convert.ToByte(address \ 256)
 
                     Dim newEntity = New TableEntity(resolution)
+                    newEntity.Name = tableName
                     newEntity.Type = tableType
 
                     newEntity.Data.AddRange(tableData)
@@ -257,6 +265,7 @@ Namespace File
             ' Example: Bit 8 and _count 5 give "T805_<05>", which the SWRT pattern in
             ' BinaryTableFileStream reads as slot 5.
             Write(Encoding.GetBytes(String.Format("T{0}{1:D2}_<{1:D2}>", entity.Bit, _count)))
+            Write(Encoding.GetBytes(vbCrLf))
             Dim line As String = String.Join(String.Empty, collection.ToArray())
 
             ' Only a trailing comma is removed; a line ending on a 16th item keeps its CRLF.
