@@ -55,12 +55,18 @@ Public Class ChartGraphics
 
     Public Sub CopySeries(ByVal source As Steema.TeeChart.Styles.Series, ByVal start As Integer, ByVal final As Integer)
         ' An existing series with the same title is reused and emptied. Otherwise a new one is
-        ' created only for FastLine sources.
+        ' created for FastLine, Bar and Area sources.
         Dim target As Steema.TeeChart.Styles.Series = _baseChart.Series.WithTitle(source.Title)
 
         If target Is Nothing Then
             If TypeOf source Is Steema.TeeChart.Styles.FastLine Then
                 target = New Steema.TeeChart.Styles.FastLine(_baseChart.Chart)
+                target.Title = source.Title
+            ElseIf TypeOf source Is Steema.TeeChart.Styles.Bar Then
+                target = New Steema.TeeChart.Styles.Bar(_baseChart.Chart)
+                target.Title = source.Title
+            ElseIf TypeOf source Is Steema.TeeChart.Styles.Area Then
+                target = New Steema.TeeChart.Styles.Area(_baseChart.Chart)
                 target.Title = source.Title
             End If
         Else
