@@ -213,6 +213,7 @@ Public Class DiagramGraphics
                 Dim textRounds As Rectangle = GetTextRounds(location, textSize, design.TextAlign)
 
                 DrawString(design.Key, textRounds, design.ForeColor, design.Text, design.TextAlign, drawFont)
+                If drawFont IsNot _canvas.Font Then drawFont.Dispose()
             Case Else
                 DrawFigure(design.Key, design.Rectangle, design)
         End Select
@@ -360,6 +361,7 @@ Public Class DiagramGraphics
 
         Dim textRounds As Rectangle = GetTextRounds(indication.Point, textSize, indication.TextAlign)
         DrawString(indication.Key, textRounds, indication.Color, value, indication.TextAlign, drawFont)
+        If drawFont IsNot _canvas.Font Then drawFont.Dispose()
     End Sub
 
     Private Sub DrawString(ByVal name As String, ByVal bounds As Rectangle, _
