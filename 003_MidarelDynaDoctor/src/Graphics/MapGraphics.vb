@@ -38,6 +38,7 @@ Public Class MapGraphics
 
     Public Sub New(ByVal canvas As PictureBox)
         _canvas = canvas
+        _foreColor = _canvas.ForeColor
 
         ' Text and images are drawn onto Image, which is layered over BackgroundImage.
         If _canvas.Image Is Nothing Then
@@ -75,12 +76,17 @@ Public Class MapGraphics
 
                 ' The bytes are read first so the file is closed before decoding.
                 Using ms As New IO.MemoryStream(IO.File.ReadAllBytes(path))
+                    Dim newImage As Image
+                    Using loaded As Image = Image.FromStream(ms)
+                        newImage = New Bitmap(loaded)
+                    End Using
+
                     '释放内存
                     If _canvas.BackgroundImage IsNot Nothing Then
                         _canvas.BackgroundImage.Dispose()
                     End If
 
-                    _canvas.BackgroundImage = Image.FromStream(ms)
+                    _canvas.BackgroundImage = newImage
 
                     ' Set only after a successful load, so a failed load is retried on the next
                     ' call. On InsufficientMemoryException the old background stays. A missing
@@ -98,7 +104,9 @@ Public Class MapGraphics
 
         Using ms As New IO.MemoryStream(IO.File.ReadAllBytes(path))
             ' Only the location of bounds is used, and the image is not scaled to it.
-            _graphics.DrawImage(New Bitmap(ms), bounds.X, bounds.Y)
+            Using bmp As New Bitmap(ms)
+                _graphics.DrawImage(bmp, bounds.X, bounds.Y)
+            End Using
         End Using
     End Sub
 
@@ -110,7 +118,7 @@ Public Class MapGraphics
     End Sub
 
     Private Sub DrawString(ByVal name As String, ByVal location As Point, ByVal htmlColor As String, ByVal value As String)
-        Dim textSize As Size = TextRenderer.MeasureText(value, _canvas.Font)
+        Dim textSize As Size = TextRenderer.MeasureText(value, _drawFont)
 
         Dim fc As Color = _foreColor
         If Not String.IsNullOrEmpty(htmlColor) Then
@@ -126,7 +134,9 @@ Public Class MapGraphics
         ' Repaints the background under the text rectangle to erase earlier text, so a background
         ' image must be loaded first.
         _graphics.DrawImage(_canvas.BackgroundImage, location.X, y, bounds, GraphicsUnit.Pixel)
-        _graphics.DrawString(value, _drawFont, New SolidBrush(fc), location.X, y)
+        Using brush As New SolidBrush(fc)
+            _graphics.DrawString(value, _drawFont, brush, location.X, y)
+        End Using
     End Sub
 
     ''' <summary>
