@@ -78,7 +78,9 @@ Namespace Graphics
         End Sub
 
         Public Sub DrawBackGround(ByVal color As Color)
-            _graphics.FillRectangle(New SolidBrush(color), New Rectangle(0, 0, _bitmap.Width, _bitmap.Height))
+            Using brush As New SolidBrush(color)
+                _graphics.FillRectangle(brush, New Rectangle(0, 0, _bitmap.Width, _bitmap.Height))
+            End Using
         End Sub
 
         ''' <summary>
@@ -117,8 +119,12 @@ Namespace Graphics
             textSize = _graphics.MeasureString(value, _drawFont, New PointF(0, 0), _stringFormat)
             ' Overwrites the cell area with BackColor first, so new text replaces the old instead
             ' of blending with it. Only the new text's width is cleared.
-            _graphics.FillRectangle(New SolidBrush(_backColor), left, top, textSize.Width, textSize.Height)
-            _graphics.DrawString(value, _drawFont, New SolidBrush(textColor), left, top, _stringFormat)
+            Using backBrush As New SolidBrush(_backColor)
+                _graphics.FillRectangle(backBrush, left, top, textSize.Width, textSize.Height)
+            End Using
+            Using textBrush As New SolidBrush(textColor)
+                _graphics.DrawString(value, _drawFont, textBrush, left, top, _stringFormat)
+            End Using
         End Sub
 
         ''' <summary>
