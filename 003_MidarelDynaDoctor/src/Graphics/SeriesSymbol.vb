@@ -32,7 +32,9 @@ Public Class SeriesSymbol
                 ' A horizontal line at mid height, inset by the margin. With 16x16 it runs from
                 ' x=2 to x=14 at y=8.
                 Dim y As Integer = CInt(height / 2)
-                gdi.DrawLine(New Pen(line.LinePen.Color, line.LinePen.Width), DefaultMargin, y, width - DefaultMargin, y)
+                Using linePen As New Pen(line.LinePen.Color, line.LinePen.Width)
+                    gdi.DrawLine(linePen, DefaultMargin, y, width - DefaultMargin, y)
+                End Using
 
                 Return result
             End If
@@ -41,8 +43,10 @@ Public Class SeriesSymbol
             If TypeOf series Is Area Then
                 Dim areaSeries As Area = CType(series, Area)
 
-                gdi.FillRectangle(New SolidBrush(areaSeries.AreaBrush.Color), DefaultMargin, DefaultMargin, _
-                                   width - DefaultMargin, height - DefaultMargin)
+                Using areaFill As New SolidBrush(areaSeries.AreaBrush.Color)
+                    gdi.FillRectangle(areaFill, DefaultMargin, DefaultMargin, _
+                                       width - DefaultMargin, height - DefaultMargin)
+                End Using
             End If
         End Using
 
