@@ -170,6 +170,7 @@ Namespace Manager
             If isOutput Then
                 ' The last frame is accumulated only when it is written.
                 Analyzer.DrawingBuffer.Accumulate(buffer(buffer.Length - 1), True)
+                Me.SetStatus()
                 Me.OutputField(writer, buffer(buffer.Length - 1), template)
             End If
             OnProgressChange(100)
@@ -210,32 +211,23 @@ Namespace Manager
         End Sub
 
         ''' <summary>
-        ''' Compares hour, minute and second field by field; the date part is ignored. StartTime
+        ''' Compares the time of day to the second; the date part is ignored. StartTime
         ''' later than EndTime takes the second branch, for a window that wraps past midnight.
         ''' </summary>
         Private Function CheckOutput(ByVal receivedTime As Date) As Boolean
             Dim result As Boolean = False
+            Dim startOfDay = New TimeSpan(StartTime.Hour, StartTime.Minute, StartTime.Second)
+            Dim endOfDay = New TimeSpan(EndTime.Hour, EndTime.Minute, EndTime.Second)
+            Dim receivedOfDay = New TimeSpan(receivedTime.Hour, receivedTime.Minute, receivedTime.Second)
             '時間帯
             If StartTime <= EndTime Then
-                If StartTime.Hour <= receivedTime.Hour _
-                    AndAlso StartTime.Minute <= receivedTime.Minute _
-                    AndAlso StartTime.Second <= receivedTime.Second _
-                    AndAlso receivedTime.Hour <= EndTime.Hour _
-                    AndAlso receivedTime.Minute <= EndTime.Minute _
-                    AndAlso receivedTime.Second <= EndTime.Second Then
+                If startOfDay <= receivedOfDay _
+                    AndAlso receivedOfDay <= endOfDay Then
                     result = True
                 End If
 
             Else
-                If StartTime.Hour < receivedTime.Hour OrElse StartTime.Minute < receivedTime.Minute OrElse StartTime.Second < receivedTime.Second Then
-                    If receivedTime.Hour >= EndTime.Hour AndAlso receivedTime.Minute >= EndTime.Minute Then
-                        result = receivedTime.Second >= EndTime.Second
-                    Else
-                        result = False
-                    End If
-                Else
-                    result = True
-                End If
+                result = (startOfDay <= receivedOfDay OrElse receivedOfDay <= endOfDay)
             End If
 
             Return result
