@@ -39,7 +39,7 @@ Namespace Manager
                 Next
                 ' The Body template receives the joined row as {0}.
                 writer.WriteLine(String.Format(body, String.Join(separator, result.ToArray())))
-                OnProgressChange(Convert.ToInt32((CDbl(count) / CDbl(buffer.Length - 1)) * 100))
+                OnProgressChange(If(buffer.Length > 1, Convert.ToInt32((CDbl(count) / CDbl(buffer.Length - 1)) * 100), 100))
             Next
         End Sub
 
