@@ -44,15 +44,18 @@ Namespace Manager
             End If
             ' The factory's stream must be a MasterFileStream; otherwise DirectCast throws
             ' InvalidCastException.
-            Dim master As MasterFileStream = DirectCast(myStream, MasterFileStream)
-            Dim tables As New List(Of TableEntity)
-            master.Read(tables)
-            For Each table As TableEntity In tables
-                ' Tables are keyed by their Type.
-                result.Items.Add(table.Type, table)
-            Next
-            myStream.Close()
-            myStream.Dispose()
+            Try
+                Dim master As MasterFileStream = DirectCast(myStream, MasterFileStream)
+                Dim tables As New List(Of TableEntity)
+                master.Read(tables)
+                For Each table As TableEntity In tables
+                    ' Tables are keyed by their Type.
+                    result.Items.Add(table.Type, table)
+                Next
+            Finally
+                myStream.Close()
+                myStream.Dispose()
+            End Try
             Return result
         End Function
     End Class
