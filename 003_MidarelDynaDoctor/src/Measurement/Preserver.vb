@@ -78,6 +78,10 @@ Namespace Measurement
 				Catch e As ThreadAbortException
 					Exit Do
 				Catch e As Exception
+					If Not IsRepeat Then
+						Exit Do
+					End If
+					Thread.Sleep(3000)
 				End Try
 			Loop
 		End Sub
