@@ -22,13 +22,15 @@ Namespace Measurement
 				If Me._synchronizingCollection.Count = 0 Then
 					Return
 				End If
-				For Each entity As SynchronizingEntity In Me._synchronizingCollection
-					Dim sync As ISynchronizeInvoke = entity.SynchronizingObject
-					Dim handler As OperationElapsedEventHandler = entity.EventHandler
-					If (sync IsNot Nothing) AndAlso (handler IsNot Nothing) Then
-						sync.BeginInvoke(handler, New Object() {Me, New OperationElapsedEventArgs(Me._stopwatch.Elapsed)})
-					End If
-				Next
+				SyncLock Me._synchronizingCollection
+					For Each entity As SynchronizingEntity In Me._synchronizingCollection
+						Dim sync As ISynchronizeInvoke = entity.SynchronizingObject
+						Dim handler As OperationElapsedEventHandler = entity.EventHandler
+						If (sync IsNot Nothing) AndAlso (handler IsNot Nothing) Then
+							sync.BeginInvoke(handler, New Object() {Me, New OperationElapsedEventArgs(Me._stopwatch.Elapsed)})
+						End If
+					Next
+				End SyncLock
 			Finally
 				Me._isStoped = False
 			End Try
@@ -61,7 +63,9 @@ Namespace Measurement
 			Me._stopwatch.Reset()
 		End Sub
 		Public Sub AddSynchronizeSetting(ByVal obj As ISynchronizeInvoke, ByVal handler As OperationElapsedEventHandler)
-			Me._synchronizingCollection.Add(New SynchronizingEntity(obj, handler))
+			SyncLock Me._synchronizingCollection
+				Me._synchronizingCollection.Add(New SynchronizingEntity(obj, handler))
+			End SyncLock
 		End Sub
 		''' <summary>
 		''' Removes every entry for obj. index offsets the position by the number of entries already
@@ -69,13 +73,15 @@ Namespace Measurement
 		''' </summary>
 		Public Sub RemoveSynchronizeSetting(ByVal obj As ISynchronizeInvoke)
 			Dim index As Integer = 0
-			For i As Integer = 0 To Me._synchronizingCollection.Count - 1
-				Dim entity As SynchronizingEntity = Me._synchronizingCollection(i - index)
-				If entity.SynchronizingObject Is obj Then
-					Me._synchronizingCollection.Remove(entity)
-					index += 1
-				End If
-			Next
+			SyncLock Me._synchronizingCollection
+				For i As Integer = 0 To Me._synchronizingCollection.Count - 1
+					Dim entity As SynchronizingEntity = Me._synchronizingCollection(i - index)
+					If entity.SynchronizingObject Is obj Then
+						Me._synchronizingCollection.Remove(entity)
+						index += 1
+					End If
+				Next
+			End SyncLock
 		End Sub
 	End Class
 	Public Class OperationElapsedEventArgs
