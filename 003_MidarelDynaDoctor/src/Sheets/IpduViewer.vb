@@ -93,10 +93,9 @@ Public Class IpduViewer
         BaseSheets.SetValue(Columns.CheckCode, rowIndex, item.Code)
 
         For columnIndex As Integer = 1 To BaseSheets.MaxColumns - 1
-            ' Column c shows bit c-1 of Element. Element 5 shows 1 in columns 1 and 3. From column
-            ' 32 on, 2^31 exceeds Int32 and Convert.ToInt32 throws OverflowException.
-            Dim b As Integer = Convert.ToInt32(System.Math.Pow(2, columnIndex - 1))
-            Dim isOn As Boolean = (item.Element And b) = b
+            ' Column c shows bit c-1 of Element. Element 5 shows 1 in columns 1 and 3. Element
+            ' holds 32 bits, so columns past 32 show 0.
+            Dim isOn As Boolean = columnIndex <= 32 AndAlso ((item.Element >> (columnIndex - 1)) And 1) = 1
             BaseSheets.SetValue(columnIndex, rowIndex, If(isOn, 1, 0))
         Next
 
