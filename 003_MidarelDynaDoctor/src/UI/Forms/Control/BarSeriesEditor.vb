@@ -20,7 +20,9 @@ Namespace UI.Forms.Control
                                   ByVal printBlackWhite As Boolean, _
                                   ByVal value As Object)
             ' The background is filled first, so the cell is cleared even when no bar is drawn.
-            g.FillRectangle(New Drawing.SolidBrush(backColor), rectangle)
+            Using backBrush As New Drawing.SolidBrush(backColor)
+                g.FillRectangle(backBrush, rectangle)
+            End Using
 
             If value IsNot Nothing Then
                 Dim dbv As Double = 0
@@ -35,12 +37,14 @@ Namespace UI.Forms.Control
                     Dim cellv As Single = Convert.ToSingle(dbv / ptp * rectangle.Width)
                     If cellv > 0.0F Then
                         ' Left and top padding shift where the bar starts. Right padding is taken
-                        ' off the scaled length, and bottom padding off the height.
+                        ' off the scaled length, and top and bottom padding off the height.
                         Dim rectBar As New System.Drawing.Rectangle(rectangle.X + Me.Padding.Left, _
                                                                     rectangle.Y + Me.Padding.Top, _
                                                                     Convert.ToInt32(cellv - Me.Padding.Right), _
-                                                                    rectangle.Height - Me.Padding.Bottom)
-                        g.FillRectangle(New Drawing.SolidBrush(Me.FillColor), rectBar)
+                                                                    rectangle.Height - Me.Padding.Top - Me.Padding.Bottom)
+                        Using barBrush As New Drawing.SolidBrush(Me.FillColor)
+                            g.FillRectangle(barBrush, rectBar)
+                        End Using
                     End If
                 End If
             End If
