@@ -29,7 +29,7 @@ Public Class NumericTextBox
         MyBase.New()
 
         ' IME状態を制御
-        Me.ImeMode = Windows.Forms.ImeMode.Disable
+        MyBase.ImeMode = Windows.Forms.ImeMode.Disable
 
     End Sub
     Protected Overrides Sub OnKeyPress(e As System.Windows.Forms.KeyPressEventArgs)
@@ -63,7 +63,8 @@ Public Class NumericTextBox
     <SecurityPermission(SecurityAction.LinkDemand, Flags:=SecurityPermissionFlag.UnmanagedCode)> _
     Protected Overrides Sub WndProc(ByRef m As Message)
         ' A paste goes through only when the clipboard text is all digits, with one leading minus
-        ' if EnableNegative. Otherwise the message is dropped and nothing is pasted. Non-text
+        ' if EnableNegative, and the resulting text has a minus only at the front. Otherwise the
+        ' message is dropped and nothing is pasted. Non-text
         ' clipboard data is passed on unchecked.
         If m.Msg = WM_PASTE Then
             Dim clip As IDataObject = Clipboard.GetDataObject()
@@ -71,6 +72,10 @@ Public Class NumericTextBox
                 Dim clipText = Convert.ToString(clip.GetData(DataFormats.Text))
                 Dim pattern = If(EnableNegative, "^[-]?[0-9]+$", "^[0-9]+$")
                 If Regex.IsMatch(clipText, pattern) = False Then
+                    Return
+                End If
+                Dim result = Me.Text.Remove(Me.SelectionStart, Me.SelectionLength).Insert(Me.SelectionStart, clipText)
+                If EnableNegative AndAlso result.LastIndexOf("-"c) > 0 Then
                     Return
                 End If
             End If
