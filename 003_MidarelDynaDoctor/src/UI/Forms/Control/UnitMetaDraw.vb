@@ -165,8 +165,8 @@ Namespace UI.Forms.Control
         ''' 描画中状態にします。
         ''' </summary>
         Public Sub BeginUpdate()
-            ' Each BeginUpdate must be paired with one EndUpdate. Any EndUpdate turns Redraw back
-            ' on, even while outer calls are still open.
+            ' Each BeginUpdate must be paired with one EndUpdate. Redraw comes back on only when
+            ' the outermost EndUpdate is reached.
             Redraw = False
             _busyCount += 1
         End Sub
@@ -175,8 +175,10 @@ Namespace UI.Forms.Control
         ''' 描画中状態を終了します。
         ''' </summary>
         Public Sub EndUpdate()
-            Redraw = True
             _busyCount -= 1
+            If _busyCount <= 0 Then
+                Redraw = True
+            End If
         End Sub
 
     End Class
