@@ -88,6 +88,7 @@ Namespace Sheets
                 For rowIndex As Integer = 0 To equipmentList.Count - 1
                     Dim equipmentEntity As PreparationEquipmentEntity = DirectCast(equipmentList(rowIndex), PreparationEquipmentEntity)
                     BaseSheets.SetText(Columns.Device, rowIndex, equipmentEntity.Name)
+                    BaseSheets.SetValue(Columns.Use, rowIndex, False)
                     BaseSheets.Rows(rowIndex).Tag = equipmentEntity
                     ' The checkbox can be ticked only for Normal
                     ' condition or when the Option condition is present.
