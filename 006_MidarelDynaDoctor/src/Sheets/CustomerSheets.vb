@@ -83,7 +83,8 @@ Namespace Sheets
                             For Each row As DataRowEntity In dateTable.Items
                                 ' Recursing lets preparation values include equipment lookups from
                                 ' the child table.
-                                list.Add(GetValue(table2, row, i).ToString())
+                                Dim value As Object = GetValue(table2, row, i)
+                                If value IsNot Nothing Then list.Add(value.ToString())
                             Next
                         Next
                         result = String.Join(" ", list.ToArray())
