@@ -59,16 +59,16 @@ Namespace Sheets
             Try
                 BaseSheets.BeginUpdate()
                 BaseSheets.MaxRows = HistoryCollection.Count
+                ' Newest update is shown first; rows are ordered by date, not by the displayed text.
+                ' Equal dates keep the collection's order.
+                Dim items = HistoryCollection.OrderByDescending(Function(entity) entity.Updated).ToList()
                 For i As Integer = 0 To BaseSheets.MaxRows - 1
-                    Dim item = HistoryCollection(i)
+                    Dim item = items(i)
                     BaseSheets.Rows(i).ValueBlock = {item.FileName, item.SystemType.ToString(), item.Created.ToLongDateString(), item.Updated.ToLongDateString()}
                     BaseSheets.Rows(i).Tag = item
                 Next
                 BaseSheets.AutofitColumnWidth()
                 BaseSheets.AutofitRowHeight()
-                ' Newest update is shown first.
-                Dim sortItem = New SortItem(Columns.Updated, False, SortOrder.Descending)
-                BaseSheets.Sort(New SortItem() {sortItem})
             Finally
                 BaseSheets.EndUpdate()
             End Try
