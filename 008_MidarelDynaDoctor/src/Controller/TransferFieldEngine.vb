@@ -9,6 +9,9 @@ Namespace Controller
     ''' </summary>
     Public Class TransferFieldEngine
         Public Shared Function Create(ByVal item As TransferTemplateItem, ByVal unitData As TransferUnit) As Byte
+            If unitData Is Nothing Then
+                Return 0
+            End If
             Select Case item.Type
                 Case "IndoorUnit"
                     Return CreateIndoorUnitField(item, unitData)
