@@ -96,7 +96,7 @@ Namespace Database
 		Public Function Insert(trn As VALRIVIA.Framework.Dao.SQLite.DbTransaction, entity As Table.Client) As Integer
 			Dim result As Integer = 0
 
-			Using command As VALRIVIA.Framework.Dao.SQLite.DbCommand = _baseAccess.CreateCommand()
+			Using command As VALRIVIA.Framework.Dao.SQLite.DbCommand = _baseAccess.CreateCommand(trn)
 				Dim builder As New System.Text.StringBuilder
 
 				builder.AppendLine("INSERT INTO")
