@@ -273,7 +273,7 @@ Namespace Database
 		End Function
 		''' <summary>削除</summary>
 		Private Function Delete(trn As VALRIVIA.Framework.Dao.SQLite.DbTransaction, no As Integer) As Integer
-			' Removes the report from the sixteen tables listed, passing trn to each step. The
+			' Removes the report from the seventeen tables listed, passing trn to each step. The
 			' result is the total of affected rows over all the steps, so one report can count for
 			' many rows.
 			Return 0 + DeleteReport(trn, no) +
@@ -281,6 +281,7 @@ Namespace Database
 					   DeleteOutdoorInformation(trn, no) +
 					   DeleteOutdoorModel(trn, no) +
 					   DeleteOutdoorResult(trn, no) +
+					   DeleteOutdoorCapacity(trn, no) +
 					   DeleteIndoorInformation(trn, no) +
 					   DeleteIndoorModel(trn, no) +
 					   DeleteIndoorResult(trn, no) +
@@ -314,6 +315,10 @@ Namespace Database
 		''' <summary>屋外機計算結果削除</summary>
 		Private Function DeleteOutdoorResult(trn As VALRIVIA.Framework.Dao.SQLite.DbTransaction, reportNo As Integer) As Integer
 			Return (New OutdoorResultAccess(_baseAccess)).Delete(trn, reportNo)
+		End Function
+		''' <summary>屋外機能力算出削除</summary>
+		Private Function DeleteOutdoorCapacity(trn As VALRIVIA.Framework.Dao.SQLite.DbTransaction, reportNo As Integer) As Integer
+			Return (New OutdoorCapacityAccess(_baseAccess)).Delete(trn, reportNo)
 		End Function
 		''' <summary>屋内機情報削除</summary>
 		Private Function DeleteIndoorInformation(trn As VALRIVIA.Framework.Dao.SQLite.DbTransaction, reportNo As Integer) As Integer
