@@ -71,9 +71,9 @@ Namespace Database
             Using cmd = _baseAccess.CreateCommand(trn)
                 Dim sql As New Text.StringBuilder()
                 sql.AppendLine("INSERT INTO")
-                sql.AppendLine("    OutdoorCapacity")
-                ' There is no column list, so the six values are assigned to the table's columns
-                ' by position. Their count must equal the table's column count.
+                sql.AppendLine("    OutdoorCapacity(ReportNo, CapacityNo, Kind, IndoorSelectionMode, AddtionalRefrigerantType, AddtionalRefrigerantPower)")
+                ' The column list names each target column, so the six values are assigned by name
+                ' and do not depend on the table's physical column order.
                 sql.AppendLine("VALUES(")
                 sql.AppendLine("    ?")
                 sql.AppendLine("  , ?")
