@@ -45,8 +45,8 @@ Namespace Database
       ' can switch to another database file.
       If Not _connection Is Nothing AndAlso (_connection.State And ConnectionState.Open) = ConnectionState.Open Then
         _connection.Close()
-        _connection.Dispose()
       End If
+      If Not _connection Is Nothing Then _connection.Dispose()
       _dataSource = New DataSource()
       _dataSource.ConnectionString = connectionString
       _dataSource.Password = "YOUR_DB_PASSWORD"
@@ -139,6 +139,7 @@ Namespace Database
       If Not Me.disposedValue Then
 
         Me.Close()
+        If Not _connection Is Nothing Then _connection.Dispose()
         _connection = Nothing
         _dataSource = Nothing
 
