@@ -102,10 +102,9 @@ Namespace Entity
         Return False
       End If
 
-      ' And evaluates both sides, so Me.Text must not be Nothing or Text.Equals throws. This holds
-      ' even when the Types differ.
+      ' AndAlso skips Text when the Types differ, and String.Equals accepts Nothing for Text.
       Return (Me.Type.Equals(other.Type) _
-              And Me.Text.Equals(other.Text))
+              AndAlso String.Equals(Me.Text, other.Text))
 
     End Function
 
