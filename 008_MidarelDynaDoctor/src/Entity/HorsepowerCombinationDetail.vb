@@ -29,10 +29,25 @@ Namespace Entity
         Return False
       End If
 
-      ' Equality is decided by the hash alone, so two different collections whose hashes collide
-      ' count as equal.
-      Return GetHashCode.Equals(other.GetHashCode())
+      ' Equality compares the items regardless of order, counting how often each one occurs.
+      For Each entity As HorsepowerCombinationDetailItem In Me
+        If CountOf(Me, entity) <> CountOf(other, entity) Then Return False
+      Next
 
+      For Each entity As HorsepowerCombinationDetailItem In other
+        If CountOf(Me, entity) <> CountOf(other, entity) Then Return False
+      Next
+
+      Return True
+
+    End Function
+
+    Private Shared Function CountOf(ByVal items As HorsepowerCombinationDetail, ByVal item As HorsepowerCombinationDetailItem) As Integer
+      Dim n As Integer = 0
+      For Each entity As HorsepowerCombinationDetailItem In items
+        If Object.Equals(entity, item) Then n += 1
+      Next
+      Return n
     End Function
 
     ''' <summary>ハッシュ値の取得</summary>
