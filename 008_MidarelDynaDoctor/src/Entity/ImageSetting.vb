@@ -32,7 +32,7 @@ Namespace Entity
 		''' <param name="other">現在の [ImageSetting] と比較する [ImageSetting] のインスタンス。</param>
 		''' <returns>指定された [ImageSetting] のインスタンスが現在の [ImageSetting] と等しい場合は true。それ以外の場合は false。</returns>
 		Public Overloads Function Equals(other As ImageSetting) As Boolean Implements IEquatable(Of ImageSetting).Equals
-			Return If(other Is Nothing, False, Me.Zoom.Equals(other.Zoom))
+			Return If(other Is Nothing, False, Me.Use = other.Use AndAlso Me.Zoom.Equals(other.Zoom))
 		End Function
 
 		''' <summary>[imageSetting] のインスタンスのハッシュ値を返します。</summary>
