@@ -53,7 +53,7 @@ Namespace Entity
                 ' equal only when they hold the same Image object, not merely identical pixels.
                 Return Me.DisplayType.Equals(other.DisplayType) And
                        Me.DataIndex.Equals(other.DataIndex) And
-                       Me.Image.Equals(other.Image)
+                       Object.Equals(Me.Image, other.Image)
             End If
         End Function
 
@@ -64,7 +64,7 @@ Namespace Entity
         Public Overrides Function GetHashCode() As Integer
             Return Me.DisplayType.GetHashCode() Xor
                    Me.DataIndex.GetHashCode() Xor
-                   Me.Image.GetHashCode()
+                   If(Me.Image Is Nothing, 0, Me.Image.GetHashCode())
         End Function
         ''' <summary>
         ''' ReferenceEquals is used for the Nothing check so this operator does not call itself
