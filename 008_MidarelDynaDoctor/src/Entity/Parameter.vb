@@ -544,11 +544,12 @@ Namespace Entity
                 Return False
             End If
 
-            ' TemperatureUnit is not part of equality. Two entries that differ only in
-            ' TemperatureUnit compare as equal, and GetHashCode leaves it out as well, so the two
+            ' TemperatureUnit is part of equality. Two entries that differ only in
+            ' TemperatureUnit compare as different, and GetHashCode includes it as well, so the two
             ' stay consistent.
             Return Window.Equals(other.Window) AndAlso
                 Contents.Equals(other.Contents) AndAlso
+                TemperatureUnit.Equals(other.TemperatureUnit) AndAlso
                 PressureUnit.Equals(other.PressureUnit) AndAlso
                 Minimum.Equals(other.Minimum) AndAlso
                 Maximum.Equals(other.Maximum) AndAlso
@@ -561,7 +562,7 @@ Namespace Entity
         ''' </summary>
         ''' <returns></returns>
         Public Overrides Function GetHashCode() As Integer
-            Return Window.GetHashCode Xor Contents.GetHashCode Xor PressureUnit.GetHashCode Xor
+            Return Window.GetHashCode Xor Contents.GetHashCode Xor TemperatureUnit.GetHashCode Xor PressureUnit.GetHashCode Xor
                 Minimum.GetHashCode Xor Maximum.GetHashCode Xor IsSelectable.GetHashCode Xor IsDefault.GetHashCode
         End Function
 
