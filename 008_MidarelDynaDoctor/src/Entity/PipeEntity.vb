@@ -63,7 +63,7 @@ Public Class PipeEntity
         ' Unlike ordering, equality requires all four properties to match, including the
         ' refrigerant unit.
         Return Size.Equals(other.Size) And
-               Standard.Equals(other.Standard) And
+               String.Equals(Standard, other.Standard) And
                Refrigerant.Equals(other.Refrigerant) And
                RefrigerantUnit.Equals(other.RefrigerantUnit)
     End Function
@@ -74,7 +74,7 @@ Public Class PipeEntity
         ' Combines the same four properties that Equals compares, so equal pipes give the same
         ' code.
         Return Size.GetHashCode() Xor
-               Standard.GetHashCode() Xor
+               If(Standard Is Nothing, 0, Standard.GetHashCode()) Xor
                Refrigerant.GetHashCode() Xor
                RefrigerantUnit.GetHashCode()
     End Function
