@@ -23,8 +23,20 @@ Public Class CheckItemCollection
         If other Is Nothing Then
             Return False
         End If
-        ' Two item collections count as equal when their combined hash codes match.
-        Return GetHashCode().Equals(other.GetHashCode())
+        ' Two item collections count as equal when they hold the same items, in any order.
+        Dim remaining As New List(Of CheckItemEntity)
+        For Each entity As CheckItemEntity In other
+            remaining.Add(entity)
+        Next
+        For Each entity As CheckItemEntity In Me
+            Dim current As CheckItemEntity = entity
+            Dim index As Integer = remaining.FindIndex(Function(x) Object.Equals(current, x))
+            If index < 0 Then
+                Return False
+            End If
+            remaining.RemoveAt(index)
+        Next
+        Return remaining.Count = 0
     End Function
 #End Region
 
