@@ -97,9 +97,17 @@ Public Class CheckItemEntity
             Return False
         End If
 
-        ' Equality is decided by the combined hash over all ten fields below, not by
-        ' field-by-field comparison.
-        Return GetHashCode().Equals(other.GetHashCode())
+        ' Equality is decided by field-by-field comparison over all ten fields.
+        Return String.Equals(_Type, other._Type) AndAlso
+               String.Equals(_Name, other._Name) AndAlso
+               _UnitNo = other._UnitNo AndAlso
+               _ItemNo = other._ItemNo AndAlso
+               _Index = other._Index AndAlso
+               Object.Equals(_SourcePosition, other._SourcePosition) AndAlso
+               Object.Equals(_DestinationPosition, other._DestinationPosition) AndAlso
+               _Visible = other._Visible AndAlso
+               Object.Equals(_Manufacture, other._Manufacture) AndAlso
+               Object.Equals(_Image, other._Image)
     End Function
 #End Region
 
