@@ -52,16 +52,14 @@ Namespace Entity.Report
 		''' <summary>この [ItemPosition] インスタンスが指定した [ItemPosition] インスタンスと等しいかどうかを判断します。</summary>
 		''' <param name="other">比較対象の [ItemPosition] インスタンス。</param>
 		Public Overloads Function Equals(other As ItemPosition) As Boolean Implements IEquatable(Of ItemPosition).Equals
-			Return If(other Is Nothing, False, GetHashCode().Equals(other.GetHashCode()))
+			Return If(other Is Nothing, False, String.Equals([Column], other.[Column]) AndAlso String.Equals([Row], other.[Row]))
 		End Function
 
 		''' <summary>この [ItemPosition] のハッシュ値を取得します。</summary>
 		''' <returns>この [ItemPosition] インスタンスのハッシュ値。 </returns>
 		Public Overrides Function GetHashCode() As Integer
-			' Both Column and Row must be set here. Calling GetHashCode with either at Nothing
-			' throws NullReferenceException, and the Equals overloads fail the same way because
-			' they call it.
-			Return [Column].GetHashCode() Xor [Row].GetHashCode()
+			' A name left at Nothing is hashed as an empty string.
+			Return If([Column], String.Empty).GetHashCode() Xor If([Row], String.Empty).GetHashCode()
 		End Function
 
 	End Class
@@ -104,13 +102,13 @@ Namespace Entity.Report
 		''' <summary>この [ManufactureSetting] インスタンスが指定した [ManufactureSetting] インスタンスと等しいかどうかを判断します。</summary>
 		''' <param name="other">比較対象の [ManufactureSetting] インスタンス。</param>
 		Public Overloads Function Equals(other As ManufactureSetting) As Boolean Implements IEquatable(Of ManufactureSetting).Equals
-			Return If(other Is Nothing, False, GetHashCode().Equals(other.GetHashCode()))
+			Return If(other Is Nothing, False, String.Equals(Key, other.Key) AndAlso Parameter.SequenceEqual(other.Parameter))
 		End Function
 
 		''' <summary>この [ManufactureSetting] のハッシュ値を取得します。</summary>
 		''' <returns>この [ManufactureSetting] インスタンスのハッシュ値。 </returns>
 		Public Overrides Function GetHashCode() As Integer
-			Return Key.GetHashCode() Xor Parameter.GetHashCode()
+			Return Key.GetHashCode() Xor Parameter.Count
 		End Function
 	End Class
 End Namespace
