@@ -20,15 +20,30 @@ Namespace Entity
 		''' <param name="other">比較する [RetrieveCollection]。</param>
 		''' <returns>同じとみなされる場合は true。その他の場合は false。</returns>
 		Public Overloads Function Equals(other As RetrieveCollection) As Boolean Implements IEquatable(Of RetrieveCollection).Equals
-			Return If(other Is Nothing, False, GetHashCode().Equals(other.GetHashCode()))
+			If other Is Nothing Then Return False
+			For Each item As RetrieveEntity In Me
+				If CountOf(Me, item) <> CountOf(other, item) Then Return False
+			Next
+			For Each item As RetrieveEntity In other
+				If CountOf(Me, item) <> CountOf(other, item) Then Return False
+			Next
+			Return True
+		End Function
+
+		Private Shared Function CountOf(items As RetrieveCollection, target As RetrieveEntity) As Integer
+			Dim n As Integer = 0
+			For Each item As RetrieveEntity In items
+				If Object.Equals(item, target) Then n += 1
+			Next
+			Return n
 		End Function
 
 		''' <summary>このインスタンスのハッシュ値を取得します。</summary>
 		''' <returns>このインスタンスのハッシュ値</returns>
 		Public Overrides Function GetHashCode() As Integer
 			' Starting from 0 means an empty collection hashes to 0. XOR gives the same result in
-			' any item order, so [a, b] and [b, a] hash alike, and Equals compares only this
-			' value.
+			' any item order, so [a, b] and [b, a] hash alike, and Equals likewise ignores item
+			' order.
 			Dim hash As Integer = 0
 
 			For Each item As RetrieveEntity In Me
@@ -106,14 +121,13 @@ Namespace Entity
 		''' <param name="other">比較する [RetrieveEntity]。</param>
 		''' <returns>等しい時に true。それ以外は false。</returns>
 		Public Overloads Function Equals(other As RetrieveEntity) As Boolean Implements IEquatable(Of RetrieveEntity).Equals
-			Return If(other Is Nothing, False, GetHashCode().Equals(other.GetHashCode()))
+			Return If(other Is Nothing, False, String.Equals(Section, other.Section) AndAlso No = other.No AndAlso [Column] = other.[Column] AndAlso Row = other.Row AndAlso Value.Equals(other.Value))
 		End Function
 
 		''' <summary>このインスタンスのハッシュ値を返します。</summary>
 		''' <returns>このインスタンスのハッシュ値</returns>
 		Public Overrides Function GetHashCode() As Integer
-			' Section must not be Nothing, or this throws NullReferenceException. Equals depends
-			' on this value, so it would throw as well.
+			' Section must not be Nothing, or this throws NullReferenceException.
 			Return Section.GetHashCode() Xor No.GetHashCode() Xor [Column].GetHashCode() Xor Row.GetHashCode() Xor Value.GetHashCode()
 		End Function
 
