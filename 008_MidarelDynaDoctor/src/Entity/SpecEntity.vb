@@ -37,8 +37,15 @@ Namespace Entity
 
         Public Overloads Function Equals(other As SpecCollection) As Boolean Implements IEquatable(Of SpecCollection).Equals
             If other Is Nothing Then Return False
-            ' Equality is decided by the combined hash alone, so element order does not matter.
-            Return Me.GetHashCode().Equals(other.GetHashCode())
+            ' Equality matches each spec with an equal one in the other collection, so element order does not matter.
+            Dim remaining As New List(Of SpecEntity)
+            For Each spec As SpecEntity In other
+                remaining.Add(spec)
+            Next
+            For Each spec As SpecEntity In Me
+                If Not remaining.Remove(spec) Then Return False
+            Next
+            Return remaining.Count = 0
         End Function
 
         Public Overrides Function GetHashCode() As Integer
@@ -126,18 +133,25 @@ Namespace Entity
         ''' <summary><see cref="http://msdn.microsoft.com/en-us/library/fk311d50(VS.80).aspx">MSDN: Implementing the Equals Method</see></summary>
         Public Overloads Function Equals(ByVal other As SpecEntity) As Boolean Implements IEquatable(Of SpecEntity).Equals
             If other Is Nothing Then Return False
-            ' List(Of T) does not override Equals, so Models match only when both specs share the
-            ' same list instance. Separator must not be Nothing. Coefficient takes no part in
-            ' equality.
-            Return Me.Models.Equals(other.Models) And Me.Separator.Equals(other.Separator) And _
+            ' Models match when both lists hold the same names in the same order. Separator may be
+            ' Nothing. Coefficient takes no part in equality.
+            Return Me.Models.SequenceEqual(other.Models) And String.Equals(Me.Separator, other.Separator) And _
                 Me.Refrigerant.Equals(other.Refrigerant) And Me.RefrigerantUnit.Equals(other.RefrigerantUnit)
         End Function
 
         Public Overrides Function GetHashCode() As Integer
-            ' Uses the same members as Equals, Models by list reference, so equal specs hash
+            ' Uses the same members as Equals, Models by their names, so equal specs hash
             ' alike.
-            Return Me.Models.GetHashCode() Xor Me.Separator.GetHashCode() Xor _
+            Return GetModelsHashCode() Xor If(Me.Separator Is Nothing, 0, Me.Separator.GetHashCode()) Xor _
                 Me.Refrigerant.GetHashCode() Xor Me.RefrigerantUnit.GetHashCode()
+        End Function
+
+        Private Function GetModelsHashCode() As Integer
+            Dim res As Integer = 0
+            For Each model As String In Me.Models
+                res = res Xor If(model Is Nothing, 0, model.GetHashCode())
+            Next
+            Return res
         End Function
 
         ''' <summary>==操作符</summary>
