@@ -94,12 +94,12 @@ Namespace Entity
             If Equals(other, Nothing) Then
                 Return False
             Else
-                Return Me.Sheet.Equals(other.Sheet) And Me.Column.Equals(other.Column) And Me.Row.Equals(other.Row) And Me.Name.Equals(other.Name) And Me.EnabledLink.Equals(other.EnabledLink)
+                Return Me.Sheet.Equals(other.Sheet) And Me.Column.Equals(other.Column) And Me.Row.Equals(other.Row) And String.Equals(Me.Name, other.Name) And Me.EnabledLink.Equals(other.EnabledLink)
             End If
         End Function
 
         Public Overrides Function GetHashCode() As Integer
-            Return Me.Sheet.GetHashCode Xor Me.Column.GetHashCode Xor Me.Row.GetHashCode Xor Me.Name.GetHashCode Xor Me.EnabledLink.GetHashCode
+            Return Me.Sheet.GetHashCode Xor Me.Column.GetHashCode Xor Me.Row.GetHashCode Xor If(Me.Name, String.Empty).GetHashCode Xor Me.EnabledLink.GetHashCode
         End Function
 
         Public Shared Operator =(x As StatusCellEntity, y As StatusCellEntity) As Boolean
