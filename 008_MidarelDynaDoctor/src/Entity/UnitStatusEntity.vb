@@ -57,9 +57,8 @@ Namespace Entity
         Private _indoorCount As Integer
         Public ReadOnly Property IndoorCount() As Integer
             Get
-                ' Counts the connected indoor units from the current snapshot, not the stored
-                ' reported count.
-                Return _connectedIndoors.Count
+                ' Returns the stored reported count, consistent with TotalCount.
+                Return _indoorCount
             End Get
         End Property
 
