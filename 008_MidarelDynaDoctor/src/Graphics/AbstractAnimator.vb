@@ -48,7 +48,7 @@ Public MustInherit Class AbstractAnimator
             Return _timer.Enabled
         End Get
         Set(ByVal value As Boolean)
-            If (_timer.Enabled <> value) Then
+            If (_restartable <> value OrElse _timer.Enabled <> value) Then
                 ' _restartable is set before the timer changes, so an Elapsed already running sees
                 ' the stop and does not restart.
                 _restartable = value
