@@ -90,12 +90,12 @@ Public Class FlexibleChartGraphics
 		targetAxis.Minimum = setting.Range.Minimum
 		targetAxis.Maximum = setting.Range.Maximum
 
-		' Step count is capped: by the range maximum for numeric labels, or by the label created
-		' for the last buffer index for times.
+		' Step count is capped when the cap is positive: by the range maximum for numeric labels,
+		' or by the label created for the last buffer index for times.
 		Dim bufferCount As Integer = If(setting.Label.IsDateTime, Integer.Parse(Me._creator.Create(Me._viewBuffer.Count - 1, 0, setting.Label.DateTimeStep)), setting.Range.Maximum)
 		Dim count As Integer = setting.Scale.Count
 		Dim interval As Integer = setting.Scale.Interval
-		If setting.Scale.Count >= bufferCount Then
+		If bufferCount > 0 AndAlso setting.Scale.Count >= bufferCount Then
 			count = bufferCount
 			' When capped, the step is recomputed and rounded down, for example 0..10 with a cap
 			' of 10 gives a step of 1.
