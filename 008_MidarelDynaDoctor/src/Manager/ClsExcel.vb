@@ -124,6 +124,7 @@ Namespace Manager
             ' The last remaining sheet is never deleted, because a workbook needs at least one.
             If _workbook.Worksheets.Count > 1 Then
                 DirectCast(_worksheet, SpreadsheetGear.ISheet).Delete()
+                _worksheet = _workbook.Worksheets(0)
             End If
         End Sub
 
@@ -133,7 +134,11 @@ Namespace Manager
             ' image is used inside the Using because GDI+ needs its stream while it is in use.
             Using ms As New MemoryStream(IO.File.ReadAllBytes(filePath))
                 bitmap = Image.FromStream(ms)
-                SetPicture(columnIndex, rowIndex, bitmap, zoom)
+                Try
+                    SetPicture(columnIndex, rowIndex, bitmap, zoom)
+                Finally
+                    bitmap.Dispose()
+                End Try
             End Using
         End Sub
 
