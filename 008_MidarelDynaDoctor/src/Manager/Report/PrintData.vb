@@ -212,7 +212,7 @@ Namespace Manager.Report
 		End Function
 
 		Private Function GetIceInformationData(item As Entity.Report.CheckItemEntity) As Object
-			Return GetPropertyValue(item.Name, _report.Indoor.Information)
+			Return GetPropertyValue(item.Name, _report.Ice.Information)
 		End Function
 		Private Function GetIceModelData(item As Entity.Report.CheckItemEntity) As Object
 			Dim model As Table.IceModel = _report.Ice.Models.GetEntity(item.UnitNo)
