@@ -22,9 +22,10 @@ Namespace Manager.Report
 			End If
 			Dim manager As IExcelManager = ExcelManagerFactory.Create()
 			manager.Load(filePath)
-			Dim printDocument As PrintDocument = manager.GetPrintDocument(sheetNames)
-			printDocument.PrinterSettings.PrinterName = printerName
-			printDocument.Print()
+			Using printDocument As PrintDocument = manager.GetPrintDocument(sheetNames)
+				printDocument.PrinterSettings.PrinterName = printerName
+				printDocument.Print()
+			End Using
 		End Sub
 	End Class
 End Namespace
