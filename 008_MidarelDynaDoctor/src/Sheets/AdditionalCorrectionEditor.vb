@@ -197,9 +197,12 @@ Public Class AdditionalCorrectionEditor
     End Sub
 
     Public Overrides Sub Save()
-        ' Save expects one checked row, because GetSelectedCapacity returns Nothing when no row is
-        ' checked.
+        ' GetSelectedCapacity returns Nothing when no row is checked, and then the entity and the
+        ' system unit are left as they are.
         Dim capacity As OutdoorCapacity = GetSelectedCapacity()
+        If capacity Is Nothing Then
+            Return
+        End If
         EditEntity.CapacityNo = capacity.No
         EditEntity.Kind = TargetGroupNo
 
