@@ -151,13 +151,16 @@ Namespace Sheets
                 Next
             Else
                 ' Only the first entries are overwritten, and models are appended when the
-                ' collection is shorter. Entries beyond the combination count keep their old
-                ' horsepower.
+                ' collection is shorter. Entries beyond the combination count have their
+                ' horsepower set to 0.
                 For s = 0 To refrigerant.CombinationDetail.Count - 1
                     If EditCollection.Count < s + 1 Then
                         EditCollection.Add(New Table.OutdoorModel())
                     End If
                     EditCollection(s).Horsepower = refrigerant.CombinationDetail(s).Power
+                Next
+                For s = refrigerant.CombinationDetail.Count To EditCollection.Count - 1
+                    EditCollection(s).Horsepower = 0
                 Next
             End If
         End Sub
