@@ -70,6 +70,8 @@ Namespace Sheets
 
         Private Sub SetUnitString()
             If Not String.IsNullOrEmpty(_capacityCodeFormat) Then
+                ' The values give column 0 of header row 1, the label of the horsepower row, where
+                ' IndoorCorrectiveAmountEditor puts the same capacity code caption.
                 BaseSheets.ColumnHeaders(ColumnHeaderRows.Rank, Columns.SubHeader).Caption = _
                    String.Format(_capacityCodeFormat, _unitInfo.Horsepower.Caption)
             End If
@@ -189,14 +191,14 @@ Namespace Sheets
         End Sub
 
         Public Overrides Sub Save()
-            If Not BaseSheets.Visible Then
-                Return
-            End If
-
             ' Every group's editor adds to the same collection, but only group 0 empties it first.
-            ' A hidden sheet returns before this point, so then nothing is cleared.
+            ' It does so even while its sheet is hidden.
             If TargetGroupNo = 0 Then
                 EditCollection.Clear()
+            End If
+
+            If Not BaseSheets.Visible Then
+                Return
             End If
 
 
