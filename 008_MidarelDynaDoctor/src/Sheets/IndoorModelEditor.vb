@@ -45,6 +45,7 @@ Namespace Sheets
                     BaseSheets.SetValue(Columns.InstallPlace, rowIndex, Nothing)
                     BaseSheets.SetValue(Columns.ModelName, rowIndex, Nothing)
                     BaseSheets.SetValue(Columns.SerialNo, rowIndex, Nothing)
+                    BaseSheets.Rows(rowIndex).Tag = Nothing
                 Next
             Finally
                 BaseSheets.EndUpdate()
