@@ -80,9 +80,9 @@ Public Class OutdoorCapacityCorrectionEditor
 
     Public Function GetSelectedCapacity() As Entity.OutdoorCapacity
         For row = 0 To BaseSheets.MaxRows - 1
-            ' Hidden rows are not skipped, and the first checked row wins. Returns Nothing when no
-            ' row is checked.
-            If Convert.ToBoolean(BaseSheets.GetValue(Columns.Use, row)) Then
+            ' Hidden rows are skipped, and the first checked visible row wins. Returns Nothing when no
+            ' visible row is checked.
+            If Not BaseSheets.Rows(row).Hidden AndAlso Convert.ToBoolean(BaseSheets.GetValue(Columns.Use, row)) Then
                 Dim capacity = TryCast(BaseSheets.Rows(row).Tag, Entity.OutdoorCapacity)
                 If capacity IsNot Nothing Then Return capacity
             End If
