@@ -35,10 +35,9 @@ Namespace Sheets
         End Sub
 
         Public Overrides Sub Save()
-            ' An empty pipe length cell becomes 0. Refrigerant is parsed from the displayed text,
-            ' so that text must be numeric.
+            ' An empty pipe length or refrigerant cell becomes 0.
             EditEntity.PipeLength = Convert.ToDouble(BaseSheets.GetValue(0, Rows.PipeLength))
-            EditEntity.AdditionalRefrigerant = Convert.ToDouble(BaseSheets.GetText(0, Rows.AdditionalRefrigerant))
+            EditEntity.AdditionalRefrigerant = Convert.ToDouble(BaseSheets.GetValue(0, Rows.AdditionalRefrigerant))
         End Sub
 
         Public Overrides Sub Clear()
