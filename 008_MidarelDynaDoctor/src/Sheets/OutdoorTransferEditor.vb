@@ -72,27 +72,29 @@ Public Class OutdoorTransferEditor
     ''' </summary>
     Public Sub SetData(ByVal units As IEnumerable(Of Entity.TransferUnit))
         BaseSheets.BeginUpdate()
+        Try
+            ' Only the first unit is restored. First throws on an empty sequence.
+            Dim firstUnit As Entity.TransferUnit = units.First()
 
-        ' Only the first unit is restored. First throws on an empty sequence.
-        Dim firstUnit As Entity.TransferUnit = units.First()
-
-        For Each unitItem In firstUnit.Items
-            ' Rows are matched by Tag against the item key. Keys with no row are skipped.
-            Dim row = Enumerable.Range(0, BaseSheets.MaxRows).
-                      Select(Function(i) BaseSheets.Rows(i)).
-                      FirstOrDefault(Function(r) Object.Equals(unitItem.Key, r.Tag))
-            If row Is Nothing Then
-                Continue For
-            End If
-            Call SetInputMode(0, row.Index, unitItem.UseManual)
-            BaseSheets.SetValue(0, row.Index, unitItem.UseManual)
-            ' Values(i - 1) goes back to column i, starting at column 1.
-            For i As Integer = 1 To unitItem.Values.Count
-                BaseSheets.SetValue(i, row.Index, unitItem.Values(i - 1))
+            For Each unitItem In firstUnit.Items
+                ' Rows are matched by Tag against the item key. Keys with no row are skipped.
+                Dim row = Enumerable.Range(0, BaseSheets.MaxRows).
+                          Select(Function(i) BaseSheets.Rows(i)).
+                          FirstOrDefault(Function(r) Object.Equals(unitItem.Key, r.Tag))
+                If row Is Nothing Then
+                    Continue For
+                End If
+                Call SetInputMode(0, row.Index, unitItem.UseManual)
+                BaseSheets.SetValue(0, row.Index, unitItem.UseManual)
+                ' Values(i - 1) goes back to column i, starting at column 1.
+                For i As Integer = 1 To unitItem.Values.Count
+                    BaseSheets.SetValue(i, row.Index, unitItem.Values(i - 1))
+                Next
             Next
-        Next
-        SynchronizeValue(0, StartItemRow)
-        BaseSheets.EndUpdate()
+            SynchronizeValue(0, StartItemRow)
+        Finally
+            BaseSheets.EndUpdate()
+        End Try
     End Sub
 
 #End Region
@@ -131,13 +133,13 @@ Public Class OutdoorTransferEditor
         For editorIndex As Integer = 1 To item.Editors.Count
             ' custom_margin shifts later editors past cells taken by a merged span.
             Dim cellIndex = editorIndex + custom_margin
-            Dim e = item.Editors(cellIndex - 1)
+            Dim e = item.Editors(editorIndex - 1)
             Dim editor = CreateGridEditor(e)
             BaseSheets(cellIndex, rowIndex).Editor = editor
             If e.ColsSpan > 1 Then
                 Dim rng = New Range(cellIndex, rowIndex, cellIndex + e.ColsSpan - 1, rowIndex)
                 BaseSheets.Merge(rng)
-                custom_margin += e.ColsSpan
+                custom_margin += e.ColsSpan - 1
             End If
 
             Dim horizontal = Me.GetAlignHorizontal(e)
@@ -148,7 +150,7 @@ Public Class OutdoorTransferEditor
         Next
 
         ' Columns after the last editor are grayed and made inactive, and GetRowData skips them.
-        Call Me.FillEmptyCell(item.Editors.Count + 1, BaseSheets.MaxColumns - 1, rowIndex)
+        Call Me.FillEmptyCell(item.Editors.Count + custom_margin + 1, BaseSheets.MaxColumns - 1, rowIndex)
 
         '行のキー設定
         BaseSheets.Rows(rowIndex).Tag = item.Key
