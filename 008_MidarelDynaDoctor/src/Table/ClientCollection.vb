@@ -1,3 +1,4 @@
+Imports System.Collections.Generic
 Imports VALRIVIA.Framework.Collections
 
 Namespace Table
@@ -57,7 +58,18 @@ Namespace Table
         Public Overloads Function Equals(other As ClientCollection) As Boolean Implements IEquatable(Of ClientCollection).Equals
             If other Is Nothing Then Return False
 
-            Return Me.GetHashCode.Equals(other.GetHashCode)
+            Dim remaining As New List(Of Client)
+            For Each entity As Client In other
+                remaining.Add(entity)
+            Next
+
+            For Each entity As Client In Me
+                Dim index As Integer = remaining.IndexOf(entity)
+                If index < 0 Then Return False
+                remaining.RemoveAt(index)
+            Next
+
+            Return remaining.Count = 0
         End Function
 
         ''' <summary>
