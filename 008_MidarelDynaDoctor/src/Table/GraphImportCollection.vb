@@ -1,3 +1,4 @@
+Imports System.Collections.Generic
 Imports VALRIVIA.Framework.Collections
 
 Namespace Table
@@ -39,7 +40,18 @@ Namespace Table
         Public Overloads Function Equals(other As GraphImportCollection) As Boolean Implements IEquatable(Of GraphImportCollection).Equals
             If other Is Nothing Then Return False
 
-            Return Me.GetHashCode.Equals(other.GetHashCode)
+            Dim remaining As New List(Of GraphImport)
+            For Each entity As GraphImport In other
+                remaining.Add(entity)
+            Next
+
+            For Each entity As GraphImport In Me
+                Dim index As Integer = remaining.FindIndex(Function(x) Object.Equals(entity, x))
+                If index < 0 Then Return False
+                remaining.RemoveAt(index)
+            Next
+
+            Return remaining.Count = 0
         End Function
 
         ''' <summary>
