@@ -1,3 +1,4 @@
+Imports System.Collections.Generic
 Imports VALRIVIA.Framework.Collections
 Imports Midarel.DynaDoctor.Table
 
@@ -60,8 +61,22 @@ Public Class IceModelCollection
         If other Is Nothing Then
             Return False
         End If
-        ' Compares the XOR of the item hashes, which does not depend on item order.
-        Return Me.GetHashCode().Equals(other.GetHashCode())
+        ' Compares the items without regard to order, matching each item once.
+        If Me.Count <> other.Count Then
+            Return False
+        End If
+        Dim rest As New List(Of IceModel)()
+        For Each item As IceModel In other
+            rest.Add(item)
+        Next
+        For Each item As IceModel In Me
+            Dim i As Int32 = rest.IndexOf(item)
+            If i < 0 Then
+                Return False
+            End If
+            rest.RemoveAt(i)
+        Next
+        Return True
     End Function
 
     Public Overrides Function GetHashCode() As Int32
