@@ -1,3 +1,4 @@
+Imports System.Collections.Generic
 Imports VALRIVIA.Framework.Collections
 
 Namespace Table
@@ -83,8 +84,17 @@ Namespace Table
 			If other Is Nothing Then
 				Return False
 			End If
-			' Equality rests only on the combined hash, so element order does not matter.
-			Return Me.GetHashCode.Equals(other.GetHashCode)
+			' Equality matches each element once against the other collection, so element order does not matter.
+			If Me.Count <> other.Count Then
+				Return False
+			End If
+			Dim remaining As New List(Of IceResult)(other)
+			For Each entity As IceResult In Me
+				If Not remaining.Remove(entity) Then
+					Return False
+				End If
+			Next
+			Return True
 		End Function
 
 		''' <summary>
