@@ -1,3 +1,4 @@
+Imports System.Collections.Generic
 Imports VALRIVIA.Framework.Collections
 
 Namespace Table
@@ -100,8 +101,17 @@ Namespace Table
 			If other Is Nothing Then
 				Return False
 			End If
-			' Equality rests only on the XOR hash below, so element order does not matter.
-			Return Me.GetHashCode.Equals(other.GetHashCode)
+			' Each element must be matched by an equal element of other, so element order does not matter.
+			If Me.Count <> other.Count Then
+				Return False
+			End If
+			Dim remaining As New List(Of IndoorModel)(other)
+			For Each entity As IndoorModel In Me
+				If Not remaining.Remove(entity) Then
+					Return False
+				End If
+			Next
+			Return True
 		End Function
 
 		''' <summary>
@@ -369,7 +379,16 @@ Namespace Table
 			If other Is Nothing Then
 				Return False
 			End If
-			Return Me.GetHashCode.Equals(other.GetHashCode)
+			If Me.Count <> other.Count Then
+				Return False
+			End If
+			Dim remaining As New List(Of IndoorResult)(other)
+			For Each entity As IndoorResult In Me
+				If Not remaining.Remove(entity) Then
+					Return False
+				End If
+			Next
+			Return True
 		End Function
 
 		''' <summary>
