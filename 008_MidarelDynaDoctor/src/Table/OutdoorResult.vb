@@ -98,8 +98,26 @@ Namespace Table
 			If other Is Nothing Then
 				Return False
 			End If
-			' Equality rests only on the XOR hash below, so element order does not matter.
-			Return Me.GetHashCode.Equals(other.GetHashCode)
+			' Element order does not matter; each element must occur equally often in both.
+			If Me.Count <> other.Count OrElse Not Me.GetHashCode.Equals(other.GetHashCode) Then
+				Return False
+			End If
+			For Each entity As OutdoorModel In Me
+				If CountOf(Me, entity) <> CountOf(other, entity) Then
+					Return False
+				End If
+			Next
+			Return True
+		End Function
+
+		Private Shared Function CountOf(ByVal collection As OutdoorModelCollection, ByVal model As OutdoorModel) As Integer
+			Dim found As Integer = 0
+			For Each entity As OutdoorModel In collection
+				If entity.Equals(model) Then
+					found += 1
+				End If
+			Next
+			Return found
 		End Function
 
 		''' <summary>
@@ -378,8 +396,26 @@ Namespace Table
 			If other Is Nothing Then
 				Return False
 			End If
-			' Equality rests only on the XOR hash below, so element order does not matter.
-			Return Me.GetHashCode.Equals(other.GetHashCode)
+			' Element order does not matter; each element must occur equally often in both.
+			If Me.Count <> other.Count OrElse Not Me.GetHashCode.Equals(other.GetHashCode) Then
+				Return False
+			End If
+			For Each entity As OutdoorResult In Me
+				If CountOf(Me, entity) <> CountOf(other, entity) Then
+					Return False
+				End If
+			Next
+			Return True
+		End Function
+
+		Private Shared Function CountOf(ByVal collection As OutdoorResultCollection, ByVal row As OutdoorResult) As Integer
+			Dim found As Integer = 0
+			For Each entity As OutdoorResult In collection
+				If entity.Equals(row) Then
+					found += 1
+				End If
+			Next
+			Return found
 		End Function
 
 		''' <summary>
