@@ -1,3 +1,4 @@
+Imports System.Collections.Generic
 Imports VALRIVIA.Framework.Collections
 
 Namespace Table
@@ -78,8 +79,16 @@ Namespace Table
 			If other Is Nothing Then
 				Return False
 			End If
-			' Equality rests only on the XOR hash below, so element order does not matter.
-			Return Me.GetHashCode.Equals(other.GetHashCode)
+			' Equality matches elements one for one, so element order does not matter.
+			Dim remaining As New List(Of PipeInformation)(other)
+			For Each information As PipeInformation In Me
+				Dim index As Integer = remaining.IndexOf(information)
+				If index < 0 Then
+					Return False
+				End If
+				remaining.RemoveAt(index)
+			Next
+			Return remaining.Count = 0
 		End Function
 
 		''' <summary>
