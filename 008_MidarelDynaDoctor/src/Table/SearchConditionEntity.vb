@@ -130,7 +130,8 @@ Namespace Table
                     builder.AppendLine("WHERE")
                     builder.AppendLine("    Project = '@ProjectName'")
                 End If
-                If _TestDate.Use Then
+                Dim useTestDate As Boolean = _TestDate.Use AndAlso (_TestDate.StartDate <> Nothing OrElse _TestDate.FinalDate <> Nothing)
+                If useTestDate Then
                     If Not _Project.Use Then
                         builder.AppendLine("WHERE")
                     Else
@@ -148,7 +149,7 @@ Namespace Table
                     End If
                 End If
                 If _Customer.Use Then
-                    If Not _Project.Use AndAlso Not _TestDate.Use Then
+                    If Not _Project.Use AndAlso Not useTestDate Then
                         builder.AppendLine("WHERE")
                     Else
                         builder.AppendLine(If(_Customer.Method = SearchMethods.And_, " AND", " OR"))
