@@ -72,29 +72,38 @@ Namespace UI.Forms.Control
 #End Region
         Public Overrides Sub Draw(g As Drawing.Graphics, rectangle As Rectangle, backColor As Color, foreColor As Color, font As Font, textEffect As TextEffect, alignHorizontal As AlignHorizontal, alignVertical As AlignVertical, enabled As Boolean, printBlackWhite As Boolean, value As Object)
 
-            g.FillRectangle(New SolidBrush(backColor), rectangle)
-            ' Tick i sits at rectangle.X + Width / DivideCount * i.
-            For i As Integer = 0 To DivideCount + 1
-                Dim cx As Single = CSng(rectangle.Width / DivideCount * i) + rectangle.X
-                ' Each tick is ScaleSize pixels tall and ends at y = rectangle.Height.
-                g.DrawLine(New Pen(foreColor), cx, rectangle.Height - ScaleSize, cx, rectangle.Height)
+            Using backBrush As New SolidBrush(backColor)
+                g.FillRectangle(backBrush, rectangle)
+            End Using
+            ' With no divisions there are no tick positions to draw.
+            If DivideCount = 0 Then
+                Return
+            End If
+            Using forePen As New Pen(foreColor), foreBrush As New SolidBrush(foreColor)
+                ' Tick i sits at rectangle.X + Width / DivideCount * i.
+                For i As Integer = 0 To DivideCount
+                    Dim cx As Single = CSng(rectangle.Width / DivideCount * i) + rectangle.X
+                    ' Each tick is ScaleSize pixels tall and ends at y = rectangle.Bottom.
+                    g.DrawLine(forePen, cx, rectangle.Bottom - ScaleSize, cx, rectangle.Bottom)
 
-                ' The first and last positions get a tick but no label.
-                If i > 0 AndAlso i < DivideCount Then
-                    Dim sformat As StringFormat = StringFormat.GenericTypographic
-                    ' GenericTypographic plus MeasureTrailingSpaces makes the measured width match
-                    ' the drawn text, so the centring below is exact.
-                    sformat.FormatFlags = sformat.FormatFlags Or StringFormatFlags.MeasureTrailingSpaces
-                    ' Example: 0 to 100 with DivideCount 4 labels the inner ticks 25, 50 and 75.
-                    Dim num As Single = Minimum + (Me.ScaleInterval * i)
-                    Dim sz As SizeF = g.MeasureString(CStr(num), font, New PointF(0, 0), sformat)
-                    Dim rec As New RectangleF
-                    ' Centres the label on the tick and places its bottom edge at the top of the
-                    ' tick.
-                    rec = New RectangleF(cx - sz.Width / 2, rectangle.Height - ScaleSize - sz.Height, sz.Width, sz.Height)
-                    g.DrawString(CStr(num), font, New SolidBrush(foreColor), rec, sformat)
-                End If
-            Next
+                    ' The first and last positions get a tick but no label.
+                    If i > 0 AndAlso i < DivideCount Then
+                        Using sformat As StringFormat = StringFormat.GenericTypographic
+                            ' GenericTypographic plus MeasureTrailingSpaces makes the measured width match
+                            ' the drawn text, so the centring below is exact.
+                            sformat.FormatFlags = sformat.FormatFlags Or StringFormatFlags.MeasureTrailingSpaces
+                            ' Example: 0 to 100 with DivideCount 4 labels the inner ticks 25, 50 and 75.
+                            Dim num As Single = Minimum + (Me.ScaleInterval * i)
+                            Dim sz As SizeF = g.MeasureString(CStr(num), font, New PointF(0, 0), sformat)
+                            Dim rec As New RectangleF
+                            ' Centres the label on the tick and places its bottom edge at the top of the
+                            ' tick.
+                            rec = New RectangleF(cx - sz.Width / 2, rectangle.Bottom - ScaleSize - sz.Height, sz.Width, sz.Height)
+                            g.DrawString(CStr(num), font, foreBrush, rec, sformat)
+                        End Using
+                    End If
+                Next
+            End Using
 
         End Sub
 
