@@ -72,10 +72,15 @@ Namespace UI.Forms.Control
                 Return _selectedStatus
             End Get
             Set(ByVal value As CommissioningStatus)
-                ' The PropertyChanged handlers are attached only to the instance made in the
-                ' constructor. An object assigned here does not refresh the mode, air speed or
-                ' temperature controls.
+                ' The PropertyChanged handler moves to the object assigned here, so later changes
+                ' to its fields refresh the mode, air speed and temperature controls.
+                If _selectedStatus IsNot Nothing Then
+                    RemoveHandler _selectedStatus.PropertyChanged, AddressOf Me.SelectedStateChanged
+                End If
                 _selectedStatus = value
+                If _selectedStatus IsNot Nothing Then
+                    AddHandler _selectedStatus.PropertyChanged, AddressOf Me.SelectedStateChanged
+                End If
             End Set
         End Property
 
