@@ -156,7 +156,12 @@ Namespace UI.Forms.Control
         ''' </summary>
         ''' <remarks></remarks>
         Private Sub ClearRangeControl()
+            Dim oldControls(Me.RadioFlowLayoutPanel.Controls.Count - 1) As System.Windows.Forms.Control
+            Me.RadioFlowLayoutPanel.Controls.CopyTo(oldControls, 0)
             Me.RadioFlowLayoutPanel.Controls.Clear()
+            For Each oldControl As System.Windows.Forms.Control In oldControls
+                oldControl.Dispose()
+            Next
         End Sub
 
         ''' <summary>
