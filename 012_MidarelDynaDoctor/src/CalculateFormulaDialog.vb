@@ -223,7 +223,7 @@ Public NotInheritable Class CalculateFormulaDialog
             '冷媒追加設置量の計算式　[C]
             AdditionalChargeAmountCPartLabel.Text = "[C].  " & Table3Name
             '冷媒追加設置量の計算式　[D]
-            AdditionalChargeAmountDPartLabel.Text = "[D].  " & Table4Name
+            AdditionalChargeAmountDPartLabel.Text = If(String.IsNullOrEmpty(Table4Name), String.Empty, "[D].  " & Table4Name)
 
             AdditionalChargeAmountDPartLabel.Visible = Not String.IsNullOrEmpty(Table4Name)
             If AdditionalChargeAmountDPartLabel.Visible Then
