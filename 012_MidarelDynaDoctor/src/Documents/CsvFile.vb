@@ -49,7 +49,7 @@ Namespace Documents
                     Dim imageLines = i.Select(Function(s) String.Format(eepromFormator, s))
                     ' Joins one entry's formatted values with the template separator, e.g. "0A",
                     ' "1B", "2C" with "," gives "0A,1B,2C"; an entry with no values gives "".
-                    Dim line = imageLines.Aggregate("", Function(acc, s) (If(acc = "", s, acc & t.Separator & s)))
+                    Dim line = String.Join(t.Separator, imageLines)
                     writer.Write(imageLine, line)
                 Next
             End Using
