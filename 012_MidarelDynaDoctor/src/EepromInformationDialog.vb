@@ -137,28 +137,39 @@ Partial Public Class EepromInformationDialog
                 ' previous value is restored after the progress dialog closes.
                 Parameter.SerialSetting.ReadQueueLimit = 0
 
-                Using progressDialog As New EepromProgressDialog With {
-                    .CollectMode = Global.Midarel.DynaDoctor.Controller.CollectMode.Eeprom,
-                    .FilePath = dialog.FileName,
-                    .Parameter = Parameter,
-                    .UartController = Controller,
-                    .Scrutineer = Scrutineer
-                }
-                    Dim progressResult = progressDialog.ShowDialog(Me)
+                Dim restored = False
+                Try
+                    Using progressDialog As New EepromProgressDialog With {
+                        .CollectMode = Global.Midarel.DynaDoctor.Controller.CollectMode.Eeprom,
+                        .FilePath = dialog.FileName,
+                        .Parameter = Parameter,
+                        .UartController = Controller,
+                        .Scrutineer = Scrutineer
+                    }
+                        Dim progressResult = progressDialog.ShowDialog(Me)
 
-                    ' レコーダーを再開する
-                    If currentRecordState = RecordState.Record Then
-                        Recorder.Start()
+                        ' レコーダーを再開する
+                        If currentRecordState = RecordState.Record Then
+                            Recorder.Start()
+                        End If
+
+                        Parameter.SerialSetting.ReadQueueLimit = readQueueLimit
+                        restored = True
+
+                        If progressResult = System.Windows.Forms.DialogResult.OK Then
+                            ' The progress dialog's FilePath is opened, not the path chosen in the
+                            ' save dialog.
+                            OpenFile(progressDialog.FilePath)
+                        End If
+                    End Using
+                Finally
+                    If Not restored Then
+                        If currentRecordState = RecordState.Record Then
+                            Recorder.Start()
+                        End If
+                        Parameter.SerialSetting.ReadQueueLimit = readQueueLimit
                     End If
-
-                    Parameter.SerialSetting.ReadQueueLimit = readQueueLimit
-
-                    If progressResult = System.Windows.Forms.DialogResult.OK Then
-                        ' The progress dialog's FilePath is opened, not the path chosen in the
-                        ' save dialog.
-                        OpenFile(progressDialog.FilePath)
-                    End If
-                End Using
+                End Try
             End Using
         Catch ex As Exception
             ShowException(ex)
