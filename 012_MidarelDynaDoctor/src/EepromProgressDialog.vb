@@ -20,6 +20,11 @@ Public Class EepromProgressDialog
     Dim _currentStatusMessage As String
 
     ''' <summary>
+    ''' 情報取得が完了・中断・異常終了したかどうか。
+    ''' </summary>
+    Dim _collectFinished As Boolean
+
+    ''' <summary>
     ''' 情報取得の操作モード。
     ''' </summary>
     <ComponentModel.Browsable(False)>
@@ -93,6 +98,16 @@ Public Class EepromProgressDialog
 
     End Sub
 
+    Private Sub EepromProgressDialog_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+
+        ' While collecting, closing behaves like the cancel button; the dialog closes on Aborted.
+        If Not _collectFinished AndAlso _eepromController IsNot Nothing Then
+            e.Cancel = True
+            _eepromController.Stop()
+        End If
+
+    End Sub
+
     Private Sub ProgressTimer_Tick(sender As Object, e As EventArgs) Handles ProgressTimer.Tick
 
         Try
@@ -161,6 +176,7 @@ Public Class EepromProgressDialog
                                                               ' Stopped before writing so the label stays fixed.
                                                               ' If Write throws, DialogResult is not set and the
                                                               ' dialog stays open.
+                                                              _collectFinished = True
                                                               ProgressTimer.Stop()
                                                               e.CollectData.Write(FilePath, Parameter)
                                                               DialogResult = DialogResult.OK
@@ -177,11 +193,13 @@ Public Class EepromProgressDialog
 
                                                                      Case ProcessState.Aborted
 
+                                                                         _collectFinished = True
                                                                          ProgressTimer.Stop()
                                                                          Me.DialogResult = DialogResult.Cancel
 
                                                                      Case ProcessState.Fault
 
+                                                                         _collectFinished = True
                                                                          ProgressTimer.Stop()
                                                                          ' The exception is shown before DialogResult closes
                                                                          ' the dialog.
