@@ -248,17 +248,17 @@ Public NotInheritable Class GraphCompareWindow
     Private Sub GraphCompareWindow_SelectedUnitChanged(sender As Object, e As EventArgs) Handles Me.SelectedUnitChanged
 
         Try
+            If InvokeRequired Then
+                Invoke(New EventHandler(AddressOf GraphCompareWindow_SelectedUnitChanged), sender, e)
+                Return
+            End If
             SetRangeControl()
             If Not Recorder.ViewBuffer.UsingReady Then Return
-            If InvokeRequired Then
-                Invoke(New MethodInvoker(AddressOf SetGridValue))
-            Else
-                Analyzer.PressureUnit = Parameter.PressureUnit
-                Analyzer.TemperatureUnit = Parameter.TemperatureUnit
-                Analyzer.CapacityUnit = Parameter.CapacityUnit
-                Analyzer.WeightUnit = Parameter.WeightUnit
-                SetGridValue()
-            End If
+            Analyzer.PressureUnit = Parameter.PressureUnit
+            Analyzer.TemperatureUnit = Parameter.TemperatureUnit
+            Analyzer.CapacityUnit = Parameter.CapacityUnit
+            Analyzer.WeightUnit = Parameter.WeightUnit
+            SetGridValue()
         Catch ex As Exception
             ShowException(ex)
         End Try
