@@ -145,7 +145,7 @@ Public NotInheritable Class GraphOutdoorItemDialog
             ' Only checkbox cells in column 0 on visible rows affect the selection.
             If Not e.Position.Column = 0 Then Return
             If sheet.Rows(e.Position.Row).Hidden Then Return
-            If TypeOf sheet.CellEditor IsNot CheckBoxEditor Then Return
+            If TypeOf sheet(e.Position.Column, e.Position.Row).Editor IsNot CheckBoxEditor Then Return
 
             If Convert.ToBoolean(sheet.GetValue(e.Position.Column, e.Position.Row)) Then
                 ' At most six items may be ticked across all four sheets; a seventh tick is undone
