@@ -143,8 +143,12 @@ Public NotInheritable Class GraphSearchDialog
             If Not Integer.TryParse(numStr, digit) Then
                 Return
             End If
+            ' Text below the minimum is left as typed, since further digits may follow.
+            If digit < Me.HistoryHScrollBar.Minimum Then
+                Return
+            End If
 
-            ' Typed text is clamped to the bar range and written back; e.g. "250" with range
+            ' Typed text is clamped to the bar maximum and written back; e.g. "250" with range
             ' 0..100 becomes "100", and the next TextChanged leaves it unchanged.
             Dim newNum As Integer = Midarel.DynaDoctor.Common.Util.NumberUtils.Saturate( _
                 Me.HistoryHScrollBar.Maximum, Me.HistoryHScrollBar.Minimum, Integer.Parse(Me.RecordNoTextBox.Text))
