@@ -525,7 +525,7 @@ Public NotInheritable Class GraphSettingDialog
             axis.Minimum = Me.GetLabelWrittenPosition(Me.HorizontalMinimumTextBox.Text, axis.DateTimeStep) _
                             .GetValueOrDefault(0)
             '最大単位
-            axis.Maximum = Me.GetLabelWrittenPosition(Me.HorizontalMaximumTextBox.Text, axis.DateTimeStep) _
+            axis.Maximum = Me.GetLastLabelWrittenPosition(Me.HorizontalMaximumTextBox.Text, axis.DateTimeStep) _
                             .GetValueOrDefault(Me.ViewBuffer.Count - 1)
             '分割数
             axis.DivideCount = Convert.ToInt32(Me.HorizontalDividedNumericUpDown.Value)
@@ -588,6 +588,24 @@ Public NotInheritable Class GraphSettingDialog
             result = If(before.HasValue, before, after)
         End If
 
+        Return result
+    End Function
+
+    ''' <summary>
+    ''' 単位文字列に一致する最後の位置を取得するメソッド
+    ''' </summary>
+    ''' <param name="targetLabel">検索文字列(文字列)</param>
+    ''' <param name="dateTimeStep">検索する単位</param>
+    ''' <returns>位置(Nullable(Of Integer))</returns>
+    ''' <remarks></remarks>
+    Private Function GetLastLabelWrittenPosition(ByVal targetLabel As String, _
+                                                 ByVal dateTimeStep As DateTimeSteps) As Integer?
+        Dim result As Integer? = Me.GetLabelWrittenPosition(targetLabel, dateTimeStep)
+        If (result.HasValue AndAlso Me._creator.Create(result.Value, 0, dateTimeStep) = targetLabel) Then
+            While (result.Value + 1 < _frame.Count AndAlso Me._creator.Create(result.Value + 1, 0, dateTimeStep) = targetLabel)
+                result = result.Value + 1
+            End While
+        End If
         Return result
     End Function
 
