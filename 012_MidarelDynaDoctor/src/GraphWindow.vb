@@ -964,6 +964,7 @@ Public NotInheritable Class GraphWindow : Inherits ChildWindow : Implements IRet
 
 	Private Sub StoreChartControl(chartControl As BaseChart, index As Integer)
 
+		chartControl.Name = "Chart" & index.ToString()
 		chartControl.ContextMenuStrip = ChartContextMenuStrip
 		chartControl.Dock = DockStyle.Fill
 
