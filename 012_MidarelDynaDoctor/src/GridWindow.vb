@@ -264,7 +264,9 @@ Public NotInheritable Class GridWindow
 
         Dim basicSheets As New List(Of VALRIVIA.Framework.UI.Forms.Control.BasicSheet)
 
-        Select Case GridTabControl.SelectedIndex
+        Select Case If(Parameter.IsIndoor, -1, GridTabControl.SelectedIndex)
+            Case -1
+                basicSheets.Add(IndoorSingleMainSheet)
             Case TabPageIndex.View1
                 basicSheets.Add(OutdoorMainSheet)
                 basicSheets.Add(OutdoorSub1Sheet)
@@ -288,8 +290,7 @@ Public NotInheritable Class GridWindow
             ' lands at its place within the window bitmap.
             p2.Offset(SystemInformation.HorizontalResizeBorderThickness, SystemInformation.HorizontalResizeBorderThickness + SystemInformation.CaptionHeight)
             Dim rec As New Rectangle(p2, sheet.Size)
-            ' Each sheet renders itself into its rectangle, covering only the sheets of the
-            ' selected tab.
+            ' Each sheet renders itself into its rectangle, covering only the sheets on view.
             sheet.DrawToBitmap(bitmap2, rec)
         Next
 
@@ -424,13 +425,14 @@ Public NotInheritable Class GridWindow
     End Sub
 
     Private Sub SetIndoorSheetAppearance()
-        ' Per-instance memory of the last indoor count. Rows are re-hidden only when the count
-        ' changes; a connection change that keeps the same count leaves row visibility as it was.
-        Static previous As Integer = -1
+        ' Per-instance memory of the last set of indoor connections. Rows are re-hidden only when
+        ' that set changes.
+        Static previous As String = Nothing
+        Dim current = String.Join(",", Enumerable.Range(0, _indoorMainSheets1.BaseSheets.MaxRows).Select(Function(n) UnitStatus.Indoors(n).Connect))
 
-        If previous = UnitStatus.IndoorCount Then Exit Sub
+        If previous = current Then Exit Sub
 
-        previous = UnitStatus.IndoorCount
+        previous = current
 
 
         Try
@@ -466,7 +468,7 @@ Public NotInheritable Class GridWindow
     Private Function GetEvenlyDividedWidth(ByVal outdoorCount As Integer) As Integer
         Dim headerWidth As Integer = 0
         For i = 0 To _outdoorMainSheets.BaseSheets.CornerHeaders.MaxColumns - 1
-            headerWidth += _outdoorMainSheets.BaseSheets.CornerHeaders(0, 0).Size.Width
+            headerWidth += _outdoorMainSheets.BaseSheets.CornerHeaders(i, 0).Size.Width
         Next
 
         Dim vspace As Integer = 5
