@@ -830,6 +830,7 @@ Partial Public Class MasterWindow
         Try
             Me.UnitCapacityClicked(Me.UnitCapacityKBtuToolStripMenuItem, PowerUnits.kBtu, GravityUnits.American)
         Catch ex As Exception
+            Me.ShowException(ex)
         End Try
     End Sub
     ''' <summary>
