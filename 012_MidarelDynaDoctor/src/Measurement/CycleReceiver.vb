@@ -28,9 +28,9 @@ Namespace Measurement
                 If Not Me._bufferPool.UsingReady Then Continue Do
                 fr = Me._bufferPool.MostRecently
 
-                ' A time equal to the last one returned means the frame was already handed out.
+                ' A time not later than the last one returned means the frame was already handed out or is stale.
                 ' The first call compares against the construction time.
-                If Me._lastReceivedTime.Equals(fr.Time) Then Continue Do
+                If fr.Time <= Me._lastReceivedTime Then Continue Do
                 If fr.LowerCommand <> commandNo Then Continue Do
 
                 Exit Do
