@@ -226,7 +226,10 @@ Public NotInheritable Class MonitorWindow
         ' Width in characters is the rightmost end of any format text, e.g. X=40 with a
         ' 20-character value gives 60, plus 2 for margin gives 62.
         Dim maxValue = _settings.Max(Function(s) s.Format.Max(Function(f) f.X + f.Value.Length))
-        Dim charSize = TextRenderer.MeasureText(Me.CreateGraphics, "X", _drawFont, New Size(0, 0), TextFormatFlags.NoPadding)
+        Dim charSize As Size
+        Using g = Me.CreateGraphics
+            charSize = TextRenderer.MeasureText(g, "X", _drawFont, New Size(0, 0), TextFormatFlags.NoPadding)
+        End Using
         Dim displayWidth = (maxValue + 2) * charSize.Width
         ' The window only grows to fit, and never shrinks.
         If Me.CanvasPictureBox.Width < displayWidth Then
@@ -344,7 +347,7 @@ Public NotInheritable Class MonitorWindow
         End If
         Me.HistoryHScrollBar.Minimum = 0
         ' N records give indexes 0 to N-1. A position outside that range resets to 0.
-        Me.HistoryHScrollBar.Maximum = Recorder.ViewBuffer.Count - 1
+        Me.HistoryHScrollBar.Maximum = Math.Max(Me.HistoryHScrollBar.Minimum, Recorder.ViewBuffer.Count - 1)
         If ScrollPosition < Me.HistoryHScrollBar.Minimum OrElse ScrollPosition > Me.HistoryHScrollBar.Maximum Then ScrollPosition = 0
     End Sub
 
