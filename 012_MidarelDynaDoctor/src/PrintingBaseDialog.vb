@@ -152,8 +152,8 @@ e As System.EventArgs) Handles PrinterSettingButton.Click
         'デフォルトのプリンタ設定を取得します 
         If Not PrinterSettings.InstalledPrinters.Count = 0 Then
             Dim PrintDocument1 As New PrintDocument()
-            ' The output is a single page. Collate is off, so uncollated copies are repeated page
-            ' by page in the derived dialog.
+            ' The output is a single page. Collate is off; the printer makes the copies from the
+            ' settings.
             PrintDocument1.PrinterSettings.MinimumPage = 1
             PrintDocument1.PrinterSettings.MaximumPage = 1
             PrintDocument1.PrinterSettings.Collate = False

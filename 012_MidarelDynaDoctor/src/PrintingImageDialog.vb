@@ -68,12 +68,9 @@ Public NotInheritable Class PrintingImageDialog
                     e.HasMorePages = False
                 End If
             Else
-                ' Uncollated: each page is repeated Copies times before moving on. Example:
-                ' Copies=3, ToPage=1 gives callbacks at CopiesCount 1, 2, 3, then printing stops.
-                If CopiesCount < e.PageSettings.PrinterSettings.Copies Then
-                    e.HasMorePages = True
-                    CopiesCount += 1
-                ElseIf PageCount < e.PageSettings.PrinterSettings.ToPage Then
+                ' Uncollated: the driver produces the copies from the settings, so only pages
+                ' are advanced here until ToPage is reached.
+                If PageCount < e.PageSettings.PrinterSettings.ToPage Then
                     e.HasMorePages = True
                     CopiesCount = 1
                     PageCount += 1
@@ -107,19 +104,20 @@ Public NotInheritable Class PrintingImageDialog
         PrinterSettings.ToPage = 1
 
         'プリントドキュメントの生成 
-        Dim pd As PrintDocument = New PrintDocument()
-        pd.DefaultPageSettings.Landscape = True
-        ' Margins are in hundredths of an inch, so 10 gives a tenth of an inch.
-        pd.DefaultPageSettings.Margins = New Margins(10, 10, 10, 10)
-        ' This is the settings object shared with the dialog, so PrintPage sees the chosen copies
-        ' and Collate.
-        pd.PrinterSettings = PrinterSettings
+        Using pd As PrintDocument = New PrintDocument()
+            pd.DefaultPageSettings.Landscape = True
+            ' Margins are in hundredths of an inch, so 10 gives a tenth of an inch.
+            pd.DefaultPageSettings.Margins = New Margins(10, 10, 10, 10)
+            ' This is the settings object shared with the dialog, so the printer gets the chosen copies
+            ' and PrintPage sees Collate.
+            pd.PrinterSettings = PrinterSettings
 
 
-        'イベント処理
-        AddHandler pd.PrintPage, AddressOf PrintPage
-        '印刷 
-        pd.Print()
+            'イベント処理
+            AddHandler pd.PrintPage, AddressOf PrintPage
+            '印刷 
+            pd.Print()
+        End Using
     End Sub
 
 #End Region
