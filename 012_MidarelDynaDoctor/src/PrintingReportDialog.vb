@@ -67,16 +67,18 @@ Partial Public Class PrintingReportDialog
     Protected Overrides Sub Execute()
 
         Cursor = Cursors.WaitCursor
+        Try
+            ' ファイルの作成.
+            Dim filePath As String = GetOutputPath()
+            ' The report file is written first because the printer is handed this same path.
+            Generate(filePath)
 
-        ' ファイルの作成.
-        Dim filePath As String = GetOutputPath()
-        ' The report file is written first because the printer is handed this same path.
-        Generate(filePath)
+            ' 印刷.
+            PrintSheet(PrinterSettings.PrinterName, filePath)
 
-        ' 印刷.
-        PrintSheet(PrinterSettings.PrinterName, filePath)
-
-        Cursor = Cursors.Default
+        Finally
+            Cursor = Cursors.Default
+        End Try
 
     End Sub
 
