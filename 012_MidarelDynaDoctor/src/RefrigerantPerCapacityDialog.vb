@@ -113,6 +113,7 @@ Public Class RefrigerantPerCapacityDialog
                 IndoorCapacityQuantitySheet.Visible = entity.SelectableRefrigerantPerCapacity
                 If Not entity.SelectableRefrigerantPerCapacity Then
                     _indoorEditor?.Clear()
+                    _indoorEditorGroup1?.Clear()
                 End If
             End If
         Catch ex As Exception
