@@ -305,7 +305,18 @@ Partial Public NotInheritable Class ReportProjectDialog
         ' BeginInvoke runs LoadFile on a thread-pool thread and returns at once. Because of
         ' this, every method LoadFile calls that touches controls has to marshal back to the
         ' UI thread itself.
-        d.BeginInvoke(Nothing, Nothing)
+        d.BeginInvoke(AddressOf EndLoadFile, d)
+    End Sub
+
+    ''' <summary>
+    ''' 別スレッドの読み込み結果を受け取り、失敗をUIスレッドで表示する
+    ''' </summary>
+    Private Sub EndLoadFile(ByVal result As IAsyncResult)
+        Try
+            CType(result.AsyncState, MethodInvoker).EndInvoke(result)
+        Catch ex As Exception
+            BeginInvoke(New MethodInvoker(Sub() ShowException(ex)))
+        End Try
     End Sub
 
     ''' <summary>
