@@ -277,6 +277,11 @@ Namespace Sheets
 		Private ReadOnly _cache As New Dictionary(Of Int32, IndicationCollection)
 
 		''' <summary>
+		''' UpdateRoundから内容を再表示中であることを表す値.
+		''' </summary>
+		Private _updatingRound As Boolean
+
+		''' <summary>
 		''' ターゲット行を示すタグ名を取得または設定します.
 		''' </summary>
 		Public Property TargetTag As String = ""
@@ -381,6 +386,7 @@ Namespace Sheets
 
 			Me._minimumRound = minimum
 			Me._maximumRound = maximum
+			_cache.Clear()
 
 			' The current round is passed through NumberUtils.Saturate with the new bounds.
 			' Contents reload only if the round changes.
@@ -422,18 +428,18 @@ Namespace Sheets
 		Public Sub SetItem(indicationCollection As IndicationCollection, pointer As Int32)
 
 			' インデックスを保持
-			If _indicationCollection Is Nothing Then
-				' Only the first collection is kept. UpdateRound always redraws from it, even if
-				' later calls pass a different one.
+			If Not _updatingRound Then
+				' The latest collection is kept, and UpdateRound redraws from it.
 				_indicationCollection = indicationCollection
+				_cache.Clear()
 			End If
 			If _pointer <> pointer Then
 				_pointer = pointer
 			End If
 
 			Dim value As IndicationCollection = Nothing
-			' Entries are keyed by DisplayRound alone and are never removed. On a hit, the
-			' indicationCollection argument is not read.
+			' Entries are keyed by DisplayRound and are cleared when SetItem is called from outside
+			' UpdateRound or the range changes. On a hit, the indicationCollection argument is not read.
 			If Not _cache.TryGetValue(DisplayRound, value) Then
 
 				' バインドする
@@ -507,7 +513,12 @@ Namespace Sheets
 				For column = 0 To BaseSheets.MaxColumns - 1
 					BaseSheets.Columns(column).Hidden = False
 				Next
-				SetItem(_indicationCollection, _pointer)
+				_updatingRound = True
+				Try
+					SetItem(_indicationCollection, _pointer)
+				Finally
+					_updatingRound = False
+				End Try
 				SetValue()
 			End If
 		End Sub
