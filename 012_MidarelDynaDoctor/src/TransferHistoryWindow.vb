@@ -131,9 +131,13 @@ Public Class TransferHistoryWindow
 
     Private Sub AddEventHandler()
         ' Owner must already be set here, or this line throws.
-        AddHandler Owner.FormClosed, Sub(s, e)
-                                         Me.Close()
-                                     End Sub
+        Dim ownerForm = Owner
+        Dim ownerClosed As FormClosedEventHandler = Sub(s, e)
+                                                        Me.Close()
+                                                    End Sub
+        AddHandler ownerForm.FormClosed, ownerClosed
+
+        AddHandler FormClosed, Sub(s, e) RemoveHandler ownerForm.FormClosed, ownerClosed
     End Sub
 #End Region
 
