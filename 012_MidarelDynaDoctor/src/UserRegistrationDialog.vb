@@ -61,9 +61,9 @@ Partial Public NotInheritable Class UserRegistrationDialog
         ' Must follow the UpdateHeight calls, since the bottom edge depends on the resized text
         ' boxes.
         Height = MessageBottomRichTextBox.Bottom + Margin.Vertical
-        ' Moves Top down by half the height change. Shrinking from 442 to 402 moves Top down 20,
-        ' so the centre stays put.
-        Top = CInt(Top + Math.Abs(Height - existingHeight) / 2)
+        ' Moves Top by half the height change, down when shrinking and up when growing. Shrinking
+        ' from 442 to 402 moves Top down 20, so the centre stays put.
+        Top = CInt(Top + (existingHeight - Height) / 2)
     End Sub
 
 End Class
