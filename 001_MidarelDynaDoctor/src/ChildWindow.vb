@@ -24,6 +24,7 @@ Public Class ChildWindow
     Private _threadDraw As Thread
 
     Private _threadStopWaiting As Boolean
+    Private _checkTimer As System.Timers.Timer
 
 #End Region
 
@@ -74,6 +75,8 @@ Public Class ChildWindow
             e.Cancel = True
             ' Subclass worker loops can read this through ThreadStopWaiting and finish early.
             _threadStopWaiting = True
+            ' One check timer serves every repeated close while the thread is still running.
+            If _checkTimer IsNot Nothing Then Return
 
             ' SynchronizingObject runs Elapsed on the UI thread so Close is allowed there. With
             ' AutoReset off and a manual restart, the thread is checked once a second until it
@@ -84,6 +87,8 @@ Public Class ChildWindow
 
             AddHandler checkTimer.Elapsed, Sub(s1, e1)
                                                If _threadDraw Is Nothing OrElse _threadDraw.IsAlive = False Then
+                                                   _checkTimer = Nothing
+                                                   checkTimer.Dispose()
                                                    ' Close enters FormClosing again. Join(0) is now
                                                    ' True, so the close goes ahead.
                                                    Me.Close()
@@ -91,11 +96,14 @@ Public Class ChildWindow
                                                End If
 
                                                If _threadDraw.Join(0) Then
+                                                   _checkTimer = Nothing
+                                                   checkTimer.Dispose()
                                                    Me.Close()
                                                    Return
                                                End If
                                                checkTimer.Start()
                                            End Sub
+            _checkTimer = checkTimer
             checkTimer.Start()
         End If
     End Sub
