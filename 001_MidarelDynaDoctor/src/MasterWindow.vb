@@ -171,7 +171,7 @@ Public Class MasterWindow
                 Execute()
                 If Parameter.SystemUnitEntity IsNot Nothing Then
                     Dim equipment As AbstractEquipment = Parameter.EquipmentCollection.GetEquipment(Parameter.SystemUnitEntity.Type, Parameter.SystemUnitEntity.No)
-                    Me.Text = String.Format(String.Format("{0} [{1}]", Me.Text, equipment.Name))
+                    Me.Text = String.Format("{0} [{1}]", Me.Text, equipment.Name)
                 End If
             End If
             ChangeControlVisible()
