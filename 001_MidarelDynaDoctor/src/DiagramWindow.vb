@@ -70,8 +70,8 @@ Public Class DiagramWindow
 
     Protected Sub Elapsed(ByVal sender As Object, ByVal e As OperationElapsedEventArgs)
         Try
-            ' Hours is the 0–23 component, so a span of 26:05:09 displays as 02:05:09.
-            Me.ElapsedTimeLabel.Text = String.Format("{0:D2}:{1:D2}:{2:D2}", e.Elapsed.Hours, e.Elapsed.Minutes, e.Elapsed.Seconds)
+            ' Total hours are shown, so a span of 26:05:09 displays as 26:05:09.
+            Me.ElapsedTimeLabel.Text = String.Format("{0:D2}:{1:D2}:{2:D2}", CInt(Math.Floor(e.Elapsed.TotalHours)), e.Elapsed.Minutes, e.Elapsed.Seconds)
         Catch ex As Exception
             ShowException(ex)
         End Try
