@@ -94,9 +94,8 @@ Public Class GridWindow
     'フォーム経過時間表示通知イベントハンドラ
     Protected Sub Elapsed(ByVal sender As Object, ByVal e As OperationElapsedEventArgs)
         Try
-            ' Only the hour component is shown, so days are dropped: 1 day 2:03:04 shows as
-            ' "02:03:04".
-            ElapsedTimeLabel.Text = String.Format("{0:D2}:{1:D2}:{2:D2}", e.Elapsed.Hours, _
+            ' Total hours are shown, so 1 day 2:03:04 shows as "26:03:04".
+            ElapsedTimeLabel.Text = String.Format("{0:D2}:{1:D2}:{2:D2}", CInt(Math.Floor(e.Elapsed.TotalHours)), _
                                                                           e.Elapsed.Minutes, _
                                                                           e.Elapsed.Seconds)
         Catch ex As Exception
