@@ -329,9 +329,9 @@ Public Class CombineDialog
 
     Private Sub FileListView_DragDrop(sender As Object, e As System.Windows.Forms.DragEventArgs) Handles FileListView.DragDrop
         Try
-            ' The drag data is used only to check its type. RemoveFile works on the current
-            ' selection in CombineListView.
-            If e.Data.GetDataPresent(GetType(ListView.SelectedListViewItemCollection)) Then
+            ' The drag data is used only to check its type and that it is not this list's own
+            ' selection. RemoveFile works on the current selection in CombineListView.
+            If e.Data.GetDataPresent(GetType(ListView.SelectedListViewItemCollection)) AndAlso e.Data.GetData(GetType(ListView.SelectedListViewItemCollection)) IsNot Me.FileListView.SelectedItems Then
                 Me.RemoveFile()
             End If
         Catch ex As Exception
@@ -398,9 +398,9 @@ Public Class CombineDialog
 
     Private Sub CombineListView_DragDrop(sender As Object, e As System.Windows.Forms.DragEventArgs) Handles CombineListView.DragDrop
         Try
-            ' As with FileListView, the payload is not read. AppendFile moves the current
-            ' FileListView selection.
-            If e.Data.GetDataPresent(GetType(ListView.SelectedListViewItemCollection)) Then
+            ' As with FileListView, the payload is only compared with this list's own selection.
+            ' AppendFile moves the current FileListView selection.
+            If e.Data.GetDataPresent(GetType(ListView.SelectedListViewItemCollection)) AndAlso e.Data.GetData(GetType(ListView.SelectedListViewItemCollection)) IsNot Me.CombineListView.SelectedItems Then
                 Me.AppendFile()
             End If
         Catch ex As Exception
@@ -435,7 +435,8 @@ Public Class CombineDialog
             Dim y As Integer = CInt(Me._mouseDownPoint.Y - SystemInformation.DragSize.Height / 2)
             Dim dragBox As New Rectangle(x, y, SystemInformation.DragSize.Width, SystemInformation.DragSize.Height)
             If Not dragBox.Contains(e.X, e.Y) Then
-                Me.CombineListView.DoDragDrop(Me.FileListView.SelectedItems, DragDropEffects.Move)
+                Me.CombineListView.DoDragDrop(Me.CombineListView.SelectedItems, DragDropEffects.Move)
+                Me._mouseDownPoint = Point.Empty
             End If
         Catch ex As Exception
             Me.ShowException(ex)
