@@ -322,7 +322,7 @@ Public Class CompressDialog
 
     Private Sub CompressListView_DragDrop(sender As Object, e As DragEventArgs) Handles CompressListView.DragDrop
         Try
-            If e.Data.GetDataPresent(GetType(ListView.SelectedListViewItemCollection)) Then
+            If e.Data.GetDataPresent(GetType(ListView.SelectedListViewItemCollection)) AndAlso e.Data.GetData(GetType(ListView.SelectedListViewItemCollection)) IsNot CompressListView.SelectedItems Then
                 AppendFile()
             End If
         Catch ex As Exception
