@@ -67,5 +67,33 @@ Namespace Program
             End Try
         End Sub
 
+        <Fact>
+        Public Sub WizardReportsARequestThatCannotBeSavedAndStaysOpen()
+            RunInProgram(AddressOf SaveIntoMissingFolder)
+        End Sub
+
+        Private Shared Sub SaveIntoMissingFolder()
+            Dim request As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName(), "request.xml")
+            ReadParameter()
+            Answers("UserRegistrationDialog") = Sub(f) f.DialogResult = DialogResult.OK
+            Using dialog As New ActivationDialog
+                dialog.Show()
+                Find(Of Button)(dialog, "WizardSelectNextButton").PerformClick()
+                Find(Of Control)(dialog, "CountryTextBox").Text = "Germany"
+                Find(Of Control)(dialog, "SalesTextBox").Text = "Acme Service"
+                Find(Of Control)(dialog, "FirstNameTextBox").Text = "Anna"
+                Find(Of Control)(dialog, "LastNameTextBox").Text = "Berg"
+                Find(Of Control)(dialog, "MailAddressTextBox").Text = "anna@example.org"
+                Find(Of Control)(dialog, "TelephoneTextBox").Text = "+49 30 1234"
+                Find(Of Button)(dialog, "UserInfoNextButton").PerformClick()
+                ' The chosen folder is gone: the write fails, the user is told, and the wizard stays open.
+                Find(Of Control)(dialog, "SavePathTextBox").Text = request
+                Find(Of Button)(dialog, "LicenseSaveNextButton").PerformClick()
+                Assert.True(dialog.Visible)
+            End Using
+            Assert.Contains(Path.GetFileName(Path.GetDirectoryName(request)), Assert.Single(Messages))
+            Assert.False(IO.File.Exists(request))
+        End Sub
+
     End Class
 End Namespace
