@@ -193,9 +193,9 @@ Public Class GridWindow
     End Sub
 
     Private Sub SetGridValue()
-        ' Built once per instance on the first call, so all four sheet fields must already be
-        ' assigned by Initialize before anything calls this.
-        Static sheets() As Sheets.GridSheets = {_controlSheets, _protectionSheets, _sensorSheets, _indoorSheets}
+        ' Built on each call, so it holds the sheets of the latest Initialize, which must have run
+        ' before anything calls this.
+        Dim sheets() As Sheets.GridSheets = {_controlSheets, _protectionSheets, _sensorSheets, _indoorSheets}
         For Each item As Sheets.GridSheets In sheets
             item.SetValue()
         Next
