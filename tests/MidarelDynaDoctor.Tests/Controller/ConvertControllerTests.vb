@@ -51,5 +51,12 @@ Namespace Controller
             Assert.IsType(Of IO.FileNotFoundException)(processed.Exception)
         End Sub
 
+        <Fact>
+        Public Sub OutputPaths_TypedWithExtraSpaces_SplitIntoThePathsAlone()
+            ' The converter dialog reads its output paths from one line of text.
+            Assert.Equal(New String() {"C:\out\a.dat", "C:\my data\b.dat"},
+                         Midarel.DynaDoctor.Common.Util.FileUtils.ToMultiFileArray(" C:\out\a.dat  ""C:\my data\b.dat"""))
+        End Sub
+
     End Class
 End Namespace
