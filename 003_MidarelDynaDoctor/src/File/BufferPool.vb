@@ -52,7 +52,7 @@ Namespace File
         ''' </summary>
         Public ReadOnly Property MostRecently As FrameBuffer
             Get
-                Static result As FrameBuffer = Nothing
+                Dim result As FrameBuffer = Nothing
                 SyncLock Frame
                     If 0 < Frame.Count Then
                         result = Frame(Frame.Count - 1)
