@@ -137,13 +137,14 @@ Namespace File
             End If
             Dim baseTime = _frame(0).Time
             Dim diffTime = GetPassageTimeSpan(position)
-            ' Puts the elapsed hours, minutes, seconds and milliseconds on the first frame's date.
-            ' Whole days are dropped, so 26 hours elapsed gives 02:00.
-            Return New DateTime(baseTime.Year, baseTime.Month, baseTime.Day, _
+            ' Adds the elapsed time, days included, to the first frame's date, so 26 hours elapsed
+            ' gives the next day at 02:00.
+            Return New DateTime(baseTime.Year, baseTime.Month, baseTime.Day).Add( _
+                                New TimeSpan(Math.Abs(diffTime.Days), _
                                 Math.Abs(diffTime.Hours), _
                                 Math.Abs(diffTime.Minutes), _
                                 Math.Abs(diffTime.Seconds), _
-                                Math.Abs(diffTime.Milliseconds))
+                                Math.Abs(diffTime.Milliseconds)))
         End Function
 
         ''' <summary>
