@@ -144,7 +144,7 @@ Namespace File
             ' Bytes are staged in TemporaryBuffer so that a row split across two calls is
             ' completed on the next one. The method returns this byte count, not the number of
             ' rows added.
-            Dim read_byte = MyBase.Read(buffer, offset, count)
+            Dim read_byte = MyBase.Read(buffer, 0, count)
             '臨時格納場所にバッファプールから読み込んだ
             'データを付け加える。
             For idx As Integer = 0 To read_byte - 1
