@@ -185,7 +185,7 @@ Namespace File
 
       Dim buffers(count - 1) As Byte
       '自身の規定の方法で読み込みます。
-      Dim readLength As Integer = MyBase.Read(buffers, offset, count)
+      Dim readLength As Integer = MyBase.Read(buffers, 0, count)
 
       'TRANSFER BUFFERに追加します。
       For i As Integer = 0 To readLength - 1
