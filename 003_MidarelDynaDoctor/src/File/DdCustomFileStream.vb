@@ -352,6 +352,7 @@ Namespace File
         Public Overrides Function GetRecord(index As Integer) As Entity.Buffer.FrameBuffer
             ' Rows are fixed at 256 bytes from byte zero, so row n starts at n * 256.
             Me.Position = index * 256
+            Me.TemporaryBuffer.Clear()
             Dim tempBufferPool As New BufferPool
             Me.Read(tempBufferPool, 0, 256)
             ' Frame(0) throws if no full row could be read at that position.
