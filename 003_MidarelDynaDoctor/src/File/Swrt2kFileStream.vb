@@ -93,6 +93,7 @@ Namespace File
     Public Overrides Function Read(bufferPool As BufferPool, offset As Integer, count As Integer) As Integer
       bufferPool.Frame.Clear()
       Dim lastTime As DateTime = Nothing
+      Dim lastRawTime As DateTime = Nothing
       Dim buffer As Byte() = New Byte(count - 1) {}
       Dim readLen As Integer = MyBase.Read(buffer, 0, count)
       For index As Integer = 0 To readLen - 1
@@ -104,11 +105,13 @@ Namespace File
         Dim time As DateTime
         ' A record whose time cannot be parsed is dropped, but its 256 bytes are still consumed.
         If TryParseDateParallel(time) Then
-          ' A time equal to the previous record's is moved 10 ms later. lastTime starts empty on
-          ' each call, so equal times across calls are kept.
-          If DateTime.Equals(time, lastTime) Then
-            time = time.AddMilliseconds(10)
+          ' A stored time equal to the previous record's is moved 10 ms past that record's time.
+          ' lastTime starts empty on each call, so equal times across calls are kept.
+          Dim rawTime As DateTime = time
+          If DateTime.Equals(rawTime, lastRawTime) Then
+            time = lastTime.AddMilliseconds(10)
           End If
+          lastRawTime = rawTime
           lastTime = time
           ' Each stored byte carries one nibble in its low half. In packed form bytes 0-3 keep
           ' both halves, because their high nibbles hold the command bytes.
