@@ -131,6 +131,7 @@ Namespace File
             '既に同じ秒のデータを読み込んでいたら
             'その秒数を返却する。
             Dim syncTime As DateTime = Nothing
+            Dim syncRawTime As DateTime = Nothing
             ' Serial rows are 134 bytes, kept unmasked, with no adjustment for equal times.
             ' Parallel rows are 256 bytes, and a row whose time equals the one before it in this
             ' call is moved 10 ms later, so two rows at 10:00:00.20 become .20 and .21. syncTime
@@ -152,13 +153,15 @@ Namespace File
                 'バッファプールから1行256byteのデータを読み込む
                 While TemporaryBuffer.Count >= 256
                     '日付情報を解析する。
-                    Dim serialTime As DateTime = ParseDateParallel()
+                    Dim rawTime As DateTime = ParseDateParallel()
+                    Dim serialTime As DateTime = rawTime
                     'もし同じ時刻だったら
-                    If DateTime.Equals(serialTime, syncTime) Then
+                    If DateTime.Equals(rawTime, syncRawTime) Then
                         '秒数を10ms進める
-                        serialTime = serialTime.AddMilliseconds(10.0)
+                        serialTime = syncTime.AddMilliseconds(10.0)
                     End If
                     '直前のデータの時刻を更新する。
+                    syncRawTime = rawTime
                     syncTime = serialTime
                     ' Masking follows the date parse and clears the upper nibble of all 256 bytes,
                     ' time bytes 248-255 included. Write stores each nibble twice, so 0x33 reads
