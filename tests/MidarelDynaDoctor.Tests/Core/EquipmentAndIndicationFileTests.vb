@@ -58,5 +58,15 @@ Namespace Core
             Assert.True(mode.Visible(True))
         End Sub
 
+        <Fact>
+        Public Sub TableFile_KeepsItsLastRowAndNameWithoutALineBreakAtTheEnd()
+            Dim path = WriteTemp("Table.txt", "T1MD Operating mode" & vbCrLf & """FAN "",""COOL""")
+
+            Dim table = New TableSourceManager().Read(path).Items("T1MD")
+
+            Assert.Equal("T1MD Operating mode", table.Name)
+            Assert.Equal("FAN COOL", Text.Encoding.ASCII.GetString(table.Data.ToArray()).TrimEnd())
+        End Sub
+
     End Class
 End Namespace
