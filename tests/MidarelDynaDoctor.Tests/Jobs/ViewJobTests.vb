@@ -78,5 +78,19 @@ Namespace Jobs
             Assert.Equal({shipped(1).Code, shipped(1).Name, shipped(1).DeterminingMethod}, {"CheckCodeTextBox", "OperatingElementTextBox", "DeterminingMethodTextBox"}.Select(Function(n) Find(Of TextBox)(list, n).Text))
         End Sub
 
+        <Fact>
+        Public Sub IpduSheet_WithThirtyTwoBits_ShowsEachBitOfTheElement()
+            ' Columns of 31 and 1 bits reach bit 31, the sign bit of Element.
+            Dim data As New IpduData()
+            data.Columns.Add(New IpduColumn With {.Name = "Compressor IPDU", .BitCount = 31})
+            data.Columns.Add(New IpduColumn With {.Name = "Fan IPDU", .BitCount = 1})
+            data.Items.Add(New IpduItem With {.Code = "01", .Element = Integer.MinValue Or 5})
+            Using sheet As New Midarel.DynaDoctor.UI.Forms.Control.BaseSheet()
+                Dim viewer As New Midarel.DynaDoctor.Sheets.IpduViewer(sheet) With {.Data = data}
+                viewer.SetValue()
+                Assert.Equal({"1", "0", "1", "0", "1"}, {1, 2, 3, 31, 32}.Select(Function(c) sheet.GetText(c, 0)))
+            End Using
+        End Sub
+
     End Class
 End Namespace
