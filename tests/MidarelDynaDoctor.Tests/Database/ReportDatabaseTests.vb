@@ -123,6 +123,23 @@ Namespace ReportDatabase
         End Sub
 
         <Fact>
+        Public Sub Deleting_a_report_deletes_its_outdoor_capacity()
+            RunWithDatabaseIn(AddressOf DeleteCapacity)
+        End Sub
+
+        Private Shared Sub DeleteCapacity()
+            IO.File.Copy(ShippedData.PlainPath("Report.db"), DatabasePath)
+            Using access As New SQLiteAccess()
+                Using trn As New DbTransaction(access.BeginTransaction())
+                    Call New OutdoorCapacityAccess(access).Regist(trn, New OutdoorCapacity With {.ReportNo = 7, .CapacityNo = 3})
+                    Call New DataSetAccess(access).Delete(trn, {7})
+                    trn.Commit()
+                End Using
+                Assert.Null(New OutdoorCapacityAccess(access).GetData(7))
+            End Using
+        End Sub
+
+        <Fact>
         Public Sub Database_of_version_0_is_migrated_to_6_and_keeps_its_report()
             RunWithDatabaseIn(AddressOf MigrateVersion0)
         End Sub
@@ -149,6 +166,25 @@ Namespace ReportDatabase
                     Assert.Equal(6, Convert.ToInt32(cmd.ExecuteScalar()))
                 End Using
                 Assert.Equal(3, New ReportAccess(access).GetData(7).SystemType)
+            End Using
+        End Sub
+
+        <Fact>
+        Public Sub Outdoor_capacity_saved_in_a_migrated_database_reads_back_as_saved()
+            RunWithDatabaseIn(AddressOf SaveCapacityAfterMigration)
+        End Sub
+
+        Private Shared Sub SaveCapacityAfterMigration()
+            ' The migrations add Kind after the refrigerant columns, unlike the shipped database.
+            MigrateVersion0()
+            Dim capacity As New OutdoorCapacity With {.ReportNo = 7, .CapacityNo = 3, .Kind = 2,
+                .IndoorSelectionMode = IndoorSelectionMode.AllFresh, .AddtionalRefrigerantType = "R32", .AddtionalRefrigerantPower = 1.5}
+            Using access As New SQLiteAccess()
+                Using trn As New DbTransaction(access.BeginTransaction())
+                    Call New OutdoorCapacityAccess(access).Regist(trn, capacity)
+                    trn.Commit()
+                End Using
+                Assert.Equal(capacity, New OutdoorCapacityAccess(access).GetData(7))
             End Using
         End Sub
 
