@@ -64,11 +64,12 @@ Namespace Sheets
         Public Overrides Sub Clear()
             Try
                 BaseSheets.BeginUpdate()
-                ' Only values are cleared. The row count and Tags stay, so a later Save still
-                ' reuses the entities.
+                ' Values and Tags are cleared, and the row count stays. Save tags its rows again
+                ' from the collection it saves into.
                 For i As Integer = 0 To BaseSheets.MaxRows - 1
                     BaseSheets.SetValue(Columns.ModelName, i, Nothing)
                     BaseSheets.SetValue(Columns.SerialNo, i, Nothing)
+                    BaseSheets.Rows(i).Tag = Nothing
                 Next
             Finally
                 BaseSheets.EndUpdate()
