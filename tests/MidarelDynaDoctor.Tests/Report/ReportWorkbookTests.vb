@@ -39,5 +39,15 @@ Namespace Report
             End Try
         End Sub
 
+        <Fact>
+        Public Sub Ice_information_items_print_the_ice_information()
+            Dim report As New DataSet.ReportDataSet
+            report.Indoor.Information.Quantity = 5
+            report.Ice.Information.Quantity = 3
+            Dim data As New PrintData(report, New Client, New Tester)
+
+            Assert.Equal("3", data.GetData(New Entity.Report.CheckItemEntity With {.Type = "iceinformation", .Name = "Quantity"}))
+        End Sub
+
     End Class
 End Namespace
