@@ -528,7 +528,7 @@ Partial Public NotInheritable Class ReportProjectDialog
             End If
 
             ' Only react when column 0 shows the name-selection checkbox.
-            If TypeOf targetSheet.CellEditor IsNot Editors.CheckBoxEditor Then
+            If TypeOf targetSheet(e.Position.Column, e.Position.Row).Editor IsNot Editors.CheckBoxEditor Then
                 '名称選択チェックボックス表示でない場合
                 Return
             End If
