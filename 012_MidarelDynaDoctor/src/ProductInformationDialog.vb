@@ -117,13 +117,17 @@ Public Class ProductInformationDialog
                     .Scrutineer = Scrutineer
                 }
                 Using processDialog
-                    Dim result = processDialog.ShowDialog(Me)
-                    ' Restart recording and restore the queue limit before opening the result,
-                    ' whether the collection succeeded or was cancelled.
-                    If state = RecordState.Playing Then
-                        Recorder.Start()
-                    End If
-                    Parameter.SerialSetting.ReadQueueLimit = readFrameLimit
+                    Dim result As DialogResult
+                    Try
+                        result = processDialog.ShowDialog(Me)
+                    Finally
+                        ' Restart recording and restore the queue limit before opening the result,
+                        ' whether the collection succeeded, was cancelled or failed.
+                        If state = RecordState.Playing Then
+                            Recorder.Start()
+                        End If
+                        Parameter.SerialSetting.ReadQueueLimit = readFrameLimit
+                    End Try
                     If result = DialogResult.OK Then
                         ' Open the path the progress dialog reports, and only when it returned OK.
                         OpenFile(processDialog.FilePath)
