@@ -60,7 +60,7 @@ Partial Public NotInheritable Class UserRegistrationDialog
         Dim existingHeight = Height
         ' Must follow the UpdateHeight calls, since the bottom edge depends on the resized text
         ' boxes.
-        Height = MessageBottomRichTextBox.Bottom + Margin.Vertical
+        Height = If(MessageBottomRichTextBox.TextLength <> 0, MessageBottomRichTextBox.Bottom, ButtonPanel.Bottom) + Margin.Vertical
         ' Moves Top by half the height change, down when shrinking and up when growing. Shrinking
         ' from 442 to 402 moves Top down 20, so the centre stays put.
         Top = CInt(Top + (existingHeight - Height) / 2)
