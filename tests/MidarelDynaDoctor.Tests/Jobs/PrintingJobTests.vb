@@ -32,6 +32,24 @@ Namespace Jobs
         End Sub
 
         <Fact>
+        Public Sub UncollatedCopiesAreLeftToThePrinter()
+            Using window As New ChildWindow With {.Size = New Size(300, 200)}
+                window.Show()
+                Using dialog As New PrintingImageDialog With {.Target = window}
+                    ' As Execute starts a print run.
+                    GetType(PrintingBaseDialog).GetProperty("PageCount", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(dialog, 1)
+                    GetType(PrintingBaseDialog).GetProperty("CopiesCount", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(dialog, 1)
+                    Dim document As New PrintDocument()
+                    Dim handler = GetType(PrintingImageDialog).GetMethod("PrintPage", BindingFlags.NonPublic Or BindingFlags.Instance)
+                    AddHandler document.PrintPage, DirectCast([Delegate].CreateDelegate(GetType(PrintPageEventHandler), dialog, handler), PrintPageEventHandler)
+                    ' The printer makes the three copies from the settings, so the one page is drawn once.
+                    Dim settings As New PageSettings(New PrinterSettings With {.Copies = 3, .Collate = False, .ToPage = 1})
+                    Assert.Single(Print(document, settings))
+                End Using
+            End Using
+        End Sub
+
+        <Fact>
         Public Sub ReportPagesShowTheReportsEntries()
             Dim template = ShippedData.LocalizedPath("Data/OutdoorA/Report.xlsx")
             Dim output = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".xlsx")
@@ -71,7 +89,7 @@ Namespace Jobs
         ''' Runs a print document's pages onto bitmaps as a print controller does; Mono's PrintDocument.Print
         ''' itself needs an installed printer.
         ''' </summary>
-        Private Shared Function Print(ByVal document As PrintDocument) As List(Of Bitmap)
+        Private Shared Function Print(ByVal document As PrintDocument, Optional ByVal settings As PageSettings = Nothing) As List(Of Bitmap)
             Dim raise = Sub(name As String, e As EventArgs) GetType(PrintDocument).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(document, {e})
             Dim pages As New List(Of Bitmap)
             Dim args As PrintPageEventArgs
@@ -80,7 +98,7 @@ Namespace Jobs
                 pages.Add(New Bitmap(850, 1100))
                 Using g = System.Drawing.Graphics.FromImage(pages.Last())
                     g.Clear(Color.White)
-                    args = New PrintPageEventArgs(g, New Rectangle(10, 10, 830, 1080), New Rectangle(0, 0, 850, 1100), New PageSettings())
+                    args = New PrintPageEventArgs(g, New Rectangle(10, 10, 830, 1080), New Rectangle(0, 0, 850, 1100), If(settings, New PageSettings()))
                     raise("OnPrintPage", args)
                 End Using
             Loop While args.HasMorePages
