@@ -623,6 +623,7 @@ Public Class GraphWindow
                 Return
             End If
             Dim printdocument As New PrintDocument
+            printdocument.PrinterSettings = dialog.PrinterSettings
             With printdocument
                 .DefaultPageSettings.Landscape = True
                 .DefaultPageSettings.Margins = New System.Drawing.Printing.Margins(20, 20, 20, 20)
