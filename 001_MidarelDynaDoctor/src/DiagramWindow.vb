@@ -56,7 +56,7 @@ Public Class DiagramWindow
 
     Private Sub DiagramWindow_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Try
-            If RecordEntity.OperatingMode = OperatingMode.Online Then
+            If RecordEntity.OperatingMode <> OperatingMode.History Then
                 GlobalTimer.Instance.RemoveSynchronizeSetting(Me)
             End If
         Catch ex As Exception
