@@ -56,7 +56,7 @@ Public Class DiagramWindow
 
     Private Sub DiagramWindow_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         Try
-            If RecordEntity.OperatingMode = OperatingMode.Online Then
+            If RecordEntity.OperatingMode <> OperatingMode.History Then
                 GlobalTimer.Instance.RemoveSynchronizeSetting(Me)
             End If
         Catch ex As Exception
@@ -70,8 +70,8 @@ Public Class DiagramWindow
 
     Protected Sub Elapsed(ByVal sender As Object, ByVal e As OperationElapsedEventArgs)
         Try
-            ' Hours is the 0–23 component, so a span of 26:05:09 displays as 02:05:09.
-            Me.ElapsedTimeLabel.Text = String.Format("{0:D2}:{1:D2}:{2:D2}", e.Elapsed.Hours, e.Elapsed.Minutes, e.Elapsed.Seconds)
+            ' Total hours are shown, so a span of 26:05:09 displays as 26:05:09.
+            Me.ElapsedTimeLabel.Text = String.Format("{0:D2}:{1:D2}:{2:D2}", CInt(Math.Floor(e.Elapsed.TotalHours)), e.Elapsed.Minutes, e.Elapsed.Seconds)
         Catch ex As Exception
             ShowException(ex)
         End Try
@@ -140,7 +140,11 @@ Public Class DiagramWindow
                 ' The stop flag is checked after the draw, so stopping can take one sleep plus
                 ' one redraw.
                 If Recorder.ViewBuffer.MostRecently IsNot Nothing Then
-                    DrawValue()
+                    Try
+                        Me.Invoke(New System.Windows.Forms.MethodInvoker(AddressOf DrawValue))
+                    Catch ex As Exception When Not TypeOf ex Is Threading.ThreadAbortException
+                        Common.Tracer.Write(ex)
+                    End Try
                 End If
             Loop While Not Me.ThreadStopWaiting
         Catch exThreadStop As Threading.ThreadAbortException

@@ -34,7 +34,7 @@ Namespace File
         ''' </summary>
         Public ReadOnly Property MostOld As FrameBuffer
             Get
-                Static result As FrameBuffer = Nothing
+                Dim result As FrameBuffer = Nothing
                 SyncLock Frame
                     If 0 < Frame.Count Then
                         result = Frame(0)
@@ -52,7 +52,7 @@ Namespace File
         ''' </summary>
         Public ReadOnly Property MostRecently As FrameBuffer
             Get
-                Static result As FrameBuffer = Nothing
+                Dim result As FrameBuffer = Nothing
                 SyncLock Frame
                     If 0 < Frame.Count Then
                         result = Frame(Frame.Count - 1)
@@ -137,13 +137,14 @@ Namespace File
             End If
             Dim baseTime = _frame(0).Time
             Dim diffTime = GetPassageTimeSpan(position)
-            ' Puts the elapsed hours, minutes, seconds and milliseconds on the first frame's date.
-            ' Whole days are dropped, so 26 hours elapsed gives 02:00.
-            Return New DateTime(baseTime.Year, baseTime.Month, baseTime.Day, _
+            ' Adds the elapsed time, days included, to the first frame's date, so 26 hours elapsed
+            ' gives the next day at 02:00.
+            Return New DateTime(baseTime.Year, baseTime.Month, baseTime.Day).Add( _
+                                New TimeSpan(Math.Abs(diffTime.Days), _
                                 Math.Abs(diffTime.Hours), _
                                 Math.Abs(diffTime.Minutes), _
                                 Math.Abs(diffTime.Seconds), _
-                                Math.Abs(diffTime.Milliseconds))
+                                Math.Abs(diffTime.Milliseconds)))
         End Function
 
         ''' <summary>
@@ -162,9 +163,11 @@ Namespace File
         ''' 周期毎にサンプリング間隔が異なるため、断続の時間を整列した値を作る
         ''' </summary>
         Public Sub Compaction()
-            Dim newCommand = CompactFrames(_frame)
-            _frame.Clear()
-            _frame.AddRange(newCommand)
+            SyncLock _frame
+                Dim newCommand = CompactFrames(_frame)
+                _frame.Clear()
+                _frame.AddRange(newCommand)
+            End SyncLock
         End Sub
 
         ''' <summary>
