@@ -329,9 +329,8 @@ Public Class GraphWindow
                 ' on every pass regardless.
                 If lastDateTime <> Recorder.ViewBuffer.MostRecently.Time Then
                     lastDateTime = Recorder.ViewBuffer.MostRecently.Time
-                    Dim frameTime As DateTime = lastDateTime
                     Me.Invoke(New MethodInvoker(Sub()
-                                                    DrawValue(frameTime)
+                                                    DrawValue(lastDateTime)
                                                     DrawTimeRange()
                                                 End Sub))
                 End If
