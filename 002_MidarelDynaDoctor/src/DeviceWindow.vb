@@ -344,7 +344,7 @@ Public Class DeviceWindow
 
             If Not e.KeyCode = Keys.Enter Then Exit Sub
 
-            Dim value As Single = CType(0, Single)
+            Dim value As Single = 0
             Dim selectedValue As String = ZoomToolStripComboBox.Text
             Dim num As Int32 = 0
 
@@ -386,7 +386,7 @@ Public Class DeviceWindow
     Private Sub ZoomToolStripComboBox_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles ZoomToolStripComboBox.SelectedIndexChanged
         Try
-            Dim value As Single = CType(0, Single)
+            Dim value As Single = 0
             If UnitMetaDraw Is Nothing Then Exit Sub
 
             ' The zoom changes only when the selected value is an Int32. Otherwise only the button
