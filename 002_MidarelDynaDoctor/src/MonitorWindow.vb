@@ -316,8 +316,8 @@ Public Class MonitorWindow
 
                     '  Threadスレッドからコントロールをアクセスされているとエラー
                     If Me._canvas.InvokeRequired Then
-                        ' The worker cannot touch the control directly. Invoke runs Refresh on the
-                        ' UI thread and blocks until it finishes.
+                        ' Not taken while this runs inside the Invoke above, on the UI thread, where
+                        ' Refresh is called directly.
                         Me._canvas.Invoke(New MethodInvoker(AddressOf Me._canvas.Refresh))
                     Else
                         Me._canvas.Refresh()
