@@ -250,9 +250,9 @@ Public Class CombineDialog
         Try
             Dim node As TreeNode = e.Node
             ' Drive nodes keep the drive icon when collapsed.
-            If (node.ImageIndex <> CInt(ImageIndex.Drive)) Then
-                node.ImageIndex = CInt(ImageIndex.ClosedFolder)
-                node.SelectedImageIndex = CInt(ImageIndex.ClosedFolder)
+            If (node.ImageIndex <> ImageIndex.Drive) Then
+                node.ImageIndex = ImageIndex.ClosedFolder
+                node.SelectedImageIndex = ImageIndex.ClosedFolder
             End If
         Catch ex As Exception
             Me.ShowException(ex)
@@ -270,9 +270,9 @@ Public Class CombineDialog
             node.Nodes.AddRange(Me.GetDirectories(path))
             ' Drive nodes keep the drive icon. Only folders switch between the open and closed
             ' images.
-            If (node.ImageIndex <> CInt(ImageIndex.Drive)) Then
-                node.ImageIndex = CInt(ImageIndex.OpenedFolder)
-                node.SelectedImageIndex = CInt(ImageIndex.OpenedFolder)
+            If (node.ImageIndex <> ImageIndex.Drive) Then
+                node.ImageIndex = ImageIndex.OpenedFolder
+                node.SelectedImageIndex = ImageIndex.OpenedFolder
             End If
         Catch ex As Exception
             Me.ShowException(ex)
@@ -488,7 +488,7 @@ Public Class CombineDialog
             ' Drives that are not ready are skipped. The first level of folders is loaded up
             ' front, and deeper levels load on expand.
             If (drive.IsReady) Then
-                Dim node As New TreeNode(drive.Name, CInt(ImageIndex.Drive), CInt(ImageIndex.Drive))
+                Dim node As New TreeNode(drive.Name, ImageIndex.Drive, ImageIndex.Drive)
                 node.Tag = drive.Name
                 ' The drive name, for example "C:\", is the Tag, so GetDirectoryName of a root
                 ' file matches it in RemoveFile.
@@ -508,7 +508,7 @@ Public Class CombineDialog
         Dim directories As New List(Of TreeNode)
         Try
             For Each directory As String In IO.Directory.GetDirectories(path)
-                Dim node As New TreeNode(IO.Path.GetFileName(directory), CInt(ImageIndex.ClosedFolder), CInt(ImageIndex.ClosedFolder))
+                Dim node As New TreeNode(IO.Path.GetFileName(directory), ImageIndex.ClosedFolder, ImageIndex.ClosedFolder)
                 node.Tag = directory
                 Try
                     ' An empty child is a placeholder so the node shows an expand mark.
