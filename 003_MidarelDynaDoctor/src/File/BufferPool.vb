@@ -164,9 +164,9 @@ Namespace File
         ''' </summary>
         Public Sub Compaction()
             SyncLock _frame
-                Dim newCommand = CompactFrames(_frame)
+                Dim compactedFrames = CompactFrames(_frame)
                 _frame.Clear()
-                _frame.AddRange(newCommand)
+                _frame.AddRange(compactedFrames)
             End SyncLock
         End Sub
 
