@@ -197,7 +197,7 @@ Namespace File
             ' Leftover bytes from the first pass are cleared first, or they would be joined to
             ' bytes from the tail. Stepping back by the bytes already read, cut down to whole
             ' 8638-byte records, makes the tail pass start on a record boundary before the end.
-            Seek((readLength \ 8638) * 8638 * -1, SeekOrigin.End)               '移動先にずれた分、末尾行としてファイルにある情報があればよいので移動先を補正する
+            Seek((readLength \ DataLength.Dd4File) * DataLength.Dd4File * -1, SeekOrigin.End)               '移動先にずれた分、末尾行としてファイルにある情報があればよいので移動先を補正する
             Do Until Not Length > Position
                 Dim temporaryPool As New BufferPool
                 readLength += Read(temporaryPool, 0, BufferSize)

@@ -393,11 +393,11 @@ Namespace File
         Public Overrides Function GetRecord(ByVal index As Integer) As FrameBuffer
             ' Skips the header block and index whole records, reads one record and merges its
             ' frames.
-            Me.Seek(CLng(index * 8638), SeekMode.DataStart)
+            Me.Seek(CLng(index * DataLength.Dd4File), SeekMode.DataStart)
             Me.TemporaryBuffer.Clear()
 
             Dim loadData As New BufferPool
-            Me.Read(loadData, 0, 8638)
+            Me.Read(loadData, 0, DataLength.Dd4File)
 
             Return GetCompactedFrame(loadData.Frame)
         End Function
