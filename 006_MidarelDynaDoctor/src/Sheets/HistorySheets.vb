@@ -43,8 +43,8 @@ Namespace Sheets
                 For Each selectedRange As Range In values
                     For i As Integer = selectedRange.TopRow To selectedRange.BottomRow
                         Dim targetRow As Row = BaseSheets.Rows(i - count)
-                        ' The entity is taken from Tag, not by index, because SetValue re-sorts
-                        ' the rows.
+                        ' The entity is taken from Tag, not by index, because SetValue shows
+                        ' the rows by date, not in the collection's order.
                         HistoryCollection.Remove(CType(targetRow.Tag, HistoryEntity))
                         BaseSheets.RemoveRow(targetRow.Index, 1, False)
                         count = count + 1
