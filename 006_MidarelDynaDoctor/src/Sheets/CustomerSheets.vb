@@ -46,9 +46,9 @@ Namespace Sheets
                 ' Every template table is read at the same row index, so each must hold at least
                 ' MaxRows rows or Rows(i) throws.
                 For i As Integer = 0 To BaseSheets.MaxRows - 1
-                    For Each dateTable As DataTableEntity In DataSetEntity.Items
-                        Dim dataTable = _customer.Tables(dateTable.Name)
-                        For Each row As DataRowEntity In dateTable.Items
+                    For Each templateTable As DataTableEntity In DataSetEntity.Items
+                        Dim dataTable = _customer.Tables(templateTable.Name)
+                        For Each row As DataRowEntity In templateTable.Items
                             ' The template row's No is the sheet column it fills.
                             BaseSheets.SetValue(row.No, i, GetValue(dataTable, row, i))
                         Next
@@ -72,18 +72,18 @@ Namespace Sheets
                 ' For preparation items, item.No names the child-table column that holds the
                 ' parent's key.
                 Dim dataTableEntity As DataTableEntity = item.Items.GetFormat(1)
-                Dim table2 = _customer.Tables(dataTableEntity.Name)
+                Dim childTable = _customer.Tables(dataTableEntity.Name)
                 Dim list As New List(Of String)
                 ' The list is never cleared, so every matching child row adds to it. With no match
                 ' the result stays Nothing.
-                For i As Integer = 0 To table2.Rows.Count - 1
+                For i As Integer = 0 To childTable.Rows.Count - 1
                     ''准备间表中位于方案下
-                    If String.Equals(table2.Rows(i)(item.No).ToString(), table.Rows(index)(item.Name).ToString()) Then
-                        For Each dateTable As DataTableEntity In item.Items
-                            For Each row As DataRowEntity In dateTable.Items
+                    If String.Equals(childTable.Rows(i)(item.No).ToString(), table.Rows(index)(item.Name).ToString()) Then
+                        For Each templateTable As DataTableEntity In item.Items
+                            For Each row As DataRowEntity In templateTable.Items
                                 ' Recursing lets preparation values include equipment lookups from
                                 ' the child table.
-                                Dim value As Object = GetValue(table2, row, i)
+                                Dim value As Object = GetValue(childTable, row, i)
                                 If value IsNot Nothing Then list.Add(value.ToString())
                             Next
                         Next
