@@ -68,17 +68,17 @@ Namespace Measurement
 			End SyncLock
 		End Sub
 		''' <summary>
-		''' Removes every entry for obj. index offsets the position by the number of entries already
-		''' removed, because later items shift down.
+		''' Removes every entry for obj. removedCount offsets the position by the number of entries
+		''' already removed, because later items shift down.
 		''' </summary>
 		Public Sub RemoveSynchronizeSetting(ByVal obj As ISynchronizeInvoke)
-			Dim index As Integer = 0
+			Dim removedCount As Integer = 0
 			SyncLock Me._synchronizingCollection
 				For i As Integer = 0 To Me._synchronizingCollection.Count - 1
-					Dim entity As SynchronizingEntity = Me._synchronizingCollection(i - index)
+					Dim entity As SynchronizingEntity = Me._synchronizingCollection(i - removedCount)
 					If entity.SynchronizingObject Is obj Then
 						Me._synchronizingCollection.Remove(entity)
-						index += 1
+						removedCount += 1
 					End If
 				Next
 			End SyncLock
