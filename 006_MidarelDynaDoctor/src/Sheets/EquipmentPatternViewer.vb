@@ -102,9 +102,9 @@ Namespace Sheets
 
                     If enabled Then
                         BaseSheets.SetValue(Columns.[Use], i, 1)
-                        Dim localSystemUnits = _systemUnitCollection.GetSystemUnitCollection(EquipmentType.Tank)
+                        Dim tankUnits = _systemUnitCollection.GetSystemUnitCollection(EquipmentType.Tank)
                         '追加本体
-                        BaseSheets.SetValue(Columns.Tank, i, localSystemUnits.Count > 0)
+                        BaseSheets.SetValue(Columns.Tank, i, tankUnits.Count > 0)
                     End If
                 Next
             Finally
