@@ -58,17 +58,17 @@ Namespace Manager
             ' A value that parses in the invariant culture but not the current one is rewritten
             ' with the current culture's decimal mark. For example, "1.5" under a comma-decimal
             ' culture becomes "1,5". Values that parse both ways are left unchanged.
-            Dim numberformat As CultureInfo = CultureInfo.InvariantCulture
-            Dim tempformat As CultureInfo = CultureInfo.CurrentCulture
+            Dim invariant As CultureInfo = CultureInfo.InvariantCulture
+            Dim currentCulture As CultureInfo = CultureInfo.CurrentCulture
             For Each item As TranslateEntity In collection
                 For Each subitem As KeyValueEntity In item.Items
                     ' 解析可能な文字列を取得. 符号以外の記号及び英名を排除する
-                    If Double.TryParse(subitem.Value, style, numberformat, 0) Then
+                    If Double.TryParse(subitem.Value, style, invariant, 0) Then
                         ' 解析可能な文字列を取得. 符号以外の記号及び英名を排除する
-                        If Not Double.TryParse(subitem.Value, style, tempformat, 0) Then
+                        If Not Double.TryParse(subitem.Value, style, currentCulture, 0) Then
                             ' 変換できなかった場合は, TranslateCollection に定義された
                             ' 小数点を使用できない地域設定であると判断し, 変換を行う
-                            subitem.Value = Double.Parse(subitem.Value, style, numberformat).ToString()
+                            subitem.Value = Double.Parse(subitem.Value, style, invariant).ToString()
                         End If
                     End If
                     ' A repeated key/subkey pair makes Add throw and stops the load.
