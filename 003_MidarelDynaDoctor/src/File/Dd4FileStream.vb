@@ -263,13 +263,13 @@ Namespace File
             Dim dateSerial As Byte() = Encoding.ASCII.GetBytes(entity.Time.ToString("yyyy/MM/dd"))
             ' The date text at 8628 and the time text at 8620 overwrite those bytes of Value.
             For i As Integer = 0 To dateSerial.Length - 1
-                buffer(8628 + i) = dateSerial(i)
+                buffer(Dd4DataIndex.Year + i) = dateSerial(i)
             Next
 
             '時間を代入
             dateSerial = Encoding.ASCII.GetBytes(entity.Time.ToString("HH:mm:ss"))
             For i As Integer = 0 To dateSerial.Length - 1
-                buffer(8620 + i) = dateSerial(i)
+                buffer(Dd4DataIndex.Hour + i) = dateSerial(i)
             Next
 
             '書き込みを実行
