@@ -118,7 +118,7 @@ Namespace File
             Next
 
             Do
-                If TemporaryBuffer.Count < 638 Then
+                If TemporaryBuffer.Count < DataLength.HwsFile Then
                     Exit Do
                 End If
 
@@ -152,7 +152,7 @@ Namespace File
                     time = time.AddMilliseconds(1)
                 Next
 
-                TemporaryBuffer.RemoveRange(0, 638)
+                TemporaryBuffer.RemoveRange(0, DataLength.HwsFile)
             Loop
 
             Return c
