@@ -139,15 +139,15 @@ Namespace File
             ' are not compared.
             If Me.Format = CommunicationFormat.Serial Then
                 'バッファプールから1行134byteのデータを読み込む
-                While TemporaryBuffer.Count >= 134
+                While TemporaryBuffer.Count >= DataLength.SerialSwrtFile
                     '日付情報を解析する。
                     Dim serialTime As DateTime = ParseDateSerial()
                     'データを追加する。
                     bufferPool.Frame.Add(
                         New Entity.Buffer.FrameBuffer(serialTime,
-                                                TemporaryBuffer.GetRange(0, 134).ToArray))
+                                                TemporaryBuffer.GetRange(0, DataLength.SerialSwrtFile).ToArray))
                     '行データを取得したら臨時格納場所からは削除する。
-                    TemporaryBuffer.RemoveRange(0, 134)
+                    TemporaryBuffer.RemoveRange(0, DataLength.SerialSwrtFile)
                 End While
             Else
                 'バッファプールから1行256byteのデータを読み込む
@@ -222,7 +222,7 @@ Namespace File
             If Me.Format = CommunicationFormat.Serial Then
                 ' A serial Value is copied unchanged. A Value longer than 134 bytes makes CopyTo
                 ' throw, and bytes 126-133 are then overwritten by the time.
-                System.Array.Resize(buffer, 134)
+                System.Array.Resize(buffer, DataLength.SerialSwrtFile)
                 entity.Value.CopyTo(buffer, 0)
                 '年をセットする。
                 buffer(126) = Convert.ToByte(entity.Time.Year Mod 256)
