@@ -263,13 +263,13 @@ Namespace File
             Dim dateSerial As Byte() = Encoding.ASCII.GetBytes(entity.Time.ToString("yyyy/MM/dd"))
             ' The date text at 8628 and the time text at 8620 overwrite those bytes of Value.
             For i As Integer = 0 To dateSerial.Length - 1
-                buffer(8628 + i) = dateSerial(i)
+                buffer(Dd4DataIndex.Year + i) = dateSerial(i)
             Next
 
             '時間を代入
             dateSerial = Encoding.ASCII.GetBytes(entity.Time.ToString("HH:mm:ss"))
             For i As Integer = 0 To dateSerial.Length - 1
-                buffer(8620 + i) = dateSerial(i)
+                buffer(Dd4DataIndex.Hour + i) = dateSerial(i)
             Next
 
             '書き込みを実行
@@ -393,11 +393,11 @@ Namespace File
         Public Overrides Function GetRecord(ByVal index As Integer) As FrameBuffer
             ' Skips the header block and index whole records, reads one record and merges its
             ' frames.
-            Me.Seek(CLng(index * 8638), SeekMode.DataStart)
+            Me.Seek(CLng(index * DataLength.Dd4File), SeekMode.DataStart)
             Me.TemporaryBuffer.Clear()
 
             Dim loadData As New BufferPool
-            Me.Read(loadData, 0, 8638)
+            Me.Read(loadData, 0, DataLength.Dd4File)
 
             Return GetCompactedFrame(loadData.Frame)
         End Function
