@@ -111,7 +111,7 @@ Namespace Entity
     ''' <summary>ハッシュ値の取得</summary>
     Public Overrides Function GetHashCode() As Integer
       ' The hash uses the same two fields as Equals, so equal entities hash alike. Text must be
-      ' set here too.
+      ' set here, though Equals accepts Nothing for it.
       Return (Type.GetHashCode Xor Text.GetHashCode)
     End Function
 
