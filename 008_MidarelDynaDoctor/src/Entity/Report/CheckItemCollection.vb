@@ -29,8 +29,7 @@ Public Class CheckItemCollection
             remaining.Add(entity)
         Next
         For Each entity As CheckItemEntity In Me
-            Dim current As CheckItemEntity = entity
-            Dim index As Integer = remaining.FindIndex(Function(x) Object.Equals(current, x))
+            Dim index As Integer = remaining.FindIndex(Function(x) Object.Equals(entity, x))
             If index < 0 Then
                 Return False
             End If
