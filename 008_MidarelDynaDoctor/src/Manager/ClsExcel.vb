@@ -123,7 +123,7 @@ Namespace Manager
         Public Sub Remove() Implements IExcelManager.Remove
             ' The last remaining sheet is never deleted, because a workbook needs at least one.
             If _workbook.Worksheets.Count > 1 Then
-                DirectCast(_worksheet, SpreadsheetGear.ISheet).Delete()
+                _worksheet.Delete()
                 _worksheet = _workbook.Worksheets(0)
             End If
         End Sub
