@@ -28,7 +28,7 @@ Namespace Manager
         ''' </summary>
         Public Property Sheet() As Object Implements IExcelManager.Sheet
             Get
-                Return DirectCast(_worksheet, SpreadsheetGear.ISheet).Name
+                Return _worksheet.Name
             End Get
             Set(ByVal value As Object)
                 If TypeOf value Is String Then
@@ -36,7 +36,7 @@ Namespace Manager
                 ElseIf TypeOf value Is Integer Then
                     _worksheet = _workbook.Worksheets(CInt(value))
                 End If
-                DirectCast(_worksheet, SpreadsheetGear.ISheet).Select()
+                _worksheet.Select()
             End Set
         End Property
 
@@ -92,7 +92,7 @@ Namespace Manager
 
         Public Sub Add(ByVal name As String) Implements IExcelManager.Add
             ' The new sheet is named but does not become the current sheet.
-            DirectCast(_workbook.Worksheets.Add(), SpreadsheetGear.ISheet).Name = name
+            _workbook.Worksheets.Add().Name = name
         End Sub
 
         ''' <summary>
@@ -178,8 +178,8 @@ Namespace Manager
             Dim printables As New List(Of SpreadsheetGear.IPrintable)()
             For Each worksheet As SpreadsheetGear.IWorksheet In _workbook.Sheets
                 For Each sheetName As String In sheetNames
-                    If DirectCast(worksheet, SpreadsheetGear.ISheet).Name = sheetName Then
-                        printables.Add(DirectCast(worksheet, SpreadsheetGear.IPrintable))
+                    If worksheet.Name = sheetName Then
+                        printables.Add(worksheet)
                     End If
                 Next
             Next
