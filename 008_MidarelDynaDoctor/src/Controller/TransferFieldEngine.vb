@@ -49,18 +49,18 @@ Namespace Controller
             Dim onlineKey = item.Keys(0)
             ' Every lookup counts only items whose manual checkbox is ticked, so an unticked item
             ' acts as absent.
-            Dim InlineOnlineItem = unitData.Items.FirstOrDefault(Function(d As TransferUnitItem) d.Key = onlineKey And d.UseManual.IsChecked)
+            Dim onlineItem = unitData.Items.FirstOrDefault(Function(d As TransferUnitItem) d.Key = onlineKey And d.UseManual.IsChecked)
             Dim idKey = item.Keys(1)
             Dim IDItem = unitData.Items.FirstOrDefault(Function(d As TransferUnitItem) d.Key = idKey And d.UseManual.IsChecked)
 
-            If InlineOnlineItem IsNot Nothing Then
+            If onlineItem IsNot Nothing Then
                 ' Parameters(0) holds digits only, with no sign or spaces; it is the high nibble
                 ' used when every check passes.
                 Dim isHardwareOnline = Byte.Parse(item.Parameters(0), Globalization.NumberStyles.None, Globalization.CultureInfo.InvariantCulture)
                 Dim selectedKey = ""
                 ' Online value 1 or 2 picks Keys(2) or Keys(3); any other value picks no key, and
                 ' those two checks are skipped.
-                Select Case Convert.ToInt32(InlineOnlineItem.Values(0))
+                Select Case Convert.ToInt32(onlineItem.Values(0))
                     Case 1
                         selectedKey = item.Keys(2)
                     Case 2
