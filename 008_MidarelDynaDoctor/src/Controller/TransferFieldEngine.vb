@@ -136,20 +136,20 @@ Namespace Controller
 
 
                 If Not String.IsNullOrEmpty(key) Then
-                    Dim targetSpeedLowItem = unitData.Items.FirstOrDefault(Function(d As TransferUnitItem) d.Key = key And d.UseManual.IsChecked)
-                    If targetSpeedLowItem IsNot Nothing Then
-                        temp = Convert.ToByte(targetSpeedLowItem.Values(0))
+                    Dim targetSpeedHighItem = unitData.Items.FirstOrDefault(Function(d As TransferUnitItem) d.Key = key And d.UseManual.IsChecked)
+                    If targetSpeedHighItem IsNot Nothing Then
+                        temp = Convert.ToByte(targetSpeedHighItem.Values(0))
                         temp <<= 4
                     End If
                 End If
 
 
             End If
-            Dim targetSpeedHightKey = item.Keys(3)
-            Dim targetSpeedHightItem = unitData.Items.FirstOrDefault(Function(d As TransferUnitItem) d.Key = targetSpeedHightKey And d.UseManual.IsChecked)
-            If targetSpeedHightItem IsNot Nothing Then
+            Dim targetSpeedLowKey = item.Keys(3)
+            Dim targetSpeedLowItem = unitData.Items.FirstOrDefault(Function(d As TransferUnitItem) d.Key = targetSpeedLowKey And d.UseManual.IsChecked)
+            If targetSpeedLowItem IsNot Nothing Then
                 ' The low nibble is added, e.g. high 2 and low 3 give 0x23 = 35.
-                temp += Convert.ToByte(targetSpeedHightItem.Values(0))
+                temp += Convert.ToByte(targetSpeedLowItem.Values(0))
             End If
 
             Return temp
