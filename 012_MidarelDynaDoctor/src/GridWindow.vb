@@ -260,7 +260,7 @@ Public NotInheritable Class GridWindow
 
 
     Protected Overrides Function CreateBitmap() As Bitmap
-        Dim bitmap2 = MyBase.CreateBitmap()
+        Dim bitmap = MyBase.CreateBitmap()
 
         Dim basicSheets As New List(Of VALRIVIA.Framework.UI.Forms.Control.BasicSheet)
 
@@ -284,17 +284,17 @@ Public NotInheritable Class GridWindow
         End Select
 
         For Each sheet In basicSheets
-            Dim p1 = sheet.Parent.PointToScreen(sheet.Location)
-            Dim p2 = Me.PointToClient(p1)
+            Dim screenPoint = sheet.Parent.PointToScreen(sheet.Location)
+            Dim clientPoint = Me.PointToClient(screenPoint)
             ' Shifts the client point by the frame thickness and caption height, so each sheet
             ' lands at its place within the window bitmap.
-            p2.Offset(SystemInformation.HorizontalResizeBorderThickness, SystemInformation.HorizontalResizeBorderThickness + SystemInformation.CaptionHeight)
-            Dim rec As New Rectangle(p2, sheet.Size)
+            clientPoint.Offset(SystemInformation.HorizontalResizeBorderThickness, SystemInformation.HorizontalResizeBorderThickness + SystemInformation.CaptionHeight)
+            Dim rec As New Rectangle(clientPoint, sheet.Size)
             ' Each sheet renders itself into its rectangle, covering only the sheets on view.
-            sheet.DrawToBitmap(bitmap2, rec)
+            sheet.DrawToBitmap(bitmap, rec)
         Next
 
-        Return bitmap2
+        Return bitmap
     End Function
 
     Private Function GetCurrentTabIndex() As Integer
