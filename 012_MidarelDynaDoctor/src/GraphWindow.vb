@@ -458,16 +458,16 @@ Public NotInheritable Class GraphWindow : Inherits ChildWindow : Implements IRet
 
 		'良く分からないけど、タブが空の場合はLeftタブから情報を持ってくる必要がある
 		If chart.Axes.Left.Labels.Items.Count = 0 OrElse chart.Axes.Left.Labels.Items.Count <> leftSetting.DivideCount + 1 OrElse isChangable Then
-			Dim setting1 As New ChartAxis.Setting
+			Dim rangeSetting As New ChartAxis.Setting
 
-			setting1.Location = AxisLocation.Left
-			setting1.Range.Minimum = leftSetting.Minimum
-			setting1.Range.Maximum = leftSetting.Maximum
-			setting1.Scale.Count = leftSetting.DivideCount
-			setting1.Scale.Interval = leftSetting.ScaleInterval
-			setting1.Label.IsDateTime = False
+			rangeSetting.Location = AxisLocation.Left
+			rangeSetting.Range.Minimum = leftSetting.Minimum
+			rangeSetting.Range.Maximum = leftSetting.Maximum
+			rangeSetting.Scale.Count = leftSetting.DivideCount
+			rangeSetting.Scale.Interval = leftSetting.ScaleInterval
+			rangeSetting.Label.IsDateTime = False
 
-			graphics.SetRange(setting1)
+			graphics.SetRange(rangeSetting)
 		End If
 
 		'上記の動きをカスタムタブの数だけ繰り返す
@@ -476,34 +476,34 @@ Public NotInheritable Class GraphWindow : Inherits ChildWindow : Implements IRet
 
 			'Leftタブから情報を持ってくる必要がある
 			If customAxis.Labels.Items.Count = 0 Then
-				Dim setting1 As New ChartAxis.Setting
+				Dim rangeSetting As New ChartAxis.Setting
 
-				setting1.Location = AxisLocation.Custom
-				setting1.CustomIndex = i
-				setting1.Range.Minimum = CInt(customAxis.Minimum)
-				setting1.Range.Maximum = CInt(customAxis.Maximum)
-				setting1.Scale.Count = leftSetting.DivideCount
-				setting1.Scale.Interval = leftSetting.ScaleInterval
-				setting1.Label.IsDateTime = False
+				rangeSetting.Location = AxisLocation.Custom
+				rangeSetting.CustomIndex = i
+				rangeSetting.Range.Minimum = CInt(customAxis.Minimum)
+				rangeSetting.Range.Maximum = CInt(customAxis.Maximum)
+				rangeSetting.Scale.Count = leftSetting.DivideCount
+				rangeSetting.Scale.Interval = leftSetting.ScaleInterval
+				rangeSetting.Label.IsDateTime = False
 
-				graphics.SetRange(setting1)
+				graphics.SetRange(rangeSetting)
 			End If
 		Next
 
 		' 軸設定
 		If Parameter.RecordSetting.OperatingMode = OperatingMode.History Then
-			Dim setting1 As New ChartAxis.Setting
+			Dim rangeSetting As New ChartAxis.Setting
 
-			setting1.Location = AxisLocation.Bottom
-			setting1.Range.Minimum = bottomSetting.Minimum
-			setting1.Range.Maximum = bottomSetting.Maximum
-			setting1.Scale.Count = bottomSetting.DivideCount
-			setting1.Scale.Interval = bottomSetting.ScaleInterval
-			setting1.Label.IsDateTime = True
-			setting1.Label.DateTimeStep = bottomSetting.DateTimeStep
-			setting1.Label.DateTimeInterval = CInt(Parameter.RecordSetting.Interval)
+			rangeSetting.Location = AxisLocation.Bottom
+			rangeSetting.Range.Minimum = bottomSetting.Minimum
+			rangeSetting.Range.Maximum = bottomSetting.Maximum
+			rangeSetting.Scale.Count = bottomSetting.DivideCount
+			rangeSetting.Scale.Interval = bottomSetting.ScaleInterval
+			rangeSetting.Label.IsDateTime = True
+			rangeSetting.Label.DateTimeStep = bottomSetting.DateTimeStep
+			rangeSetting.Label.DateTimeInterval = CInt(Parameter.RecordSetting.Interval)
 
-			graphics.SetRange(setting1)
+			graphics.SetRange(rangeSetting)
 		End If
 
 	End Sub
