@@ -151,13 +151,13 @@ e As System.EventArgs) Handles PrinterSettingButton.Click
         'ダミーのプリンタドキュメントを生成して 
         'デフォルトのプリンタ設定を取得します 
         If Not PrinterSettings.InstalledPrinters.Count = 0 Then
-            Dim PrintDocument1 As New PrintDocument()
+            Dim document As New PrintDocument()
             ' The output is a single page. Collate is off; the printer makes the copies from the
             ' settings.
-            PrintDocument1.PrinterSettings.MinimumPage = 1
-            PrintDocument1.PrinterSettings.MaximumPage = 1
-            PrintDocument1.PrinterSettings.Collate = False
-            _printerSettings = PrintDocument1.PrinterSettings
+            document.PrinterSettings.MinimumPage = 1
+            document.PrinterSettings.MaximumPage = 1
+            document.PrinterSettings.Collate = False
+            _printerSettings = document.PrinterSettings
 
             'デフォルトのプリンタ名を設定
             PrinterNameLabel.Text = _printerSettings.PrinterName
