@@ -55,8 +55,8 @@ Public NotInheritable Class PrintingImageDialog
             ' The bitmap's pixel size is used as the drawn size at the top-left margin, so the
             ' image is not scaled to fit the page.
             Using bmp As Bitmap = Target.CreateBitmap()
-                Dim w As Single = CType(bmp.Width, Single)
-                Dim h As Single = CType(bmp.Height, Single)
+                Dim w As Single = bmp.Width
+                Dim h As Single = bmp.Height
                 e.Graphics.DrawImage(bmp, e.MarginBounds.X, e.MarginBounds.Y, w, h)
             End Using
             ' For collated output, one page is drawn per callback until ToPage is reached.
