@@ -838,8 +838,8 @@ Partial Public Class MasterWindow
     ''' kBtu pair with American; there is no separate weight menu.
     ''' </summary>
     Private Sub UnitCapacityClicked(ByVal clickedMenu As ToolStripMenuItem, ByVal capacityUnit As PowerUnits, ByVal weightUnit As GravityUnits)
-        Dim _message As MessageID
-        Dim _message2 As MessageID
+        Dim _capacityMessage As MessageID
+        Dim _weightMessage As MessageID
 
         For Each _menu As ToolStripMenuItem In Me.UnitCapacityToolStripMenuItem.DropDownItems
             _menu.Checked = (_menu Is clickedMenu)
@@ -853,21 +853,21 @@ Partial Public Class MasterWindow
         Me.Analyzer.WeightUnit = Me.Parameter.WeightUnit
         Select Case capacityUnit
             Case PowerUnits.PS
-                _message = MessageID.M217
+                _capacityMessage = MessageID.M217
             Case PowerUnits.RT
-                _message = MessageID.M218
+                _capacityMessage = MessageID.M218
             Case PowerUnits.kBtu
-                _message = MessageID.M232
+                _capacityMessage = MessageID.M232
         End Select
-        Me.CapacityUnitToolStripStatusLabel.Text = Me.MessageManager.GetMessage(_message)
+        Me.CapacityUnitToolStripStatusLabel.Text = Me.MessageManager.GetMessage(_capacityMessage)
 
         Select Case weightUnit
             Case GravityUnits.Metric
-                _message2 = MessageID.M221
+                _weightMessage = MessageID.M221
             Case GravityUnits.American
-                _message2 = MessageID.M222
+                _weightMessage = MessageID.M222
         End Select
-        Me.WeightUnitToolStripStatusLabel.Text = Me.MessageManager.GetMessage(_message2)
+        Me.WeightUnitToolStripStatusLabel.Text = Me.MessageManager.GetMessage(_weightMessage)
 
         Me.ChangeChildrenUnit()
     End Sub
