@@ -136,14 +136,14 @@ Public NotInheritable Class SystemControlWindow
             If Not Integer.TryParse(input, num) Then Return
             ' Out-of-range input is clamped to the bar's range. For example, with Maximum 99,
             ' typing 150 gives 99 and -5 gives 0.
-            Dim tmp As Integer = NumberUtils.Saturate(HistoryHScrollBar.Maximum, HistoryHScrollBar.Minimum, Integer.Parse(RecordNoTextBox.Text))
-            If HistoryHScrollBar.Value <> tmp Then
+            Dim corrected As Integer = NumberUtils.Saturate(HistoryHScrollBar.Maximum, HistoryHScrollBar.Minimum, Integer.Parse(RecordNoTextBox.Text))
+            If HistoryHScrollBar.Value <> corrected Then
                 ' Setting Value raises ValueChanged, which rewrites this text box, so the bar is
                 ' only set when it differs.
-                HistoryHScrollBar.Value = tmp
+                HistoryHScrollBar.Value = corrected
             End If
             ' The clamped number is written back so the box shows the record actually displayed.
-            RecordNoTextBox.Text = tmp.ToString()
+            RecordNoTextBox.Text = corrected.ToString()
         Catch ex As Exception
             ShowException(ex)
         End Try
