@@ -189,7 +189,7 @@ Namespace Sheets
 		''' <param name="pointer">ポインタの位置を指定します。</param>
 		Public Sub SetItem(indicationCollection As IndicationCollection, pointer As Int32)
 
-			Dim temp = indicationCollection _
+			Dim sectionEntity = indicationCollection _
 							.GetEntityBySection(Section) _
 							.Clone()
 
@@ -202,7 +202,7 @@ Namespace Sheets
 				Dim num = GetDisplayRound(round, pointer)
 				Dim text = num.ToString(CultureInfo.InvariantCulture)
 
-				For Each item In temp.Items.Where(Function(x) x.Order = round)
+				For Each item In sectionEntity.Items.Where(Function(x) x.Order = round)
 
 					' Column is overwritten with the display number, so items of the same round
 					' all show the same label.
@@ -214,7 +214,7 @@ Namespace Sheets
 
 			Dim collection = New IndicationCollection From
 					{
-						temp
+						sectionEntity
 					}
 
 			MyBase.SetItem(collection)
@@ -443,15 +443,15 @@ Namespace Sheets
 			If Not _cache.TryGetValue(DisplayRound, value) Then
 
 				' バインドする
-                Dim temp = indicationCollection _
+                Dim sectionEntity = indicationCollection _
 						   .GetEntityBySection(Section) _
 						   .Clone()
 
 				' 規定範囲外の行を削除.
-				Dim offsets = (From item In temp.Items Where item.Order < _minimumRound OrElse _maximumRound < item.Order).ToArray()
+				Dim offsets = (From item In sectionEntity.Items Where item.Order < _minimumRound OrElse _maximumRound < item.Order).ToArray()
 
 				' 規定範囲内の行.
-				Dim targets = (From item In temp.Items Where item.Order = DisplayRound).ToArray()
+				Dim targets = (From item In sectionEntity.Items Where item.Order = DisplayRound).ToArray()
 
 				' オフセット値.
 				Dim offset As Integer = If(String.IsNullOrEmpty(OffsetTag), 0, offsets.Count(Function(item) item.Links.Contains(OffsetTag)))
@@ -486,16 +486,16 @@ Namespace Sheets
 				End If
 
 				' 出力対象.
-				temp.Items.Clear()
+				sectionEntity.Items.Clear()
 				' Any in-range item whose Order differs from DisplayRound is dropped here. Offset
 				' rows are listed before target rows.
-				temp.Items.AddRange(offsets)
-				temp.Items.AddRange(targets)
+				sectionEntity.Items.AddRange(offsets)
+				sectionEntity.Items.AddRange(targets)
 
 				' 表示.
 				value = New IndicationCollection From
 					{
-						temp
+						sectionEntity
 					}
 				_cache.Add(DisplayRound, value)
 			End If
