@@ -21,16 +21,7 @@ Namespace Entity
         ''' </summary>
         Public Overloads Function Equals(other As IpduItemCollection) As Boolean Implements IEquatable(Of IpduItemCollection).Equals
             If other Is Nothing Then Return False
-            Dim remaining As New List(Of IpduItem)
-            For Each otherItem As IpduItem In other
-                remaining.Add(otherItem)
-            Next
-            For Each item As IpduItem In Me
-                Dim index As Integer = remaining.IndexOf(item)
-                If index < 0 Then Return False
-                remaining.RemoveAt(index)
-            Next
-            Return remaining.Count = 0
+            Return Me.HasSameItems(other)
         End Function
 
         ''' <summary>

@@ -22,30 +22,7 @@ Public Class HorsepowerCombination
         End If
 
         ' Equal when both hold the same values the same number of times, so the order of the values does not matter.
-        Dim mine As New List(Of Double)
-        For Each Value As Double In Me
-            mine.Add(Value)
-        Next
-
-        Dim theirs As New List(Of Double)
-        For Each Value As Double In other
-            theirs.Add(Value)
-        Next
-
-        If mine.Count <> theirs.Count Then
-            Return False
-        End If
-
-        mine.Sort()
-        theirs.Sort()
-
-        For i As Integer = 0 To mine.Count - 1
-            If Not mine(i).Equals(theirs(i)) Then
-                Return False
-            End If
-        Next
-
-        Return True
+        Return Me.HasSameItems(other)
     End Function
 #End Region
 

@@ -30,24 +30,8 @@ Namespace Entity
       End If
 
       ' Equality compares the items regardless of order, counting how often each one occurs.
-      For Each entity As HorsepowerCombinationDetailItem In Me
-        If CountOf(Me, entity) <> CountOf(other, entity) Then Return False
-      Next
+      Return Me.HasSameItems(other)
 
-      For Each entity As HorsepowerCombinationDetailItem In other
-        If CountOf(Me, entity) <> CountOf(other, entity) Then Return False
-      Next
-
-      Return True
-
-    End Function
-
-    Private Shared Function CountOf(ByVal items As HorsepowerCombinationDetail, ByVal item As HorsepowerCombinationDetailItem) As Integer
-      Dim n As Integer = 0
-      For Each entity As HorsepowerCombinationDetailItem In items
-        If Object.Equals(entity, item) Then n += 1
-      Next
-      Return n
     End Function
 
     ''' <summary>ハッシュ値の取得</summary>

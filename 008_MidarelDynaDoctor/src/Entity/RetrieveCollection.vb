@@ -21,21 +21,7 @@ Namespace Entity
 		''' <returns>同じとみなされる場合は true。その他の場合は false。</returns>
 		Public Overloads Function Equals(other As RetrieveCollection) As Boolean Implements IEquatable(Of RetrieveCollection).Equals
 			If other Is Nothing Then Return False
-			For Each item As RetrieveEntity In Me
-				If CountOf(Me, item) <> CountOf(other, item) Then Return False
-			Next
-			For Each item As RetrieveEntity In other
-				If CountOf(Me, item) <> CountOf(other, item) Then Return False
-			Next
-			Return True
-		End Function
-
-		Private Shared Function CountOf(items As RetrieveCollection, target As RetrieveEntity) As Integer
-			Dim n As Integer = 0
-			For Each item As RetrieveEntity In items
-				If Object.Equals(item, target) Then n += 1
-			Next
-			Return n
+			Return Me.HasSameItems(other)
 		End Function
 
 		''' <summary>このインスタンスのハッシュ値を取得します。</summary>

@@ -38,14 +38,7 @@ Namespace Entity
         Public Overloads Function Equals(other As SpecCollection) As Boolean Implements IEquatable(Of SpecCollection).Equals
             If other Is Nothing Then Return False
             ' Equality matches each spec with an equal one in the other collection, so element order does not matter.
-            Dim remaining As New List(Of SpecEntity)
-            For Each spec As SpecEntity In other
-                remaining.Add(spec)
-            Next
-            For Each spec As SpecEntity In Me
-                If Not remaining.Remove(spec) Then Return False
-            Next
-            Return remaining.Count = 0
+            Return Me.HasSameItems(other)
         End Function
 
         Public Overrides Function GetHashCode() As Integer

@@ -1,4 +1,3 @@
-Imports System.Collections.Generic
 Imports VALRIVIA.Framework.Collections
 
 Namespace Table
@@ -57,19 +56,7 @@ Namespace Table
 
         Public Overloads Function Equals(other As ClientCollection) As Boolean Implements IEquatable(Of ClientCollection).Equals
             If other Is Nothing Then Return False
-
-            Dim remaining As New List(Of Client)
-            For Each entity As Client In other
-                remaining.Add(entity)
-            Next
-
-            For Each entity As Client In Me
-                Dim index As Integer = remaining.IndexOf(entity)
-                If index < 0 Then Return False
-                remaining.RemoveAt(index)
-            Next
-
-            Return remaining.Count = 0
+            Return Me.HasSameItems(other)
         End Function
 
         ''' <summary>

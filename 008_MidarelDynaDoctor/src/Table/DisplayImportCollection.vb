@@ -95,27 +95,7 @@ Namespace Table
             End If
             ' Equality is decided by how often each record occurs in both collections, so the same
             ' records in a different order count as equal.
-            For Each item As DisplayImport In Me
-                If CountOf(Me, item) <> CountOf(other, item) Then
-                    Return False
-                End If
-            Next
-            For Each item As DisplayImport In other
-                If CountOf(Me, item) <> CountOf(other, item) Then
-                    Return False
-                End If
-            Next
-            Return True
-        End Function
-
-        Private Shared Function CountOf(ByVal items As DisplayImportCollection, ByVal target As DisplayImport) As Integer
-            Dim total As Integer = 0
-            For Each item As DisplayImport In items
-                If Object.Equals(item, target) Then
-                    total += 1
-                End If
-            Next
-            Return total
+            Return Me.HasSameItems(other)
         End Function
 
         ''' <summary>

@@ -1,4 +1,3 @@
-Imports System.Collections.Generic
 Imports VALRIVIA.Framework.Collections
 
 Namespace Table
@@ -39,19 +38,7 @@ Namespace Table
 
         Public Overloads Function Equals(other As GraphImportCollection) As Boolean Implements IEquatable(Of GraphImportCollection).Equals
             If other Is Nothing Then Return False
-
-            Dim remaining As New List(Of GraphImport)
-            For Each entity As GraphImport In other
-                remaining.Add(entity)
-            Next
-
-            For Each entity As GraphImport In Me
-                Dim index As Integer = remaining.FindIndex(Function(x) Object.Equals(entity, x))
-                If index < 0 Then Return False
-                remaining.RemoveAt(index)
-            Next
-
-            Return remaining.Count = 0
+            Return Me.HasSameItems(other)
         End Function
 
         ''' <summary>

@@ -1,4 +1,3 @@
-Imports System.Collections.Generic
 Imports VALRIVIA.Framework.Collections
 Imports Midarel.DynaDoctor.Table
 
@@ -62,21 +61,7 @@ Public Class IceModelCollection
             Return False
         End If
         ' Compares the items without regard to order, matching each item once.
-        If Me.Count <> other.Count Then
-            Return False
-        End If
-        Dim rest As New List(Of IceModel)()
-        For Each item As IceModel In other
-            rest.Add(item)
-        Next
-        For Each item As IceModel In Me
-            Dim i As Int32 = rest.IndexOf(item)
-            If i < 0 Then
-                Return False
-            End If
-            rest.RemoveAt(i)
-        Next
-        Return True
+        Return Me.HasSameItems(other)
     End Function
 
     Public Overrides Function GetHashCode() As Int32

@@ -1,4 +1,3 @@
-Imports System.Collections.Generic
 Imports VALRIVIA.Framework.Collections
 
 Namespace Table
@@ -85,16 +84,7 @@ Namespace Table
 				Return False
 			End If
 			' Equality matches each element once against the other collection, so element order does not matter.
-			If Me.Count <> other.Count Then
-				Return False
-			End If
-			Dim remaining As New List(Of IceResult)(other)
-			For Each entity As IceResult In Me
-				If Not remaining.Remove(entity) Then
-					Return False
-				End If
-			Next
-			Return True
+			Return Me.HasSameItems(other)
 		End Function
 
 		''' <summary>

@@ -1,4 +1,3 @@
-Imports System.Collections.Generic
 Imports VALRIVIA.Framework.Collections
 
 Namespace Table
@@ -102,16 +101,7 @@ Namespace Table
 				Return False
 			End If
 			' Each element must be matched by an equal element of other, so element order does not matter.
-			If Me.Count <> other.Count Then
-				Return False
-			End If
-			Dim remaining As New List(Of IndoorModel)(other)
-			For Each entity As IndoorModel In Me
-				If Not remaining.Remove(entity) Then
-					Return False
-				End If
-			Next
-			Return True
+			Return Me.HasSameItems(other)
 		End Function
 
 		''' <summary>
@@ -379,16 +369,7 @@ Namespace Table
 			If other Is Nothing Then
 				Return False
 			End If
-			If Me.Count <> other.Count Then
-				Return False
-			End If
-			Dim remaining As New List(Of IndoorResult)(other)
-			For Each entity As IndoorResult In Me
-				If Not remaining.Remove(entity) Then
-					Return False
-				End If
-			Next
-			Return True
+			Return Me.HasSameItems(other)
 		End Function
 
 		''' <summary>

@@ -99,25 +99,7 @@ Namespace Table
 				Return False
 			End If
 			' Element order does not matter; each element must occur equally often in both.
-			If Me.Count <> other.Count OrElse Not Me.GetHashCode.Equals(other.GetHashCode) Then
-				Return False
-			End If
-			For Each entity As OutdoorModel In Me
-				If CountOf(Me, entity) <> CountOf(other, entity) Then
-					Return False
-				End If
-			Next
-			Return True
-		End Function
-
-		Private Shared Function CountOf(ByVal collection As OutdoorModelCollection, ByVal model As OutdoorModel) As Integer
-			Dim found As Integer = 0
-			For Each entity As OutdoorModel In collection
-				If entity.Equals(model) Then
-					found += 1
-				End If
-			Next
-			Return found
+			Return Me.HasSameItems(other)
 		End Function
 
 		''' <summary>
@@ -397,25 +379,7 @@ Namespace Table
 				Return False
 			End If
 			' Element order does not matter; each element must occur equally often in both.
-			If Me.Count <> other.Count OrElse Not Me.GetHashCode.Equals(other.GetHashCode) Then
-				Return False
-			End If
-			For Each entity As OutdoorResult In Me
-				If CountOf(Me, entity) <> CountOf(other, entity) Then
-					Return False
-				End If
-			Next
-			Return True
-		End Function
-
-		Private Shared Function CountOf(ByVal collection As OutdoorResultCollection, ByVal row As OutdoorResult) As Integer
-			Dim found As Integer = 0
-			For Each entity As OutdoorResult In collection
-				If entity.Equals(row) Then
-					found += 1
-				End If
-			Next
-			Return found
+			Return Me.HasSameItems(other)
 		End Function
 
 		''' <summary>

@@ -1,4 +1,3 @@
-Imports System.Collections.Generic
 Imports VALRIVIA.Framework.Collections
 
 Namespace Table
@@ -80,15 +79,7 @@ Namespace Table
 				Return False
 			End If
 			' Equality matches elements one for one, so element order does not matter.
-			Dim remaining As New List(Of PipeInformation)(other)
-			For Each information As PipeInformation In Me
-				Dim index As Integer = remaining.IndexOf(information)
-				If index < 0 Then
-					Return False
-				End If
-				remaining.RemoveAt(index)
-			Next
-			Return remaining.Count = 0
+			Return Me.HasSameItems(other)
 		End Function
 
 		''' <summary>

@@ -65,16 +65,7 @@ Namespace Table
                 Return False
             Else
                 ' Equality is decided by matching every entry one to one, so entry order does not matter.
-                Dim remaining As New System.Collections.Generic.List(Of Tester)
-                For Each entity As Tester In other
-                    remaining.Add(entity)
-                Next
-                For Each entity As Tester In Me
-                    If Not remaining.Remove(entity) Then
-                        Return False
-                    End If
-                Next
-                Return remaining.Count = 0
+                Return Me.HasSameItems(other)
             End If
         End Function
         ''' <summary>

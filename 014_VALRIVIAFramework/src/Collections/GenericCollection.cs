@@ -55,6 +55,22 @@ namespace VALRIVIA.Framework.Collections
             return copy;
         }
 
+        /// <summary>
+        /// 順序を問わず、other と等しい要素を同じ数だけ保持しているかどうかを返します。
+        /// </summary>
+        /// <param name="other">比較するコレクション。</param>
+        /// <returns>等しい要素を同じ数だけ保持している場合は true。</returns>
+        protected bool HasSameItems(IEnumerable<T> other)
+        {
+            List<T> remaining = new List<T>(other);
+            foreach (T item in this)
+            {
+                if (!remaining.Remove(item))
+                    return false;
+            }
+            return remaining.Count == 0;
+        }
+
         #endregion
     }
 }

@@ -24,18 +24,7 @@ Public Class CheckItemCollection
             Return False
         End If
         ' Two item collections count as equal when they hold the same items, in any order.
-        Dim remaining As New List(Of CheckItemEntity)
-        For Each entity As CheckItemEntity In other
-            remaining.Add(entity)
-        Next
-        For Each entity As CheckItemEntity In Me
-            Dim index As Integer = remaining.FindIndex(Function(x) Object.Equals(entity, x))
-            If index < 0 Then
-                Return False
-            End If
-            remaining.RemoveAt(index)
-        Next
-        Return remaining.Count = 0
+        Return Me.HasSameItems(other)
     End Function
 #End Region
 

@@ -42,21 +42,7 @@ Public Class CheckSheetCollection
             Return False
         End If
         ' Two collections count as equal when they hold the same sheets the same number of times, in any order.
-        For Each entity As CheckSheetEntity In Me
-            If CountOf(Me, entity) <> CountOf(other, entity) Then Return False
-        Next
-        For Each entity As CheckSheetEntity In other
-            If CountOf(Me, entity) <> CountOf(other, entity) Then Return False
-        Next
-        Return True
-    End Function
-
-    Private Shared Function CountOf(items As CheckSheetCollection, target As CheckSheetEntity) As Integer
-        Dim n As Integer = 0
-        For Each entity As CheckSheetEntity In items
-            If Object.Equals(entity, target) Then n += 1
-        Next
-        Return n
+        Return Me.HasSameItems(other)
     End Function
 #End Region
 
