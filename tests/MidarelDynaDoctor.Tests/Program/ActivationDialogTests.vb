@@ -35,14 +35,7 @@ Namespace Program
                 ' MenuWindow.ActivationLinkLabel_LinkClicked: create a licence request.
                 Using dialog As New ActivationDialog With {.Controller = controller}
                     dialog.Show()
-                    Find(Of Button)(dialog, "WizardSelectNextButton").PerformClick()
-                    Find(Of Control)(dialog, "CountryTextBox").Text = "Germany"
-                    Find(Of Control)(dialog, "SalesTextBox").Text = "Acme Service"
-                    Find(Of Control)(dialog, "FirstNameTextBox").Text = "Anna"
-                    Find(Of Control)(dialog, "LastNameTextBox").Text = "Berg"
-                    Find(Of Control)(dialog, "MailAddressTextBox").Text = "anna@example.org"
-                    Find(Of Control)(dialog, "TelephoneTextBox").Text = "+49 30 1234"
-                    Find(Of Button)(dialog, "UserInfoNextButton").PerformClick()
+                    EnterUserInformation(dialog)
                     Find(Of Control)(dialog, "SavePathTextBox").Text = request
                     Find(Of Button)(dialog, "LicenseSaveNextButton").PerformClick()
                 End Using
@@ -67,6 +60,18 @@ Namespace Program
             End Try
         End Sub
 
+        ''' <summary>The wizard's request path up to the save page: the user's details entered, then Next.</summary>
+        Private Shared Sub EnterUserInformation(ByVal dialog As ActivationDialog)
+            Find(Of Button)(dialog, "WizardSelectNextButton").PerformClick()
+            Find(Of Control)(dialog, "CountryTextBox").Text = "Germany"
+            Find(Of Control)(dialog, "SalesTextBox").Text = "Acme Service"
+            Find(Of Control)(dialog, "FirstNameTextBox").Text = "Anna"
+            Find(Of Control)(dialog, "LastNameTextBox").Text = "Berg"
+            Find(Of Control)(dialog, "MailAddressTextBox").Text = "anna@example.org"
+            Find(Of Control)(dialog, "TelephoneTextBox").Text = "+49 30 1234"
+            Find(Of Button)(dialog, "UserInfoNextButton").PerformClick()
+        End Sub
+
         <Fact>
         Public Sub WizardReportsARequestThatCannotBeSavedAndStaysOpen()
             RunInProgram(AddressOf SaveIntoMissingFolder)
@@ -78,14 +83,7 @@ Namespace Program
             Answers("UserRegistrationDialog") = Sub(f) f.DialogResult = DialogResult.OK
             Using dialog As New ActivationDialog
                 dialog.Show()
-                Find(Of Button)(dialog, "WizardSelectNextButton").PerformClick()
-                Find(Of Control)(dialog, "CountryTextBox").Text = "Germany"
-                Find(Of Control)(dialog, "SalesTextBox").Text = "Acme Service"
-                Find(Of Control)(dialog, "FirstNameTextBox").Text = "Anna"
-                Find(Of Control)(dialog, "LastNameTextBox").Text = "Berg"
-                Find(Of Control)(dialog, "MailAddressTextBox").Text = "anna@example.org"
-                Find(Of Control)(dialog, "TelephoneTextBox").Text = "+49 30 1234"
-                Find(Of Button)(dialog, "UserInfoNextButton").PerformClick()
+                EnterUserInformation(dialog)
                 ' The chosen folder is gone: the write fails, the user is told, and the wizard stays open.
                 Find(Of Control)(dialog, "SavePathTextBox").Text = request
                 Find(Of Button)(dialog, "LicenseSaveNextButton").PerformClick()
