@@ -137,7 +137,8 @@ Partial Public Class EepromInformationDialog
                 ' previous value is restored after the progress dialog closes.
                 Parameter.SerialSetting.ReadQueueLimit = 0
 
-                Dim restored = False
+                Dim progressResult As DialogResult
+                Dim progressFilePath As String = Nothing
                 Try
                     Using progressDialog As New EepromProgressDialog With {
                         .CollectMode = Global.Midarel.DynaDoctor.Controller.CollectMode.Eeprom,
@@ -146,30 +147,23 @@ Partial Public Class EepromInformationDialog
                         .UartController = Controller,
                         .Scrutineer = Scrutineer
                     }
-                        Dim progressResult = progressDialog.ShowDialog(Me)
-
-                        ' レコーダーを再開する
-                        If currentRecordState = RecordState.Record Then
-                            Recorder.Start()
-                        End If
-
-                        Parameter.SerialSetting.ReadQueueLimit = readQueueLimit
-                        restored = True
-
-                        If progressResult = System.Windows.Forms.DialogResult.OK Then
-                            ' The progress dialog's FilePath is opened, not the path chosen in the
-                            ' save dialog.
-                            OpenFile(progressDialog.FilePath)
-                        End If
+                        progressResult = progressDialog.ShowDialog(Me)
+                        progressFilePath = progressDialog.FilePath
                     End Using
                 Finally
-                    If Not restored Then
-                        If currentRecordState = RecordState.Record Then
-                            Recorder.Start()
-                        End If
-                        Parameter.SerialSetting.ReadQueueLimit = readQueueLimit
+                    ' レコーダーを再開する
+                    If currentRecordState = RecordState.Record Then
+                        Recorder.Start()
                     End If
+
+                    Parameter.SerialSetting.ReadQueueLimit = readQueueLimit
                 End Try
+
+                If progressResult = System.Windows.Forms.DialogResult.OK Then
+                    ' The progress dialog's FilePath is opened, not the path chosen in the
+                    ' save dialog.
+                    OpenFile(progressFilePath)
+                End If
             End Using
         Catch ex As Exception
             ShowException(ex)
