@@ -15,9 +15,11 @@ Public Class PasswordDialog
 
     Private Sub OkActionButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OkActionButton.Click
         Try
-            ' Any mismatch sets Cancel, which closes the modal dialog; the ordinal comparison is
-            ' case-sensitive.
-            DialogResult = If(String.Equals(PasswordTextBox.Text, "DYNA"), DialogResult.OK, DialogResult.Cancel)
+            ' Any mismatch sets Cancel, which closes the modal dialog; the typed text's SHA-256 digest is
+            ' compared ordinally with the stored digest of the password, so the check is case-sensitive.
+            Using sha As System.Security.Cryptography.SHA256 = System.Security.Cryptography.SHA256.Create()
+                DialogResult = If(String.Equals(BitConverter.ToString(sha.ComputeHash(System.Text.Encoding.UTF8.GetBytes(PasswordTextBox.Text))).Replace("-", "").ToLowerInvariant(), "f0289208e4d707e3df07d69374184bbb07a5d9891729be3849443de6021707f6"), DialogResult.OK, DialogResult.Cancel)
+            End Using
 
         Catch ex As Exception
             ShowException(ex)

@@ -11,13 +11,16 @@ Public Class PasswordDialog
 
     Private Sub OkActionButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OkActionButton.Click
         Try
-            ' The comparison is exact and case-sensitive; any other text, including empty, closes
-            ' with Cancel rather than allowing a retry.
-            If String.Equals(PasswordTextBox.Text, "SWRT") Then
-                Me.DialogResult = Windows.Forms.DialogResult.OK
-            Else
-                Me.DialogResult = Windows.Forms.DialogResult.Cancel
-            End If
+            ' The typed text's SHA-256 digest is compared exactly with the stored digest of the password,
+            ' so the check is case-sensitive; any other text, including empty, closes with Cancel rather
+            ' than allowing a retry.
+            Using sha As System.Security.Cryptography.SHA256 = System.Security.Cryptography.SHA256.Create()
+                If String.Equals(BitConverter.ToString(sha.ComputeHash(System.Text.Encoding.UTF8.GetBytes(PasswordTextBox.Text))).Replace("-", "").ToLowerInvariant(), "eede79c116d4bc9e698fe8ef4575fa96d3c58ac9b99912ffd0a90febe5d34987") Then
+                    Me.DialogResult = Windows.Forms.DialogResult.OK
+                Else
+                    Me.DialogResult = Windows.Forms.DialogResult.Cancel
+                End If
+            End Using
         Catch ex As Exception
             ShowException(ex)
         End Try

@@ -3,6 +3,7 @@ Option Infer Off
 Option Strict On
 Imports VALRIVIA.Framework.UI.Forms.Control
 Imports System.ComponentModel
+Imports System.Security.Cryptography
 
 Public NotInheritable Class PasswordDialog
     Inherits BaseWindow
@@ -19,13 +20,16 @@ Public NotInheritable Class PasswordDialog
 
     Private Sub OkActionButton_Click(sender As System.Object, e As System.EventArgs) Handles OkActionButton.Click
         Try
-            ' Comparison is ordinal and case-sensitive. Any mismatch sets Cancel, which closes the
-            ' modal dialog, so the user gets no retry.
-            If String.Equals(PasswordTextBox.Text, GetCorrectPassword()) Then
-                DialogResult = Windows.Forms.DialogResult.OK
-            Else
-                DialogResult = Windows.Forms.DialogResult.Cancel
-            End If
+            ' The typed text's SHA-256 digest is compared ordinally with the stored digest, so the
+            ' check is case-sensitive. Any mismatch sets Cancel, which closes the modal dialog, so the
+            ' user gets no retry.
+            Using sha As SHA256 = SHA256.Create()
+                If String.Equals(BitConverter.ToString(sha.ComputeHash(System.Text.Encoding.UTF8.GetBytes(PasswordTextBox.Text))).Replace("-", "").ToLowerInvariant(), GetCorrectPassword()) Then
+                    DialogResult = Windows.Forms.DialogResult.OK
+                Else
+                    DialogResult = Windows.Forms.DialogResult.Cancel
+                End If
+            End Using
         Catch ex As Exception
             ShowException(ex)
         End Try
@@ -34,12 +38,13 @@ Public NotInheritable Class PasswordDialog
     Protected Overrides Sub Initialize()
         MyBase.Initialize()
     End Sub
+    ' Returns the SHA-256 digest (lowercase hex) of the Permission's password, not the password.
     Private Function GetCorrectPassword() As String
         Select Case Me.Permission
             Case Permissions.Dyna
-                Return "DYNA"
+                Return "f0289208e4d707e3df07d69374184bbb07a5d9891729be3849443de6021707f6"
             Case Permissions.Qa
-                Return "Vendor-QATeam"
+                Return "3ac881948eb709397a3857ad0ad7755904f9f96efb39c6bcf1b72c4e296a0260"
             Case Else
                 ' Any other Permission ends up in the Catch below, which leaves DialogResult unset
                 ' so the dialog stays open.
