@@ -39,7 +39,9 @@ Namespace File
         ''' </summary>
         Public Overrides ReadOnly Property RecordLength As Integer
             Get
-                Return 2606
+                ' 5 × 124 outdoor bytes plus 64 × 41 indoor bytes fill bytes 0 to 3243. Time text
+                ' at 3244 and date text at 3252 end the record at 3262.
+                Return 3262
             End Get
         End Property
 

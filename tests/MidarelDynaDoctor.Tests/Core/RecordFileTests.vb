@@ -80,26 +80,35 @@ Namespace Core
             End Using
         End Sub
 
-        <Fact>
-        Public Sub Dd4RecordFile_IsRecognizedAndSplitIntoUnitFrames()
-            ' One header block and one record of the new DD4 format (file version 2, 8638 bytes each).
-            Dim bytes(2 * 8638 - 1) As Byte
-            bytes(108) = 2
-            Dim record As Integer = 8638
-            ' Outdoor data is interleaved over five units: byte 7 is unit 2, data position 1.
-            bytes(record + 7) = &H42
-            Text.Encoding.ASCII.GetBytes("07:00:00").CopyTo(bytes, record + 8620)
-            Text.Encoding.ASCII.GetBytes("2026/05/06").CopyTo(bytes, record + 8628)
+        <Theory>
+        <InlineData(2, 8638)>
+        <InlineData(1, 3262)>
+        Public Sub Dd4RecordFile_IsRecognizedAndSplitIntoUnitFrames(ByVal version As Integer, ByVal recordLength As Integer)
+            ' One header block and two records of the new DD4 format (file version 2, 8638 bytes
+            ' each) or the old one (version 1, 3262 bytes each); a record ends with its time text
+            ' and then its date text.
+            Dim bytes(3 * recordLength - 1) As Byte
+            bytes(108) = CByte(version)
+            For n = 0 To 1
+                Dim record As Integer = (n + 1) * recordLength
+                ' Outdoor data is interleaved over five units: byte 7 is unit 2, data position 1.
+                bytes(record + 7) = CByte(&H42 + n)
+                Text.Encoding.ASCII.GetBytes("07:00:0" & n).CopyTo(bytes, record + recordLength - 18)
+                Text.Encoding.ASCII.GetBytes("2026/05/06").CopyTo(bytes, record + recordLength - 10)
+            Next
             Dim filePath = TempFile("old.dd4")
             IO.File.WriteAllBytes(filePath, bytes)
 
             Assert.Equal(FileType.DD4, FileTypeRecognizer.Recognize(filePath))
             Dim frames = ReadAll(filePath, FileType.DD4)
-            ' Five outdoor frames; indoor units without data give none.
-            Assert.Equal(5, frames.Count)
+            ' Five outdoor frames a record; indoor units without data give none.
+            Assert.Equal(10, frames.Count)
             Assert.Equal(New DateTime(2026, 5, 6, 7, 0, 0), frames(0).Time)
             Assert.Equal(2, frames(2).Value(1))
             Assert.Equal(&H42, frames(2).Value(3))
+            Assert.Equal(New DateTime(2026, 5, 6, 7, 0, 1), frames(5).Time)
+            Assert.Equal(2, frames(7).Value(1))
+            Assert.Equal(&H43, frames(7).Value(3))
         End Sub
 
         <Fact>
