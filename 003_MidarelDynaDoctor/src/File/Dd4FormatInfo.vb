@@ -60,7 +60,7 @@ Namespace File
 
         Public Overrides ReadOnly Property UpperCommandIndex As Integer
             Get
-                Return 1
+                Return 0
             End Get
         End Property
 
