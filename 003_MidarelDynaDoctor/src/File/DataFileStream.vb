@@ -157,6 +157,15 @@ Namespace File
         End Property
 
         ''' <summary>
+        ''' GetRange が末尾から戻る単位のレコード長 (DD4 の新形式で 8638)
+        ''' </summary>
+        Protected Overridable ReadOnly Property RecordLength As Integer
+            Get
+                Return DataLength.Dd4File
+            End Get
+        End Property
+
+        ''' <summary>
         ''' 基本となる一時間分のデータを示すバッファーサイズを取得する
         ''' </summary>
         ''' <returns></returns>
@@ -191,13 +200,14 @@ Namespace File
                 bufferPool.Frame.AddRange(temporaryPool.Frame)
             Loop
 
-            '最後の記録を取得する為、最後のブロックが記録された行（8638）の先頭に移動する
+            '最後の記録を取得する為、最後のブロックが記録された行（RecordLength）の先頭に移動する
             TemporaryBuffer.Clear()
 
             ' Leftover bytes from the first pass are cleared first, or they would be joined to
             ' bytes from the tail. Stepping back by the bytes already read, cut down to whole
-            ' 8638-byte records, makes the tail pass start on a record boundary before the end.
-            Seek((readLength \ DataLength.Dd4File) * DataLength.Dd4File * -1, SeekOrigin.End)               '移動先にずれた分、末尾行としてファイルにある情報があればよいので移動先を補正する
+            ' records of RecordLength bytes, makes the tail pass start on a record boundary before
+            ' the end.
+            Seek((readLength \ RecordLength) * RecordLength * -1, SeekOrigin.End)               '移動先にずれた分、末尾行としてファイルにある情報があればよいので移動先を補正する
             Do Until Not Length > Position
                 Dim temporaryPool As New BufferPool
                 readLength += Read(temporaryPool, 0, BufferSize)

@@ -358,6 +358,15 @@ Namespace File
         End Sub
 
         ''' <summary>
+        ''' ヘッダーのファイルバージョンのレコード長 (GetRange が末尾から戻る単位)
+        ''' </summary>
+        Protected Overrides ReadOnly Property RecordLength As Integer
+            Get
+                Return _formatInfo.RecordLength
+            End Get
+        End Property
+
+        ''' <summary>
         ''' ヘッダーのファイルバージョンが既知で、ファイルがそのレコード長で割り切れるかを返します。
         ''' </summary>
         Public Overrides Function HasValidHeader(ByVal path As String) As Boolean
@@ -393,11 +402,11 @@ Namespace File
         Public Overrides Function GetRecord(ByVal index As Integer) As FrameBuffer
             ' Skips the header block and index whole records, reads one record and merges its
             ' frames.
-            Me.Seek(CLng(index * DataLength.Dd4File), SeekMode.DataStart)
+            Me.Seek(CLng(index * _formatInfo.RecordLength), SeekMode.DataStart)
             Me.TemporaryBuffer.Clear()
 
             Dim loadData As New BufferPool
-            Me.Read(loadData, 0, DataLength.Dd4File)
+            Me.Read(loadData, 0, _formatInfo.RecordLength)
 
             Return GetCompactedFrame(loadData.Frame)
         End Function

@@ -84,12 +84,12 @@ Namespace Core
         <InlineData(2, 8638)>
         <InlineData(1, 3262)>
         Public Sub Dd4RecordFile_IsRecognizedAndSplitIntoUnitFrames(ByVal version As Integer, ByVal recordLength As Integer)
-            ' One header block and two records of the new DD4 format (file version 2, 8638 bytes
+            ' One header block and three records of the new DD4 format (file version 2, 8638 bytes
             ' each) or the old one (version 1, 3262 bytes each); a record ends with its time text
             ' and then its date text.
-            Dim bytes(3 * recordLength - 1) As Byte
+            Dim bytes(4 * recordLength - 1) As Byte
             bytes(108) = CByte(version)
-            For n = 0 To 1
+            For n = 0 To 2
                 Dim record As Integer = (n + 1) * recordLength
                 ' Outdoor data is interleaved over five units: byte 7 is unit 2, data position 1.
                 bytes(record + 7) = CByte(&H42 + n)
@@ -102,13 +102,19 @@ Namespace Core
             Assert.Equal(FileType.DD4, FileTypeRecognizer.Recognize(filePath))
             Dim frames = ReadAll(filePath, FileType.DD4)
             ' Five outdoor frames a record; indoor units without data give none.
-            Assert.Equal(10, frames.Count)
+            Assert.Equal(15, frames.Count)
             Assert.Equal(New DateTime(2026, 5, 6, 7, 0, 0), frames(0).Time)
             Assert.Equal(2, frames(2).Value(1))
             Assert.Equal(&H42, frames(2).Value(3))
             Assert.Equal(New DateTime(2026, 5, 6, 7, 0, 1), frames(5).Time)
             Assert.Equal(2, frames(7).Value(1))
             Assert.Equal(&H43, frames(7).Value(3))
+            ' The open dialog's range: the first and the last record's times.
+            Dim first, last As DateTime
+            Using stream = CType(New FileStreamFactory().GetFileStream(FileType.DD4, 0, CommunicationFormat.Serial, filePath), DataFileStream)
+                Assert.True(stream.GetRange(first, last))
+            End Using
+            Assert.Equal({"07:00:00", "07:00:02"}, {first, last}.Select(Function(d) d.ToString("HH:mm:ss")))
         End Sub
 
         <Fact>
