@@ -93,8 +93,8 @@ Namespace Sheets
         End Function
 
         Private Function GetRowResult(rowIndex%) As SearchResultEntity
-            ' Rows past the end return Nothing instead of throwing.
-            If BaseSheets.MaxRows < rowIndex + 1 Then
+            ' Rows before the start (no active row is -1) or past the end return Nothing instead of throwing.
+            If rowIndex < 0 OrElse BaseSheets.MaxRows < rowIndex + 1 Then
                 Return Nothing
             End If
 
