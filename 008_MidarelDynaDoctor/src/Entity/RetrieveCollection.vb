@@ -113,8 +113,8 @@ Namespace Entity
 		''' <summary>このインスタンスのハッシュ値を返します。</summary>
 		''' <returns>このインスタンスのハッシュ値</returns>
 		Public Overrides Function GetHashCode() As Integer
-			' Section must not be Nothing, or this throws NullReferenceException.
-			Return Section.GetHashCode() Xor No.GetHashCode() Xor [Column].GetHashCode() Xor Row.GetHashCode() Xor Value.GetHashCode()
+			' A Nothing Section hashes as an empty string.
+			Return If(Section, String.Empty).GetHashCode() Xor No.GetHashCode() Xor [Column].GetHashCode() Xor Row.GetHashCode() Xor Value.GetHashCode()
 		End Function
 
 		Public Shared Operator =(x As RetrieveEntity, y As RetrieveEntity) As Boolean
