@@ -219,7 +219,9 @@ Partial Public NotInheritable Class ReportProjectDialog
                     baseSheet = Follower3Sheet
             End Select
             For row = 0 To baseSheet.MaxRows - 1
-                baseSheet.SetValue(CheckBoxColumn.IsGraph, row, False)
+                ' The rows are cleared only for the first stored entry of the sheet, so a later entry
+                ' of the same sheet keeps the rows checked before it.
+                If dataset.Import.Graphs.First(Function(graph) graph.GraphSection = info.GraphSection) Is info Then baseSheet.SetValue(CheckBoxColumn.IsGraph, row, False)
                 Dim item = TryCast(baseSheet(CheckBoxColumn.IsGraph, row).Tag, IndicationItem)
                 ' Hidden rows and rows without an IndicationItem tag are never checked. A row is
                 ' checked only when its item No equals the stored GraphItemNo.

@@ -63,6 +63,10 @@ Namespace Jobs
             Dim header = Find(Of GrapeCity.Win.ElTabelleSheet.Sheet)(report, "HeaderSheet")
             header.SetValue(0, 0, True)
             Dim no = Register(report)
+            ' Report > Registration then lists the stored client and tester, which the retrieval selects.
+            Dim registered = Member(Of Table.DataSet.ReportDataSet)(report, "_dataSet")
+            Invoke(report, "SetClientComboBoxItem", registered.Project.ClientID)
+            Invoke(report, "SetTesterComboBoxItem", registered.Project.TesterID)
 
             Answers("ReportListDialog") = Sub(f)
                                               Find(Of TextBox)(f, "StartNoTextBox").Text = CStr(no)
@@ -80,6 +84,16 @@ Namespace Jobs
                 Dim saved = New Database.DataSetAccess(access).GetData(no)
                 Assert.Equal({2, 1}, {saved.Import.Displays.Count, saved.Import.Graphs.Count})
             End Using
+
+            ' A report whose graphs hold a second item of the header sheet (a row of its own): both stay checked when
+            ' it is loaded, and what Modify saves keeps both.
+            Member(Of Entity.IndicationCollection)(report, "_indicationCollection").GetEntityBySection("GraphOutdoorHeader").Items.Add(New Entity.IndicationItem With {.Name = "Outdoor pressure", .No = 1, .Group = IndicationGroup.Grid})
+            Dim dataset = Member(Of Table.DataSet.ReportDataSet)(report, "_dataSet")
+            dataset.Import.Graphs.Add(New Table.GraphImport With {.ReportNo = no, .GraphSection = "GraphOutdoorHeader", .GraphItemNo = 1})
+            Invoke(report, "LoadReport", dataset)
+            Assert.Equal({True, True}, {header.GetValue(0, 0), header.GetValue(0, 1)}.Select(AddressOf Convert.ToBoolean))
+            Invoke(report, "SaveReportDisplay", dataset)
+            Assert.Equal(2, dataset.Import.Graphs.Count)
         End Sub
 
         <Fact>
