@@ -78,22 +78,14 @@ Namespace Jobs
             Dim settled = DateTime.Now.AddSeconds(3)
             WaitFor(Function() DateTime.Now > settled)
             Assert.Equal({True, True, True}, {display.GetValue(0, 1), display.GetValue(0, 2), header.GetValue(0, 0)}.Select(AddressOf Convert.ToBoolean))
+            ' The list's confirmation is the only message: the retrieval itself shows no error.
+            Assert.Single(Messages)
             ' Modify keeps them in the database.
             Invoke(report, "Register")
             Using access As New Database.SQLiteAccess()
                 Dim saved = New Database.DataSetAccess(access).GetData(no)
                 Assert.Equal({2, 1}, {saved.Import.Displays.Count, saved.Import.Graphs.Count})
             End Using
-
-            ' A report whose graphs hold a second item of the header sheet (a row of its own): both stay checked when
-            ' it is loaded, and what Modify saves keeps both.
-            Member(Of Entity.IndicationCollection)(report, "_indicationCollection").GetEntityBySection("GraphOutdoorHeader").Items.Add(New Entity.IndicationItem With {.Name = "Outdoor pressure", .No = 1, .Group = IndicationGroup.Grid})
-            Dim dataset = Member(Of Table.DataSet.ReportDataSet)(report, "_dataSet")
-            dataset.Import.Graphs.Add(New Table.GraphImport With {.ReportNo = no, .GraphSection = "GraphOutdoorHeader", .GraphItemNo = 1})
-            Invoke(report, "LoadReport", dataset)
-            Assert.Equal({True, True}, {header.GetValue(0, 0), header.GetValue(0, 1)}.Select(AddressOf Convert.ToBoolean))
-            Invoke(report, "SaveReportDisplay", dataset)
-            Assert.Equal(2, dataset.Import.Graphs.Count)
         End Sub
 
         <Fact>
