@@ -157,15 +157,6 @@ Namespace File
         End Property
 
         ''' <summary>
-        ''' GetRange が末尾から戻る単位のレコード長 (DD4 の新形式で 8638)
-        ''' </summary>
-        Protected Overridable ReadOnly Property RecordLength As Integer
-            Get
-                Return DataLength.Dd4File
-            End Get
-        End Property
-
-        ''' <summary>
         ''' 基本となる一時間分のデータを示すバッファーサイズを取得する
         ''' </summary>
         ''' <returns></returns>
@@ -200,14 +191,16 @@ Namespace File
                 bufferPool.Frame.AddRange(temporaryPool.Frame)
             Loop
 
-            '最後の記録を取得する為、最後のブロックが記録された行（RecordLength）の先頭に移動する
+            '最後の記録を取得する為、最後のブロックが記録された行の先頭に移動する
+            ' The bytes the first pass took as whole records: those read, less the part of a
+            ' record still waiting in TemporaryBuffer.
+            Dim recordBytes As Integer = readLength - TemporaryBuffer.Count
             TemporaryBuffer.Clear()
 
             ' Leftover bytes from the first pass are cleared first, or they would be joined to
-            ' bytes from the tail. Stepping back by the bytes already read, cut down to whole
-            ' records of RecordLength bytes, makes the tail pass start on a record boundary before
-            ' the end.
-            Seek((readLength \ RecordLength) * RecordLength * -1, SeekOrigin.End)               '移動先にずれた分、末尾行としてファイルにある情報があればよいので移動先を補正する
+            ' bytes from the tail. Stepping back by the bytes taken as whole records makes the tail
+            ' pass start on a record boundary before the end, whatever the stream's record length.
+            Seek(recordBytes * -1, SeekOrigin.End)               '移動先にずれた分、末尾行としてファイルにある情報があればよいので移動先を補正する
             Do Until Not Length > Position
                 Dim temporaryPool As New BufferPool
                 readLength += Read(temporaryPool, 0, BufferSize)

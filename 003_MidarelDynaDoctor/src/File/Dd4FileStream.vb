@@ -358,15 +358,6 @@ Namespace File
         End Sub
 
         ''' <summary>
-        ''' ヘッダーのファイルバージョンのレコード長 (GetRange が末尾から戻る単位)
-        ''' </summary>
-        Protected Overrides ReadOnly Property RecordLength As Integer
-            Get
-                Return _formatInfo.RecordLength
-            End Get
-        End Property
-
-        ''' <summary>
         ''' ヘッダーのファイルバージョンが既知で、ファイルがそのレコード長で割り切れるかを返します。
         ''' </summary>
         Public Overrides Function HasValidHeader(ByVal path As String) As Boolean

@@ -22,6 +22,15 @@ Namespace Core
             Return pool.Frame
         End Function
 
+        ''' <summary>The open dialog's range of a record file: the times of its first and last frames.</summary>
+        Private Shared Function GetRange(ByVal filePath As String, ByVal type As FileType) As DateTime()
+            Dim first, last As DateTime
+            Using stream = CType(New FileStreamFactory().GetFileStream(type, 0, CommunicationFormat.Serial, filePath), DataFileStream)
+                Assert.True(stream.GetRange(first, last))
+            End Using
+            Return {first, last}
+        End Function
+
         <Fact>
         Public Sub Dd5RecordFile_IsWrittenRecognizedAndReadBack()
             ' The save dialog records under FileType.DynaDoctorData, which is the DD5 stream.
@@ -110,28 +119,30 @@ Namespace Core
             Assert.Equal(2, frames(7).Value(1))
             Assert.Equal(&H43, frames(7).Value(3))
             ' The open dialog's range: the first and the last record's times.
-            Dim first, last As DateTime
-            Using stream = CType(New FileStreamFactory().GetFileStream(FileType.DD4, 0, CommunicationFormat.Serial, filePath), DataFileStream)
-                Assert.True(stream.GetRange(first, last))
-            End Using
-            Assert.Equal({"07:00:00", "07:00:02"}, {first, last}.Select(Function(d) d.ToString("HH:mm:ss")))
+            Assert.Equal({"07:00:00", "07:00:02"}, GetRange(filePath, FileType.DD4).Select(Function(d) d.ToString("HH:mm:ss")))
         End Sub
 
         <Fact>
         Public Sub SwrtRecordFile_ReadsItsPackedDecimalTime()
-            ' A 268-byte serial header, then one 134-byte row: data, then year (low byte first),
-            ' month, day and hour, minute, second, hundredths as packed decimal.
-            Dim bytes(268 + 134 - 1) As Byte
-            Dim row As Integer = 268
-            bytes(row + 2) = &H5A
-            Dim time As Byte() = {&HEA, &H7, 5, 6, &H12, &H34, &H56, &H78}
-            time.CopyTo(bytes, row + 126)
+            ' A 268-byte serial header, then 65 134-byte rows, more than one 8638-byte DD4 record:
+            ' data, then year (low byte first), month, day and hour, minute, second, hundredths as
+            ' packed decimal. The last row is an hour later.
+            Dim bytes(268 + 65 * 134 - 1) As Byte
+            For n = 0 To 64
+                Dim row As Integer = 268 + n * 134
+                bytes(row + 2) = &H5A
+                Dim time As Byte() = {&HEA, &H7, 5, 6, CByte(If(n = 64, &H13, &H12)), &H34, &H56, &H78}
+                time.CopyTo(bytes, row + 126)
+            Next
             Dim filePath = TempFile("old.dat")
             IO.File.WriteAllBytes(filePath, bytes)
 
-            Dim frame = ReadAll(filePath, FileType.SWRT).Single()
-            Assert.Equal(New DateTime(2026, 5, 6, 12, 34, 56, 780), frame.Time)
-            Assert.Equal(&H5A, frame.Value(2))
+            Dim frames = ReadAll(filePath, FileType.SWRT)
+            Assert.Equal(65, frames.Count)
+            Assert.Equal(New DateTime(2026, 5, 6, 12, 34, 56, 780), frames(0).Time)
+            Assert.Equal(&H5A, frames(0).Value(2))
+            ' The open dialog's range ends at the last row.
+            Assert.Equal(New DateTime(2026, 5, 6, 13, 34, 56, 780), GetRange(filePath, FileType.SWRT)(1))
         End Sub
 
         <Fact>
