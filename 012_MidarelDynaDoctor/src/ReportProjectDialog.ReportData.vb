@@ -218,10 +218,11 @@ Partial Public NotInheritable Class ReportProjectDialog
                 Case _follower3Sheets.Section
                     baseSheet = Follower3Sheet
             End Select
+            ' The rows are cleared only for the first stored entry of the sheet, so a later entry of
+            ' the same sheet keeps the rows checked before it.
+            Dim isFirstOfSheet = dataset.Import.Graphs.First(Function(graph) graph.GraphSection = info.GraphSection) Is info
             For row = 0 To baseSheet.MaxRows - 1
-                ' The rows are cleared only for the first stored entry of the sheet, so a later entry
-                ' of the same sheet keeps the rows checked before it.
-                If dataset.Import.Graphs.First(Function(graph) graph.GraphSection = info.GraphSection) Is info Then baseSheet.SetValue(CheckBoxColumn.IsGraph, row, False)
+                If isFirstOfSheet Then baseSheet.SetValue(CheckBoxColumn.IsGraph, row, False)
                 Dim item = TryCast(baseSheet(CheckBoxColumn.IsGraph, row).Tag, IndicationItem)
                 ' Hidden rows and rows without an IndicationItem tag are never checked. A row is
                 ' checked only when its item No equals the stored GraphItemNo.
